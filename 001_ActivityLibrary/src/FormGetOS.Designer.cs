@@ -1,0 +1,90 @@
+namespace ActivityLibrary
+{
+    partial class FormGetOS
+    {
+        /// <summary>
+        /// Required designer variable.
+        /// </summary>
+        private System.ComponentModel.IContainer components = null;
+
+        /// <summary>
+        /// Clean up any resources being used.
+        /// </summary>
+        /// <param name="disposing">true if managed resources should be disposed; otherwise, false.</param>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && (components != null))
+            {
+                components.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        #region Windows Form Designer generated code
+
+        /// <summary>
+        /// Required method for Designer support - do not modify
+        /// the contents of this method with the code editor.
+        /// </summary>
+        private void InitializeComponent()
+        {
+            this.ucHostNameList1 = new ActivityLibraryUserControls.UCHostNameList();
+            this.userControlCredentials1 = new ActivityLibraryUserControls.UserControlCredentials();
+            this.gbSettings.SuspendLayout();
+            this.SuspendLayout();
+            // 
+            // gbSettings
+            // 
+            this.gbSettings.Controls.Add(this.userControlCredentials1);
+            this.gbSettings.Controls.Add(this.ucHostNameList1);
+            this.gbSettings.Size = new System.Drawing.Size(375, 116);
+            // 
+            // btnOk
+            // 
+            this.btnOk.Click += new System.EventHandler(this.btnOk_Click);
+            // 
+            // btnCancel
+            // 
+            this.btnCancel.Location = new System.Drawing.Point(233, 3);
+            // 
+            // userControlGeneral1
+            // 
+            this.userControlGeneral1.Size = new System.Drawing.Size(389, 105);
+            // 
+            // ucHostNameList1
+            // 
+            this.ucHostNameList1.HostName = "%Hostname%";
+            this.ucHostNameList1.Location = new System.Drawing.Point(6, 19);
+            this.ucHostNameList1.Name = "ucHostNameList1";
+            this.ucHostNameList1.Size = new System.Drawing.Size(210, 24);
+            this.ucHostNameList1.TabIndex = 0;
+            this.ucHostNameList1.Title = "Host name:";
+            // 
+            // userControlCredentials1
+            // 
+            this.userControlCredentials1.Location = new System.Drawing.Point(6, 43);
+            this.userControlCredentials1.Name = "userControlCredentials1";
+            this.userControlCredentials1.Password = "";
+            this.userControlCredentials1.Size = new System.Drawing.Size(210, 60);
+            this.userControlCredentials1.TabIndex = 1;
+            this.userControlCredentials1.UserName = "";
+            // 
+            // FormGetOS
+            // 
+            this.AutoScaleDimensions = new System.Drawing.SizeF(6F, 13F);
+            this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
+            this.ClientSize = new System.Drawing.Size(390, 254);
+            this.Name = "FormGetOS";
+            this.Text = "FormGetOS";
+            this.Load += new System.EventHandler(this.FormGetOS_Load);
+            this.gbSettings.ResumeLayout(false);
+            this.ResumeLayout(false);
+
+        }
+
+        #endregion
+
+        private ActivityLibraryUserControls.UCHostNameList ucHostNameList1;
+        private ActivityLibraryUserControls.UserControlCredentials userControlCredentials1;
+    }
+}

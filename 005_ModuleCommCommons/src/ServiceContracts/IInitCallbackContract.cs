@@ -1,0 +1,23 @@
+using System.ServiceModel;
+using ModuleComm.Commons.DataContracts;
+
+
+
+
+namespace ModuleComm.Commons.ServiceContracts
+{
+    /// <summary>
+    /// 
+    /// </summary>
+    [ServiceContract(Namespace = "http://renvelin.ModuleComm.Commons.Contracts/2009/2/1", Name = "IInitCallbackContract")]
+    public interface IInitCallbackContract
+    {
+
+        /// <summary>
+        /// 
+        /// </summary>
+        /// <param name="moduleInitDetails"></param>
+        [OperationContract(IsOneWay = true)]
+        void GotInit(SerializableDictionary moduleInitDetails);
+    }
+}

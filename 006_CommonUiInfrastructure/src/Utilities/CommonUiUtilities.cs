@@ -1,0 +1,77 @@
+using System;
+using CommonInfrastructure.Utilities;
+using CommonUiInfrastructure.Helpers;
+
+namespace CommonUiInfrastructure.Utilities
+{
+    public static class CommonUiUtilities
+    {
+        public static DateTime ConvertUtcToSiteTimeZone(DateTime  universalTime, string timeZone, bool isDaylightSavingTime)
+        {
+            double hours  = 0;
+            double minutes = 0;
+            // Only a '+' offset is parsed, as in "GMT+02:30". A string with no '+' leaves the time
+            // unchanged, and in that case the daylight flag is ignored.
+            string[] timeZoneParts = timeZone.Split('+');
+            if (timeZoneParts.Length > 1 && !string.IsNullOrEmpty(timeZoneParts[1]))
+            {
+                string[] offsetParts = timeZoneParts[1].Split(':');
+                if (offsetParts.Length > 0)
+                {
+                    if (!string.IsNullOrEmpty(offsetParts[0]))
+                    {
+                        hours = CommonUtilities.ConvertToTemplate<double>(offsetParts[0]);
+                    }
+                    if (offsetParts.Length > 1 && !string.IsNullOrEmpty(offsetParts[1]) && offsetParts[1].Length > 1)
+                    {
+                        char firstDigit = offsetParts[1][0];
+                        char secondDigit = offsetParts[1][1];
+                        // Equal minute digits use only one digit: "00" gives 0, but "55" also
+                        // gives 5. Different digits are parsed as a whole, so "30" gives 30.
+                        if (firstDigit.Equals(secondDigit))
+                        {
+                            minutes = CommonUtilities.ConvertToTemplate<double>(firstDigit.ToString());
+                        }
+                        else
+                        {
+                            minutes = CommonUtilities.ConvertToTemplate<double>(offsetParts[1]);
+                        }
+                    }
+                }
+                if (isDaylightSavingTime)
+                {
+                    hours++;
+                }
+            }
+            universalTime = universalTime.AddHours(hours);
+            universalTime = universalTime.AddMinutes(minutes);
+            return universalTime;
+        }
+
+        #region Time Zone
+        public static DateTime ToClientLocalTime(DateTime utcTime)
+        {
+            // TZOffset is stored in minutes with the sign of UTC minus local time, so it is
+            // negated here. For example, 120 gives UTC-2h.
+            int offSet = SessionHelper.GetValueFromSession<int>("TZOffset", 0) * -1;
+            return (utcTime.AddMinutes(offSet));
+        }
+
+         public static DateTime ToClientUniversalTime(DateTime utcTime)
+        {
+            int offSet = SessionHelper.GetValueFromSession<int>("TZOffset", 0);
+            return (utcTime.AddMinutes(offSet));
+        }
+
+        public static DateTime ConvertToClientUniversalTime(this DateTime dt)
+        {
+            return ToClientUniversalTime(dt);
+        }
+
+        public static DateTime ConvertToClientLocalTime(this DateTime dt)
+        {
+            return ToClientLocalTime(dt);
+        }
+        #endregion
+    }
+}

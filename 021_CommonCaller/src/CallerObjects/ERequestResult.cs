@@ -1,0 +1,13 @@
+namespace CommonCaller.CallerObjects
+{
+    public enum ERequestResult
+    {
+        /// <summary>
+        /// Enqueued is pinned to zero, so it is the default result.
+        /// </summary>
+        Enqueued = 0,
+        SessionExpired,
+        HostNotInCall,
+        SessionMismatch
+    }
+}

@@ -1,0 +1,9 @@
+namespace eyeShareUiInfrastructure.Constants
+{
+    /// <summary>
+    /// Holds no members.
+    /// </summary>
+    public class Constants
+    {
+    }
+}

@@ -1,0 +1,28 @@
+using System.Collections.Generic;
+using System.Web;
+using eyeShareService.DataEntities;
+
+namespace eyeShareUiInfrastructure.Utils
+{
+    /// <summary>
+    /// Matches rows by ID and treats a deleted x as never equal.
+    /// </summary>
+    class RowComparer : System.Collections.Generic.IEqualityComparer<dsDutyData.DutyDetailsRow>
+    {
+        public bool Equals(dsDutyData.DutyDetailsRow x, dsDutyData.DutyDetailsRow y)
+        {
+            // Only x is checked for Deleted, so Equals(x, y) and Equals(y, x) can differ when y is
+            // deleted.
+            return x.RowState != System.Data.DataRowState.Deleted && x.ID == y.ID;
+        }
+
+        /// <summary>
+        /// Hash uses row identity, not ID, so distinct row objects with the same ID usually land in
+        /// different buckets and are not matched by hash-based LINQ.
+        /// </summary>
+        public int GetHashCode(dsDutyData.DutyDetailsRow obj)
+        {
+             return obj.GetHashCode(); 
+        }
+    }
+}
