@@ -148,7 +148,7 @@ namespace Memory
                             // cut down to the remainder after the last matched segment. That
                             // remainder becomes the data key for the node found so far. For
                             // "wf1.x.value" with "x" not a node, path becomes "x.value".
-                            path = path.Substring(path.LastIndexOf(array[index - 1]) + array[index - 1].Length + 1);
+                            path = string.Join(".", array, index, array.Length - index);
                             break;
                         }
                         else
