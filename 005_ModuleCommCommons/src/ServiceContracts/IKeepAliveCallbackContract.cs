@@ -6,7 +6,7 @@ namespace ModuleComm.Commons.ServiceContracts
     /// <summary>
     /// 
     /// </summary>
-    [ServiceContract(Namespace = "http://renvelin.ModuleComm.Commons.Contracts/2009/2/1", Name = "IInitCallbackContract")]
+    [ServiceContract(Namespace = "http://renvelin.ModuleComm.Commons.Contracts/2009/2/1", Name = "IKeepAliveCallbackContract")]
     public interface IKeepAliveCallbackContract
     {
         /// <summary>

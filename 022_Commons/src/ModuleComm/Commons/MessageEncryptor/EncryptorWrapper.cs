@@ -153,7 +153,6 @@ namespace ModuleComm.Commons.MessageEncryptor
             //We need to clean out the actual encrypted data in bufferManager
             //before we pass it on (otherwise it will be out of allignment with our new buffer)
             bufferManager.ReturnBuffer(buffer.Array);
-            bufferManager.ReturnBuffer(deCryptoData);
             bufferManager.Clear();
 
             return deCryptoSegment;

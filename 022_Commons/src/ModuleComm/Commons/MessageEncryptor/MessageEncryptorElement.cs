@@ -23,7 +23,7 @@ namespace ModuleComm.Commons.MessageEncryptor
         /// </summary>
         public override Type BindingElementType
         {
-            get { return typeof(MessageEncryptorElement); }
+            get { return typeof(MessageEncryptorBindingElement); }
         }
 
         /// <summary>

@@ -87,7 +87,7 @@ namespace ModuleComm.Commons.ServiceContracts
         string LicenseMode();
 
         [OperationContract]
-        string GetToolBox(bool Update);
+        string GetToolBox(bool Update, int WorkflowID);
 
         [OperationContract]
         string GetTemplateToolBox();
@@ -201,7 +201,7 @@ namespace ModuleComm.Commons.ServiceContracts
         bool RunCommand(int CommandNumber, string EventNumber);
 
         [OperationContract]
-        bool RunWorkflow(int IncidentNumber, int WorkflowNumber, int LoggedInUser, string EventNumber);
+        string RunWorkflow(int IncidentNumber, int WorkflowNumber, int LoggedInUser, string EventNumber);
 
         [OperationContract]
         bool ADSyncAbort();
