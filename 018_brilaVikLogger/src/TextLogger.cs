@@ -140,7 +140,7 @@ namespace brilaVik.Logger
 
           // A message is written only when its level is at or below the configured level; OFF
           // messages are always written unless logging is OFF.
-          if (logLevel >= (int) level)
+          if (logLevel > (int) TextLogger.Level.OFF && logLevel >= (int) level)
           {
             try
             {

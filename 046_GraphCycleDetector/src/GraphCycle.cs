@@ -1,6 +1,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Linq;
 
 namespace GraphCycleDetector {
   
@@ -185,9 +186,8 @@ namespace GraphCycleDetector {
         }
         while (pop!=v);
         
-        // A single node is reported only as part of a larger component, so a self-loop alone never
-        // counts as a cycle.
-        if(component.Count>1) {
+        // A single node is a cycle only when it has an edge to itself.
+        if(component.Count>1 || m_graph.GetAdj(v).Contains(v)) {
           m_scc.Add(component);	
         }
       }

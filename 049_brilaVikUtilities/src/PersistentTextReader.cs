@@ -92,9 +92,9 @@ namespace brilaVik.Utilities
             string retVal = null;
             StreamReader reader = new StreamReader(m_stream);
             retVal = reader.ReadLine();
-            // This adds the line's length in characters, without its terminator. The terminator
+            // This adds the line's length in bytes, without its terminator. The terminator
             // bytes are counted by the loop below.
-            newPosition = m_position + (retVal != null ? retVal.Length : 0);
+            newPosition = m_position + (retVal != null ? reader.CurrentEncoding.GetByteCount(retVal) : 0);
             // The StreamReader buffers ahead of the line it returns, so the underlying stream is
             // moved back to just after the line's text.
             reader.BaseStream.Seek(newPosition, SeekOrigin.Begin);
