@@ -12,7 +12,7 @@ namespace ModuleProxy
     /// client.
     /// </summary>
     public delegate string ServerCallbackMethod(SerializableDictionary dic);
-    public class ModuleProxy
+    public class ModuleProxy : EngineCallback
     {
 
         /// <summary>
@@ -20,6 +20,15 @@ namespace ModuleProxy
         /// </summary>
         public static ServerCallbackMethod serverCallbackMethod;
 
+
+        /// <summary>
+        /// For a host that answers the server's callbacks with a method: it becomes the shared handler.
+        /// </summary>
+        public static ModuleServiceProxy GetModuleService(String IPAddress, String Port, String Name, ServerCallbackMethod callbackMethod, params int[] type)
+        {
+            serverCallbackMethod = callbackMethod;
+            return GetModuleService(IPAddress, Port, Name, new ModuleProxy(), type);
+        }
 
         /// <summary>
         /// Passing any value in type selects the caller contract; with none, the plain module
