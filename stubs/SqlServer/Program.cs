@@ -1,0 +1,75 @@
+// SQL Server stand-in: listens for TDS on 127.0.0.1 (setting "Port", 1433 by default) and keeps the database in SQLite.
+// On first start it creates the database from db/*.sql (file-name order, batches separated by GO lines).
+using System;
+using System.Configuration;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.Text.RegularExpressions;
+using System.Threading;
+using Mono.Data.Sqlite;
+
+namespace SqlServerStandIn
+{
+    public static class Program
+    {
+        static string dataFile;
+
+        static string Setting(string env, string key, string def)
+        {
+            var v = Environment.GetEnvironmentVariable(env);
+            if (string.IsNullOrEmpty(v)) v = ConfigurationManager.AppSettings[key];
+            return string.IsNullOrEmpty(v) ? def : v;
+        }
+
+        static SqliteConnection Open()
+        {
+            var c = new SqliteConnection("Data Source=" + dataFile + ";Version=3;");
+            c.Open();
+            using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout = 30000; PRAGMA journal_mode = WAL;"; cmd.ExecuteNonQuery(); }
+            return c;
+        }
+
+        public static int Main(string[] args)
+        {
+            int port = int.Parse(Setting("SQLSTUB_PORT", "Port", "1433"));
+            var home = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile);
+            dataFile = Setting("SQLSTUB_DATA", "DataFile", Path.Combine(home, ".local", "share", "sqlstub", "sqlstub.db"));
+            string scripts = Setting("SQLSTUB_SCRIPTS", "Scripts", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "db"));
+            bool fresh = args.Contains("--fresh") || Environment.GetEnvironmentVariable("SQLSTUB_FRESH") == "1";
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+            if (fresh) foreach (var f in new[] { "", "-wal", "-shm" }) File.Delete(dataFile + f);
+            if (!File.Exists(dataFile)) Create(scripts);
+            var l = new TcpListener(IPAddress.Loopback, port);
+            l.Start();
+            Console.WriteLine("SQL Server stand-in on 127.0.0.1:" + port + ", data " + dataFile);
+            while (true)
+            {
+                var c = l.AcceptTcpClient();
+                c.NoDelay = true;
+                new Thread(() => new Session(c, Open).Serve()) { IsBackground = true }.Start();
+            }
+        }
+
+        // Runs db/*.sql into a new data file.
+        static void Create(string scripts)
+        {
+            string tmp = dataFile;
+            using (var db = Open())
+            {
+                var r = new Runner(db);
+                r.Plain("CREATE TABLE __procs (name TEXT PRIMARY KEY COLLATE NOCASE, src TEXT)");
+                r.Plain("CREATE VIEW sys_databases AS SELECT 'eyeShare' AS name UNION ALL SELECT 'brilaVik' UNION ALL SELECT 'master'");
+                r.Plain("CREATE VIEW sys_objects AS SELECT name, type AS type_desc, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'X' END AS type FROM sqlite_master");
+                foreach (var f in Directory.GetFiles(scripts, "*.sql").OrderBy(x => Path.GetFileName(x), StringComparer.Ordinal))
+                    foreach (var batch in Regex.Split(File.ReadAllText(f), @"^\s*GO\s*$", RegexOptions.Multiline | RegexOptions.IgnoreCase))
+                    {
+                        if (batch.Trim().Length == 0) continue;
+                        try { r.RunBatch(batch, new Runner.Ctx()); }
+                        catch (Exception e) { Console.Error.WriteLine(Path.GetFileName(f) + ": " + e.Message); }
+                    }
+            }
+        }
+    }
+}
