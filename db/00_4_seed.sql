@@ -1,0 +1,65 @@
+-- The product database: the rows the programs need to start.
+INSERT INTO dbo.Accounts (Uname, FName, LName, Email, Pnumber1, Pnumber2, Descp, Role, Password1, Deleted, Modulenumber, Getalerts, Site, DashboardMode)
+VALUES ('Admin', 'Admin', '', '', '', '', 'Administrator', 1, '', 0, 1, 0, 1, 0);
+INSERT INTO dbo.Sites ([Name], [Description], Status, TimeZone) VALUES ('Default', 'Default site', 1, 'UTC');
+INSERT INTO dbo.settings (Settings_level, AlertWithSolution, EmailCurrentEscalation, EmailFutureEscalation, EmailPreviousEscalation, SMSCurrentEscalation, VoiceCurrentEscalation,
+    IncidentsRefresh, EmailRespondRequired, Services, enable_sut_logs, AlertTimes, AlertMinutes, AlertSuccess, AlertMax, AlertIfResponded, AlertAllReceptions, SolutionRequest, ResetAfter, ResetAfterMinutes)
+VALUES (1, 0, 1, 0, 0, 1, 1, 0, 0, 1, 0, 3, 5, 1, 3, 0, 0, 0, 0, 60);
+INSERT INTO dbo.severity (sname) VALUES ('Information');
+INSERT INTO dbo.severity (sname) VALUES ('Warning');
+INSERT INTO dbo.severity (sname) VALUES ('Critical');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ReloadSettings', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ShowTutorialsWindow', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('OnlineHelpURL', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('OnlineTutorials', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('SupportLink', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('CheckForUpdates', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('Page', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('DashboardSettings', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('VoiceNumber', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('SelectVoice', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('VoiceSpeed', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('VoiceVolume', '100');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ServerMaxAlert', '10');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ServerUpTime', '60');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ServerReportUpTime', '60');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ServerUpMsg', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ServerDownMsg', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ModuleUpTime', '60');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ModuleUpMsg', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ModuleDownMsg', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('UpdatePhoneNumber', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('UpdatePhoneNumberType', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('UpdateSMSNumber', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('DefaultWExecutionDomain', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('DefaultWExecutionUserName', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('DefaultWExecutionPassword', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('DefaultUExecutionUserName', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('DefaultUExecutionPassword', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ReportServerUrl', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ReportServerInstance', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ReportServerDomain', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ReportServerUser', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ReportServerPassword', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('eyeShareReportServerBaseUrl', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ralroVikBaseUrl', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryAuthentication', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryConnectionStatus', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryServerIP', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryDomain', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryAdministrator', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryPassword', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryRestriction', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryGroups', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryOus', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImport', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportEvery', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportTime', '');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportEmail', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportDescription', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportHomePhone', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportMobile', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportOffice', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryImportOfficePhone', '0');
+INSERT INTO dbo.TBL_Settings ([Name], [Value]) VALUES ('ActiveDirectoryEmployeeNumber', '0');
+GO
