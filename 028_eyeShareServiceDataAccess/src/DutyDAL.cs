@@ -3,7 +3,7 @@ using System;
 using System.Data;
 using System.Data.Common;
 using Microsoft.Practices.EnterpriseLibrary.Data;
-using eyeShareService.ConstantsEnums.eyeShareServiceConstants;
+using static eyeShareService.ConstantsEnums.eyeShareServiceConstants;
 
 namespace eyeShareService.DataAccess
 {
@@ -82,7 +82,7 @@ namespace eyeShareService.DataAccess
             Database database = BaseDAL.GetDatabase();
             DbCommand dbCommand = database.GetStoredProcCommand(StoreProcedure.Name.FillUserData);
 
-            tables = new string[0];
+            tables = new string[] { myDataset.UserDetails.TableName };
             database.LoadDataSet(dbCommand, myDataset, tables);
 
 

@@ -2,7 +2,7 @@ using System.Data.Common;
 using Microsoft.Practices.EnterpriseLibrary.Data;
 
 using eyeShareService.DataEntities;
-using eyeShareService.ConstantsEnums.eyeShareServiceConstants;
+using static eyeShareService.ConstantsEnums.eyeShareServiceConstants;
 
 namespace eyeShareService.DataAccess
 {

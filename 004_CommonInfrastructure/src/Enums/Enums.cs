@@ -34,6 +34,7 @@ namespace CommonInfrastructure.Enums
         /// Group code=2, AccountDetails
         /// </summary>
         AccountDetails = 2,
+        Accounts = AccountDetails,
 
         /// <summary>
         /// Group code=3, Duty
@@ -44,6 +45,7 @@ namespace CommonInfrastructure.Enums
         /// Group code=4, Duty Users
         /// </summary>
         DutyUsers = 4,
+        Duty_Users = DutyUsers,
 
         /// <summary>
         /// Group code=5, Duty Time Frames
@@ -59,7 +61,13 @@ namespace CommonInfrastructure.Enums
     {
         None = 0,
         Supervisor = 1,
-        User = 2
+        User = 2,
+        NoAccess = None,
+        // The duty's supervisor edits its schedule; its members are scheduled on it.
+        Manager = Supervisor, Edit = Supervisor, EDIT = Supervisor,
+        Scheduler = User, NotManager = User,
+        // A logged-in user who only views the duty, one refused the edit, and a guest.
+        Read = 3, Forbidden = 4, Undefined = 5
     }
 
     /// <summary>
@@ -87,6 +95,8 @@ namespace CommonInfrastructure.Enums
         Administartor = 1,
         Operator = 2,
         AdvancedUser = 3,
-        User = 4
+        User = 4,
+        Administrator = Administartor, Admin = Administartor,
+        DutySupervisor = Operator, DutyViewer = AdvancedUser, ActiveUser = User
     }
 }

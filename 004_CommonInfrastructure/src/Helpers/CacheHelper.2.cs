@@ -9,7 +9,7 @@ namespace CommonInfrastructure.Helpers
     /// <summary>
     /// Cache helper.
     /// </summary>
-    public class CacheHelper
+    public partial class CacheHelper
     {
         #region Data
 
@@ -20,13 +20,6 @@ namespace CommonInfrastructure.Helpers
         /// </summary>
         public const int MAX_CACHE_EXPIRED_TIME = 24 * 60 * 60;
 
-        /// <summary>
-        /// Refresh interval delegate or cached method.
-        /// </summary>
-        /// <remarks>
-        /// This delegate requires that proper parameters list must be passed in called method.
-        /// </remarks>
-        public delegate T CacheMethodDelegate<T>(params object[] parameters);
 
         #endregion
 
@@ -227,31 +220,6 @@ namespace CommonInfrastructure.Helpers
             UInt64 hashValue = (UInt64)key.GetHashCode();
             var stringHashValue = CommonUtilities.Convert<string>(hashValue);
             return stringHashValue;
-        }
-
-        /// <summary>
-        /// Returns a cached object from server's cache. This method automatically
-        /// caches the value if the object is not available in the cache.
-        /// </summary>
-        /// <typeparam name="T"></typeparam>
-        /// <param name="strKey"></param>
-        /// <param name="cacheMethod"></param>
-        /// <param name="params"></param>
-        /// <returns></returns>
-        public static T CallCacheMethod<T>(string strKey, CacheMethodDelegate<T> cacheMethod, bool autoCacheEnabled, params object[] parameters)
-        {
-            // With caching enabled, entries use a sliding expiry given by MAX_CACHE_EXPIRED_TIME.
-            if (autoCacheEnabled)
-            {
-                return CacheHelper.CallCacheMethod(strKey, cacheMethod, ExpiryType.TimeSpan, MAX_CACHE_EXPIRED_TIME, autoCacheEnabled, parameters);
-            }
-            else
-            {
-                // With caching disabled, the delegate runs on every call and nothing is read from
-                // or written to the cache.
-                var returnValue = cacheMethod(parameters);
-                return returnValue;
-            }
         }
 
         /// <summary>

@@ -6,7 +6,7 @@ using CommonInfrastructure.Utilities;
 
 namespace CommonInfrastructure.Helpers
 {
-    public class CacheHelper
+    public partial class CacheHelper
     {
         public delegate T CacheMethodDelegate<T>(params object[] parameters);
 
@@ -34,11 +34,14 @@ namespace CommonInfrastructure.Helpers
 
             retValue = GetObject<T>(cacheKey);
             // For value types T, the result is never null, so method is never called and
-            // default(T) is returned on a miss. Null results are also never cached.
+            // default(T) is returned on a miss. Null results are never cached.
             if (retValue == null)
             {
                 retValue = method(parameters);
-                SetObject(cacheKey, retValue);
+                if (retValue != null)
+                {
+                    SetObject(cacheKey, retValue);
+                }
             }
 
             return retValue;

@@ -67,7 +67,7 @@ namespace CommonInfrastructure.Utilities
                 }
                 else
                 {
-                    retVal = (T)Convert.ChangeType(obj, typeof(T));
+                    retVal = (T)System.Convert.ChangeType(obj, typeof(T));
                 }
             }
             else
@@ -78,7 +78,7 @@ namespace CommonInfrastructure.Utilities
                 // the path for reference types such as string to string.
                 if (topMostType != topMostType2)
                 {
-                    retVal = (T)Convert.ChangeType(obj, typeof(T));
+                    retVal = (T)System.Convert.ChangeType(obj, typeof(T));
                 }
                 else
                 {
@@ -87,6 +87,22 @@ namespace CommonInfrastructure.Utilities
             }
 
             return retVal;
+        }
+
+        /// <summary>
+        /// Converts obj to T as ConvertToTemplate does.
+        /// </summary>
+        public static T Convert<T>(object obj)
+        {
+            return ConvertToTemplate<T>(obj);
+        }
+
+        /// <summary>
+        /// Gives a cached or stored object back as T, as ConvertToTemplate does.
+        /// </summary>
+        public static T ParseObject<T>(object obj)
+        {
+            return ConvertToTemplate<T>(obj);
         }
 
         public static bool IsNullOrDbNull(object obj)
@@ -136,11 +152,11 @@ namespace CommonInfrastructure.Utilities
             // Only the first character is kept, so "AB" gives 'A'.
             if (val.Length > 1)
             {
-                retVal = Convert.ToChar(val.Substring(0, 1));
+                retVal = System.Convert.ToChar(val.Substring(0, 1));
             }
             else
             {
-                retVal = Convert.ToChar(val);
+                retVal = System.Convert.ToChar(val);
             }
 
             return retVal;
@@ -166,7 +182,7 @@ namespace CommonInfrastructure.Utilities
         {
             char retVal = '\x0000';
 
-            retVal = Convert.ToChar(asciiCode);
+            retVal = System.Convert.ToChar(asciiCode);
 
             return retVal;
         }

@@ -65,7 +65,9 @@ namespace CommonUiInfrastructure.Helpers
 
             appPath = request.ApplicationPath;
             absoluteUrl = request.Url.AbsoluteUri;            
-            absoluteUrlPrefix = CommonUtilities.SubStringByIndex(absoluteUrl, 0, absoluteUrl.LastIndexOf(appPath)) + appPath;
+            // Scheme, host and port, then the application's path without a closing '/', so an
+            // application at "/" gives "http://host:port".
+            absoluteUrlPrefix = request.Url.GetLeftPart(UriPartial.Authority) + appPath.TrimEnd('/');
         }
 
         /// <summary>

@@ -10,9 +10,10 @@ namespace CommonUiInfrastructure.Utilities
         {
             double hours  = 0;
             double minutes = 0;
-            // Only a '+' offset is parsed, as in "GMT+02:30". A string with no '+' leaves the time
-            // unchanged, and in that case the daylight flag is ignored.
-            string[] timeZoneParts = timeZone.Split('+');
+            // The offset follows a '+' or a '-', as in "GMT+02:30" or "GMT-05:00". A string with
+            // neither leaves the time unchanged, and in that case the daylight flag is ignored.
+            string[] timeZoneParts = timeZone.Split('+', '-');
+            double sign = timeZone.Contains("-") ? -1 : 1;
             if (timeZoneParts.Length > 1 && !string.IsNullOrEmpty(timeZoneParts[1]))
             {
                 string[] offsetParts = timeZoneParts[1].Split(':');
@@ -24,20 +25,11 @@ namespace CommonUiInfrastructure.Utilities
                     }
                     if (offsetParts.Length > 1 && !string.IsNullOrEmpty(offsetParts[1]) && offsetParts[1].Length > 1)
                     {
-                        char firstDigit = offsetParts[1][0];
-                        char secondDigit = offsetParts[1][1];
-                        // Equal minute digits use only one digit: "00" gives 0, but "55" also
-                        // gives 5. Different digits are parsed as a whole, so "30" gives 30.
-                        if (firstDigit.Equals(secondDigit))
-                        {
-                            minutes = CommonUtilities.ConvertToTemplate<double>(firstDigit.ToString());
-                        }
-                        else
-                        {
-                            minutes = CommonUtilities.ConvertToTemplate<double>(offsetParts[1]);
-                        }
+                        minutes = CommonUtilities.ConvertToTemplate<double>(offsetParts[1]);
                     }
                 }
+                hours *= sign;
+                minutes *= sign;
                 if (isDaylightSavingTime)
                 {
                     hours++;
@@ -49,7 +41,7 @@ namespace CommonUiInfrastructure.Utilities
         }
 
         #region Time Zone
-        public static DateTime ToClientLocalTime(DateTime utcTime)
+        public static DateTime ToClientLocalTime(this DateTime utcTime)
         {
             // TZOffset is stored in minutes with the sign of UTC minus local time, so it is
             // negated here. For example, 120 gives UTC-2h.
@@ -57,7 +49,7 @@ namespace CommonUiInfrastructure.Utilities
             return (utcTime.AddMinutes(offSet));
         }
 
-         public static DateTime ToClientUniversalTime(DateTime utcTime)
+         public static DateTime ToClientUniversalTime(this DateTime utcTime)
         {
             int offSet = SessionHelper.GetValueFromSession<int>("TZOffset", 0);
             return (utcTime.AddMinutes(offSet));

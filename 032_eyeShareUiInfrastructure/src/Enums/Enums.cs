@@ -16,7 +16,9 @@ namespace eyeShareUiInfrastructure.Enums
         {
             General,
             DutyData,
-            UserData
+            UserData,
+            // A control that isn't kept in the history, one that shows data, one that edits it.
+            None = General, View = DutyData, Update = UserData
         }
     }
 }

@@ -16,6 +16,12 @@ namespace eyeShareUiInfrastructure.Managers
         DutyDT=1, 
         Duty_UsersDT=2, 
         Duty_Accounts=4, 
-        Duty_Timeframes=8
+        Duty_Timeframes=8,
+        // The duty's own row, its memberships (who edits it), and every table of the duty.
+        DutyData=DutyDT,
+        AdvancedDutyData=Duty_UsersDT,
+        AllTables=DutyDT|Duty_UsersDT|Duty_Accounts|Duty_Timeframes, AllState=AllTables, ALL_DUTY_TABLES=AllTables,
+        // A table of group notes, which this site doesn't keep.
+        GROUP_NOTES_TABLE=16
     }
 }

@@ -2,7 +2,6 @@ using System;
 using DataAccess;
 using System.Data.Common;
 using System.Data;
-using evriZo.DataEntities.ReportSyncInfoTableAdapters;
 
 namespace evriZo.DataAccess
 {
