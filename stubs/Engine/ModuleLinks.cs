@@ -1,0 +1,282 @@
+// Stand-in for the engine server (not part of the product): its links to the modules. It opens each
+// enabled module of the modules table through 048 ModuleProxy, Inits it with the module's settings,
+// checks its status, hands it outgoing messages with DoAction, and records in the database what the
+// modules (and the alert tools) send back.
+using System;
+using System.Collections.Generic;
+using System.Configuration;
+using System.Data;
+using System.ServiceModel;
+using System.Text;
+using System.Threading;
+using CommonCaller.CallerObjects;
+using CommonCaller.ServiceContracts.Engine;
+using ModuleComm.Commons.DataContracts;
+using ModuleProxy;
+using ModuleProxy.CallbackInterfaces;
+
+namespace EngineStandIn
+{
+    public class ModuleStatus
+    {
+        public bool Up;
+        public int State = -1;
+        public int Waiting;
+    }
+
+    [CallbackBehavior(ConcurrencyMode = ConcurrencyMode.Multiple, UseSynchronizationContext = false)]
+    public class ModuleLinks : EngineCallback, IEngineCallerContract
+    {
+        const int CallerType = 3;
+
+        class Link
+        {
+            public int Number;
+            public int Type;
+            public ModuleServiceProxy Proxy;
+            public ModuleStatus Status = new ModuleStatus();
+        }
+
+        readonly Dictionary<int, Link> links = new Dictionary<int, Link>();
+        Timer timer;
+
+        public void Start()
+        {
+            int seconds = int.Parse(ConfigurationManager.AppSettings["ModuleCheckInterval"] ?? "30");
+            timer = new Timer(delegate { Tick(); }, null, 0, seconds * 1000);
+        }
+
+        void Tick()
+        {
+            try
+            {
+                LoadAll();
+                foreach (Link link in Current())
+                    Check(link);
+            }
+            catch (Exception e)
+            {
+                Console.WriteLine("modules: " + e.Message);
+            }
+        }
+
+        List<Link> Current()
+        {
+            lock (links)
+                return new List<Link>(links.Values);
+        }
+
+        public void LoadAll()
+        {
+            List<int> enabled = new List<int>();
+            foreach (DataRow row in Db.Query("SELECT mnumber FROM modules WHERE enabled = 1 AND deleted = 0").Rows)
+                enabled.Add(Db.Int(row[0]));
+            foreach (Link link in Current())
+                if (!enabled.Contains(link.Number))
+                    Drop(link.Number);
+            foreach (int number in enabled)
+            {
+                Link link;
+                lock (links)
+                    links.TryGetValue(number, out link);
+                if (link == null || !link.Status.Up)
+                    Load(number);
+            }
+        }
+
+        public void Drop(int number)
+        {
+            Link link;
+            lock (links)
+            {
+                if (!links.TryGetValue(number, out link))
+                    return;
+                links.Remove(number);
+            }
+            link.Proxy.Close();
+        }
+
+        /// <summary>
+        /// (re)opens one module and Inits it with its settings; false when it has no row
+        /// </summary>
+        public bool Load(int number)
+        {
+            DataTable rows = Db.Query("SELECT * FROM modules WHERE mnumber = @p0", number);
+            if (rows.Rows.Count == 0)
+                return false;
+            Drop(number);
+            DataRow module = rows.Rows[0];
+            if (Db.Int(module["enabled"]) != 1 || Db.Int(module["deleted"]) != 0)
+                return true;
+            Link link = new Link { Number = number, Type = Db.Int(module["mtype"]) };
+            DataTable host = Db.Query("SELECT IPAddress, hname FROM hosts WHERE hnumber = @p0", Db.Int(module["mip"]));
+            string address = host.Rows.Count == 0 ? "" : host.Rows[0][0].ToString();
+            if (address == "" && host.Rows.Count > 0)
+                address = host.Rows[0][1].ToString();
+            link.Proxy = link.Type == CallerType
+                ? ModuleProxy.ModuleProxy.GetModuleService(address, module["mport"].ToString(), "", (EngineCallback)this, CallerType)
+                : ModuleProxy.ModuleProxy.GetModuleService(address, module["mport"].ToString(), "", (EngineCallback)this);
+            lock (links)
+                links[number] = link;
+            try
+            {
+                InitData initData = new InitData();
+                initData.SetDictionary(Settings(module));
+                link.Proxy.Init(initData);
+                Check(link);
+            }
+            catch (Exception e)
+            {
+                link.Status.Up = false;
+                Console.WriteLine("module " + number + " at " + address + ":" + module["mport"] + ": " + e.Message);
+            }
+            return true;
+        }
+
+        /// <summary>
+        /// the module's row under its column names and under the names the modules read
+        /// </summary>
+        static Dictionary<string, string> Settings(DataRow module)
+        {
+            Dictionary<string, string> settings = new Dictionary<string, string>();
+            foreach (DataColumn column in module.Table.Columns)
+                settings[column.ColumnName] = module[column].ToString();
+            string password = module["poppass"].ToString();
+            try
+            {
+                password = new EyeShare_Encr.EyeShare_Encr().Deco(password, 0);
+            }
+            catch (Exception)
+            {
+            }
+            settings["ModuleNumber"] = module["mnumber"].ToString();
+            settings["ModulePOP3"] = module["popserver"].ToString();
+            settings["ModulePOP3User"] = module["popuser"].ToString();
+            settings["ModulePOP3Pass"] = password;
+            settings["ModuleSMTP"] = module["smtpserver"].ToString();
+            settings["ModuleSMTPOut"] = module["smtpout"].ToString();
+            settings["ModuleSMSComm"] = module["smscom"].ToString();
+            settings["ModuleNotActive"] = module["notactive"].ToString();
+            settings["ModemType"] = module["smscom"].ToString();
+            settings["DualRecording"] = module["voicetypes"].ToString();
+            foreach (string key in ConfigurationManager.AppSettings.AllKeys)
+                if (key.StartsWith("Module:", StringComparison.Ordinal))
+                    settings[key.Substring(7)] = ConfigurationManager.AppSettings[key];
+            StringBuilder admins = new StringBuilder();
+            foreach (DataRow admin in Db.Query("SELECT email, cell, phone FROM accounts WHERE role = 1 AND deleted = 0").Rows)
+                admins.Append("Email:" + admin[0] + "#$#Cell:" + admin[1] + "#$#Phone:" + admin[2] + "#$#");
+            settings["AdminUsersList"] = admins.ToString();
+            return settings;
+        }
+
+        /// <summary>
+        /// "Status:&lt;state&gt;:&lt;messages waiting&gt;" is up; anything else (048 gives "error ...") is down
+        /// </summary>
+        static void Check(Link link)
+        {
+            string[] status = link.Proxy.CheckStatus().Split(':');
+            int state, waiting;
+            link.Status.Up = status.Length >= 2 && status[0] == "Status" && int.TryParse(status[1], out state);
+            link.Status.State = link.Status.Up && int.TryParse(status[1], out state) ? state : -1;
+            link.Status.Waiting = status.Length >= 3 && int.TryParse(status[2], out waiting) ? waiting : 0;
+        }
+
+        public ModuleStatus Status(int number)
+        {
+            Link link;
+            lock (links)
+                links.TryGetValue(number, out link);
+            return link == null ? new ModuleStatus() : link.Status;
+        }
+
+        /// <summary>
+        /// to the module of that number, or for the dashboard's e-mail, SMS and phone-call codes to the
+        /// first such module
+        /// </summary>
+        public void Send(int commType, SerializableDictionary message)
+        {
+            Link link;
+            lock (links)
+                links.TryGetValue(commType, out link);
+            if (link != null)
+                Send(link, message);
+            else
+                SendToType(commType == 999991 ? 1 : commType == 999992 ? 2 : commType == 999993 ? CallerType : commType, message);
+        }
+
+        public void SendToType(int type, SerializableDictionary message)
+        {
+            foreach (Link link in Current())
+                if (link.Type == type && link.Status.Up)
+                {
+                    Send(link, message);
+                    return;
+                }
+            Record("out", 0, message);
+        }
+
+        void Send(Link link, SerializableDictionary message)
+        {
+            message["ModuleNumber"] = link.Number.ToString();
+            Record("out", link.Number, message);
+            try
+            {
+                link.Proxy.DoAction(message);
+            }
+            catch (Exception e)
+            {
+                link.Status.Up = false;
+                Console.WriteLine("module " + link.Number + ": " + e.Message);
+            }
+        }
+
+        public void Received(SerializableDictionary message)
+        {
+            string number;
+            message.TryGetValue("ModuleNumber", out number);
+            Record("in", Db.Int(number), message);
+        }
+
+        static void Record(string direction, int module, Dictionary<string, string> message)
+        {
+            StringBuilder all = new StringBuilder();
+            foreach (KeyValuePair<string, string> pair in message)
+                all.Append(pair.Key).Append('=').Append(pair.Value).Append('\n');
+            Db.Execute("INSERT INTO engine_messages (Direction, ModuleNumber, ReplayMode, MsgFrom, MsgTo, Subject, Body, Params, Received) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8)",
+                direction, module, Value(message, "ReplayMode"), Value(message, "From"), Value(message, "To"), Value(message, "Subject"), Value(message, "Body"), all.ToString(), DateTime.Now);
+        }
+
+        static string Value(Dictionary<string, string> message, string key)
+        {
+            string value;
+            return message.TryGetValue(key, out value) ? value : "";
+        }
+
+        #region what the modules call back
+
+        public string DoActionCallback(SerializableDictionary parameters)
+        {
+            Received(parameters);
+            return "ok";
+        }
+
+        void CallerReport(string what, object item)
+        {
+            SerializableDictionary report = new SerializableDictionary();
+            report["ReplayMode"] = what;
+            report["Subject"] = item == null ? "" : item.GetType().Name;
+            lock (links)
+                foreach (Link link in links.Values)
+                    if (link.Type == CallerType)
+                        report["ModuleNumber"] = link.Number.ToString();
+            Received(report);
+        }
+
+        public void CallerActionCompleted(CallerActionResult callerActionResult) { CallerReport("CallerActionCompleted", callerActionResult); }
+        public void CallerActionExecuting(CallerAction callerActionExecuting) { CallerReport("CallerActionExecuting", callerActionExecuting); }
+        public void CallerActionTimedout(CallerActionResult callerActionResult) { CallerReport("CallerActionTimedout", callerActionResult); }
+        public void CallerSessionDropped(CallSession session) { CallerReport("CallerSessionDropped", session); }
+
+        #endregion
+    }
+}

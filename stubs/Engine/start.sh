@@ -1,0 +1,17 @@
+#!/bin/sh
+# Starts the engine server's stand-in (stubs/Engine, not part of the product) in the background, after
+# the SQL Server stand-in, unless port 11000 already answers; waits until it does. Uses the built out/.
+here=$(cd "$(dirname "$0")" && pwd)
+root=$(cd "$here/../.." && pwd)
+[ -x "$root/stubs/SqlServer/start.sh" ] && "$root/stubs/SqlServer/start.sh"
+listening() { (exec 3<>/dev/tcp/127.0.0.1/11000) 2>/dev/null; }
+listening && exit 0
+mkdir -p "$root/out/logs"
+cd "$root/out" && MONO_IOMAP=all nohup mono "$root/out/eyeShare Server.exe" >"$root/out/logs/engine.log" 2>&1 &
+echo $! >"$root/out/logs/engine.pid"
+for i in $(seq 1 60); do
+    listening && exit 0
+    sleep 0.5
+done
+echo "engine stand-in did not start; see out/logs/engine.log" >&2
+exit 1
