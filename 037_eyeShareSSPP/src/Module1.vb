@@ -532,8 +532,6 @@ Module Module1
 
                             Try
                                 j = 0
-                                ' Single quotes are doubled, so "it's" becomes "it''s".
-                                list(i, 4) = cont(list(i, 4))
                                 Console.WriteLine(list(i, 1) & "<Value>" & list(i, 4))
                                 ' Setting pstatus to 10 makes the OK replies to the deletes fall
                                 ' into Case Else in the PDU state machine, so they do not restart
