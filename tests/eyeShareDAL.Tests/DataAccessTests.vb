@@ -1,0 +1,104 @@
+Imports System.Data
+Imports System.Data.SqlClient
+Imports System.Linq
+Imports eyeShareDAL
+Imports Xunit
+
+' Runs against the SQL Server stand-in that test.sh starts (stubs/SqlServer/start.sh) on 127.0.0.1.
+Public Class DataAccessTests
+
+    Const Connection As String = "Data Source=127.0.0.1;Initial Catalog=eyeShare;User ID=sa;Password=sa"
+
+    Shared Sub New()
+        DashboardDataProvider.ConnectionString = Connection
+    End Sub
+
+    <Fact>
+    Public Sub ReadsTheAdminAccount()
+        Dim db = DashboardDataProvider.GetDashBoardData()
+        Dim admin = DashboardDataProvider.GetByPk(Of Account)(db, 1)
+        Assert.Equal("Admin", admin.Uname)
+        Assert.Contains(db.Accounts, Function(a) a.Uname = "Admin")
+    End Sub
+
+    <Fact>
+    Public Sub CopiesATemplateUnderANewName()
+        Dim db = DashboardDataProvider.GetDashBoardData()
+        Dim name = "Template " & Guid.NewGuid().ToString("N")
+        Dim t As New Template With {.Tname = name, .Tdescription = "to copy", .Onumber = 3}
+        db.Templates.InsertOnSubmit(t)
+        db.SubmitChanges()
+        Assert.True(t.Tnumber > 0)
+
+        Dim copy = DashboardDataProvider.CopyAndInsertObject(Of Template)(DashboardDataProvider.GetDashBoardData(), t.Tnumber, "Tname")
+
+        Assert.Equal(name & " Copy1", copy.Tname)
+        Dim stored = DashboardDataProvider.GetDashBoardData().Templates.Single(Function(x) x.Tnumber = copy.Tnumber)
+        Assert.Equal("to copy", stored.Tdescription)
+        Assert.NotEqual(t.Tnumber, copy.Tnumber)
+    End Sub
+
+    <Fact>
+    Public Sub SwapsTheOrderOfTwoRowsAndDeletes()
+        Dim db = DashboardDataProvider.GetDashBoardData()
+        Dim a As New TBL_Incidents_Solution With {.SolutionNumber = 7, .Rank = 1}
+        Dim b As New TBL_Incidents_Solution With {.SolutionNumber = 7, .Rank = 2}
+        db.TBL_Incidents_Solutions.InsertAllOnSubmit({a, b})
+        db.SubmitChanges()
+
+        ' The grid's move up/down: both rows from one context, order values swapped, one SubmitChanges.
+        Dim ctx = DashboardDataProvider.GetDashBoardData()
+        Dim r1 = DashboardDataProvider.GetByPk(Of TBL_Incidents_Solution)(ctx, a.Number)
+        Dim r2 = DashboardDataProvider.GetByPk(Of TBL_Incidents_Solution)(ctx, b.Number)
+        Dim n = r1.Rank
+        r1.Rank = r2.Rank
+        r2.Rank = n
+        ctx.SubmitChanges()
+
+        Dim check = DashboardDataProvider.GetDashBoardData()
+        Assert.Equal(2, check.TBL_Incidents_Solutions.Single(Function(x) x.Number = a.Number).Rank)
+        Assert.Equal(1, check.TBL_Incidents_Solutions.Single(Function(x) x.Number = b.Number).Rank)
+
+        check.TBL_Incidents_Solutions.DeleteOnSubmit(check.TBL_Incidents_Solutions.Single(Function(x) x.Number = a.Number))
+        check.SubmitChanges()
+        Assert.False(DashboardDataProvider.GetDashBoardData().TBL_Incidents_Solutions.Any(Function(x) x.Number = a.Number))
+    End Sub
+
+    <Fact>
+    Public Sub InsertReturnsScopeIdentity()
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Dim cmd As New SqlCommand("INSERT INTO dbo.[Speller] (Source, Target) VALUES (@s, N'target'); SELECT SCOPE_IDENTITY()", cn)
+            cmd.Parameters.AddWithValue("@s", "source")
+            Dim id = CInt(cmd.ExecuteScalar())
+            Dim back As New SqlCommand("SELECT Source FROM Speller WHERE Snumber = " & id, cn)
+            Assert.Equal("source", back.ExecuteScalar())
+            Dim last As New SqlCommand("SELECT MAX(Snumber) FROM Speller", cn)
+            Assert.Equal(id, CInt(last.ExecuteScalar()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FailingStatementRaisesSqlException()
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Dim ex = Assert.Throws(Of SqlException)(Function() New SqlCommand("SELECT * FROM NoSuchTable", cn).ExecuteReader())
+            Assert.Equal(208, ex.Number)
+            ' the connection stays usable after the error
+            Assert.Equal(1, CInt(New SqlCommand("SELECT COUNT(*) FROM Accounts WHERE Unumber = 1", cn).ExecuteScalar()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RolledBackTransactionLeavesNoRow()
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Dim tx = cn.BeginTransaction()
+            Dim cmd As New SqlCommand("INSERT INTO Speller (Source, Target) VALUES ('rolled back', 'x')", cn, tx)
+            Assert.Equal(1, cmd.ExecuteNonQuery())
+            tx.Rollback()
+            Assert.Equal(0, CInt(New SqlCommand("SELECT COUNT(*) FROM Speller WHERE Source = 'rolled back'", cn).ExecuteScalar()))
+        End Using
+    End Sub
+
+End Class
