@@ -6,7 +6,6 @@ using System.Windows.Forms;
 using System.ComponentModel;
 using Infragistics.Win;
 using Infragistics.Win.UltraWinEditors;
-using Syncfusion.Windows.Forms;
 
 
 namespace ActivityLibraryUserControls

@@ -6,7 +6,6 @@ using System.Collections.Generic;
 using System.IO;
 using System.Data;
 using Infragistics.Win;
-using Syncfusion.Windows.Forms;
 using Microsoft.CSharp;
 using Microsoft.VisualBasic;
 using System.CodeDom.Compiler;

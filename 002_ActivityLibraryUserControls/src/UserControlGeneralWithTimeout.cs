@@ -1,6 +1,5 @@
 using System;
 using System.Windows.Forms;
-using ActivityLibraryCommonUiInfrastructure.Utils;
 
 namespace ActivityLibraryUserControls {
     public partial class UserControlGeneralWithTimeout : UserControlGeneral {

@@ -6,7 +6,6 @@ using System.Web.Services;
 using System.Collections.Generic;
 using System.Data;
 using Infragistics.Win;
-using Syncfusion.Windows.Forms;
 using Microsoft.CSharp;
 using Microsoft.VisualBasic;
 using System.CodeDom.Compiler;

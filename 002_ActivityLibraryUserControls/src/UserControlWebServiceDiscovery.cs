@@ -15,7 +15,7 @@ using System.CodeDom;
 
 using System.Windows.Forms;
 using Infragistics.Win.UltraWinEditors;
-using eyeShare_Enc;
+
 
 using renvelin.Helpers;
 using renvelin.WebServices.Commons;
@@ -36,7 +36,7 @@ namespace ActivityLibraryUserControls
         private static readonly string WS_PROTOCOL = "Soap12";
 
         private WebServiceProxy wsProxy;
-        private eyeShare_Enc.eyeShareEncryptor encryptor;
+        private EyeShare_Encr.EyeShare_Encr encryptor;
 
         /// <summary>
         /// A value of -1 means no database record yet, so SaveWebService inserts; any other value
@@ -46,7 +46,7 @@ namespace ActivityLibraryUserControls
 
         public UserControlWebServiceDiscovery()
         {
-            encryptor = new eyeShareEncryptor();
+            encryptor = new EyeShare_Encr.EyeShare_Encr();
             InitializeComponent();
         }
 

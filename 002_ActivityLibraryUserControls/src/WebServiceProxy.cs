@@ -58,7 +58,7 @@ namespace ActivityLibraryUserControls
                         ServiceDescriptionImportWarnings generationWarnings = converter.Import(ns, cu);
                         // A client assembly is built only when import reports no warnings.
                         // Otherwise the loop moves on without changing the address.
-                        if (generationWarnings == ServiceDescriptionImportWarnings.None)
+                        if (generationWarnings == 0)
                         {
                             CodeDomProvider codeDomProvider = CodeDomProvider.CreateProvider("CSharp");
                             // These are the framework assemblies the generated SOAP client code is
