@@ -23,5 +23,14 @@ namespace DialogicCaller
             var host = new DialogicCallHost(hostId, systemInstance, owner);
             return host;
         }
+
+        /// <summary>
+        /// One Diva system and one instance for all hosts; each host's handler makes its call from it.
+        /// </summary>
+        protected override object CreateSystemInstance()
+        {
+            SysObj = new DivaSystem();
+            return SysObj.CreateInstance(0, NumberOfCallHosts, 0, 0);
+        }
     }
 }

@@ -40,6 +40,20 @@ namespace DialogicCaller
             this.DisplayChannel = owner.ID;
         }
 
+        public int InitHandler(object Inst)
+        {
+            this.m_CallSession = this.m_Owner.CallSessionAssigned;
+            this.CallObj = (DivaCall)((DivaInstance)Inst).CreateCall();
+            CallObj.AsyncMode = DivaCallAsyncTypes.divaCallAsyncLocal;
+            CallObj.OnConnected += CallObj_OnConnected;
+            CallObj.OnDisconnected += CallObj_OnDisconnected;
+            CallObj.OnVoiceStreamed += CallObj_OnVoiceStreamed;
+            CallObj.OnToneReceived += CallObj_OnToneReceived;
+            CallObj.OnCallProgress += CallObj_OnCallProgress;
+            CallObj.OnRecordEnded += CallObj_OnRecordEnded;
+            return 0;
+        }
+
         private void CallObj_OnRecordEnded(DivaRecordEndReason Reason)
         {
             brilaVik.Logger.TextLogger.Append(brilaVik.Logger.TextLogger.Level.INFO, String.Format("[Dialogic] Record Ended, Reason: {0}", Reason.ToString()));
@@ -152,7 +166,7 @@ namespace DialogicCaller
             Object temp = null;
             // The SDK takes an integer flag here, so true becomes 1 and false becomes 0.
             int playInf = action.PlayInfinite ? 1 : 0;
-            DivaResultCodes result = CallObj.SendVoiceFilesEx(action.WavFilePath, "", ref temp, DivaAudioFmt.divaAudioFmtPCM8kHz16bMono, playInf, 0);
+            DivaResultCodes result = CallObj.SendVoiceFilesEx(action.WavFilePath, "", out temp, DivaAudioFmt.divaAudioFmtPCM8kHz16bMono, playInf, 0);
 
             // The owner is told playback started only when the call succeeds; a failed send is
             // neither logged nor reported.

@@ -336,9 +336,6 @@ namespace AbstractCaller
                     CallDropped(this, new CallEventArgs(CallSessionAssigned,disconnectReason));
             }
 
-            // After the dropped check, the status is set to Failed in every case, including
-            // aborted and finished calls.
-            CallSessionAssigned.CallStatus = ECallStatus.Failed;
             if (this.CallSessionAssigned.IsAborted)
             {
                 if (CallAborted != null)

@@ -333,7 +333,7 @@ namespace AbstractCaller
             foreach (var callHost in m_CallHosts)
             {
                 var session = callHost.CallSessionAssigned;
-                if ((session != null) && funcPredicateShouldRemove(session))
+                if (!callHost.IsFree && (session != null) && funcPredicateShouldRemove(session))
                 {
                     callHost.ForceTerminateCall();
                     removedCallSessions.Add(session);

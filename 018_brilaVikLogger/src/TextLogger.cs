@@ -17,7 +17,7 @@ namespace brilaVik.Logger
         private static string logBaseFileName = null;
         private static DateTime? currentLoggedDay = null;
 
-        public enum Level { OFF = 0, LOW = 1, HIGH = 2, VERYHIGH = 3 }
+        public enum Level { OFF = 0, LOW = 1, HIGH = 2, VERYHIGH = 3, ERROR = LOW, WARNING = LOW, Low = LOW, INFO = HIGH, DEBUG = VERYHIGH, Debug = VERYHIGH }
 
         static TextLogger()
         {

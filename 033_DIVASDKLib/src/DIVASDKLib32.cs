@@ -464,6 +464,7 @@ namespace DIVASDKLib
         /// The DivaCallType_Voice constant.
         /// </summary>
         DivaCallType_Voice = 0,
+        divaCallVoice = DivaCallType_Voice,
         
         /// <summary>
         /// The DivaCallType_Fax constant.
@@ -875,5 +876,8 @@ namespace DIVASDKLib
         /// The DivaDiscReasonFaxSecureNotSupported constant.
         /// </summary>
         DivaDiscReasonFaxSecureNotSupported = 24,
+        divaDiscUserReject = DivaDiscReasonReject, divaDiscUserBusy = DivaDiscReasonBusy, divaDiscResourceSendingLocalReject = DivaDiscReasonNoResource,
+        divaDiscResourceFailureLocalSide = DivaDiscReasonNoDataChannel, divaDiscLineSideDisconnect = DivaDiscReasonCableError,
+        divaDiscTransmissionError = DivaDiscReasonIllegalData, divaDiscDisplayGone = 25,
     }
 }

@@ -205,6 +205,7 @@ using System.Runtime.InteropServices;
         DivaResultAMDAnsweringMachineTone = 27,
         DivaResultAMDSilence = 28,
         DivaResultAMDFaxOrModem = 29,
+        divaResultOK = DivaResultSuccess,
     }
 
 

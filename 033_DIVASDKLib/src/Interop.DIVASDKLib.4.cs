@@ -10,7 +10,7 @@ namespace DIVASDKLib
     /// when editing or reordering members.
     /// </summary>
     [TypeLibType(4160), Guid("3D25B694-4A35-4D4F-9DD6-0EE1CB4CDC38"), ComImport]
-    public interface IDivaCall
+    public partial interface IDivaCall
     {
         /// <summary>
         /// Most call operations report success or failure through the returned DivaResultCodes

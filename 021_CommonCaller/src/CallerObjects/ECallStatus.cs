@@ -11,6 +11,8 @@ namespace CommonCaller.CallerObjects
         ErrorConnecting,
         Disconnecting,
         Disconnected,
+        InTask = Connected, Failed = ErrorConnecting, Aborted = Disconnecting, Finished = Disconnected,
+        CALL_DISCONNETED = Finished, IDC_CS_CALLDISCONNECTED = Finished, IDC_CS_CALLABANDONED = Aborted,
 
     }
 }

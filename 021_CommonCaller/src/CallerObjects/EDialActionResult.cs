@@ -30,6 +30,11 @@ namespace CommonCaller.CallerObjects
 
         UnknownNumber,
 
-        Disconnected
+        Disconnected,
+
+        ANSWERED = Connected, USER_REJECTED = Busy, USER_BUSY = Busy, NETWORK_CONGESTED = NoDataChannel,
+        PROVIDER_FAILURE = NoRingBack, PROVIDER_DISCONNECTED = Disconnected, LINE_DISCONNECTED = CableError,
+        TRANSMISSION_ERROR = CableError, OTHER = Unknown, IDC_DAR_NONE = Unknown, IDC_DAR_BUSY = Busy,
+        IDC_DAR_NOANSWER = NoAnswer, IDC_DAR_SUCCESSFULLYDISCONNECTED = Disconnected
     }
 }

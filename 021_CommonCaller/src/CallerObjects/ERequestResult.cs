@@ -8,6 +8,7 @@ namespace CommonCaller.CallerObjects
         Enqueued = 0,
         SessionExpired,
         HostNotInCall,
-        SessionMismatch
+        SessionMismatch,
+        Pending = Enqueued, SUCCESS = Enqueued, InvalidSession = HostNotInCall, NOT_EXISTING_CHANNELS = HostNotInCall
     }
 }
