@@ -25,7 +25,7 @@ namespace SqlServerStandIn
 
         static SqliteConnection Open()
         {
-            var c = new SqliteConnection("Data Source=" + dataFile + ";Version=3;");
+            var c = new SqliteConnection("Data Source=" + dataFile + ";Version=3;Journal Mode=WAL;Default Timeout=30;");
             c.Open();
             using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout = 30000; PRAGMA journal_mode = WAL;"; cmd.ExecuteNonQuery(); }
             return c;

@@ -408,7 +408,7 @@ namespace SqlServerStandIn
                         if (hints != null && hints[i].unnamed) name = "";
                         Col col = hints != null && hints[i].hint != null ? hints[i].hint : null;
                         if (col == null && !string.Equals(decl[i], "INTEGER", StringComparison.OrdinalIgnoreCase)) col = Col.FromDecl(name, decl[i]);
-                        if (col == null) col = ByValue(rs.Rows, i);
+                        if (col == null) col = ByValue(rs.Rows, i, string.Equals(decl[i], "INTEGER", StringComparison.OrdinalIgnoreCase));
                         col.Name = name;
                         rs.Cols.Add(col);
                     }
@@ -418,7 +418,7 @@ namespace SqlServerStandIn
             }
         }
 
-        static Col ByValue(List<object[]> rows, int i)
+        static Col ByValue(List<object[]> rows, int i, bool integer)
         {
             CK k = CK.Int; bool any = false;
             foreach (var row in rows)
@@ -443,7 +443,7 @@ namespace SqlServerStandIn
                     else k = CK.NVarChar;
                 }
             }
-            if (!any) k = CK.NVarChar;
+            if (!any) k = integer ? CK.Int : CK.NVarChar;
             return new Col { Kind = k, Prec = 38, Scale = k == CK.Decimal ? 10 : 0, Max = k == CK.Binary };
         }
 

@@ -224,22 +224,33 @@ namespace SqlServerStandIn
             Reset(status);
             int o = SkipHeaders(m);
             var rd = new BinaryReader(new MemoryStream(m, o, m.Length - o), Encoding.Unicode);
-            int nameLen = rd.ReadUInt16();
-            string proc;
-            if (nameLen == 0xFFFF) { int id = rd.ReadUInt16(); proc = id == 10 ? "sp_executesql" : "#" + id; }
-            else proc = Encoding.Unicode.GetString(rd.ReadBytes(nameLen * 2));
-            rd.ReadUInt16(); // option flags
-            var ps = new List<Param>();
-            while (rd.BaseStream.Position < rd.BaseStream.Length)
+            while (true)
             {
-                var p = new Param { Ordinal = ps.Count };
-                int nl = rd.ReadByte();
-                p.Name = Encoding.Unicode.GetString(rd.ReadBytes(nl * 2));
-                p.Output = (rd.ReadByte() & 1) != 0;
-                p.Value = ReadValue(rd, out p.Type, out p.Col);
-                ps.Add(p);
-                if (rd.BaseStream.Position < rd.BaseStream.Length && (m[o + rd.BaseStream.Position] == 0x80 || m[o + rd.BaseStream.Position] == 0xFF)) break; // one RPC per request
+                int nameLen = rd.ReadUInt16();
+                string proc;
+                if (nameLen == 0xFFFF) { int id = rd.ReadUInt16(); proc = id == 10 ? "sp_executesql" : "#" + id; }
+                else proc = Encoding.Unicode.GetString(rd.ReadBytes(nameLen * 2));
+                rd.ReadUInt16(); // option flags
+                var ps = new List<Param>();
+                bool last = true;
+                while (rd.BaseStream.Position < rd.BaseStream.Length)
+                {
+                    byte next = m[o + rd.BaseStream.Position];
+                    if (next == 0x80 || next == 0xFF) { rd.ReadByte(); last = false; break; } // several RPCs in one request
+                    var p = new Param { Ordinal = ps.Count };
+                    int nl = rd.ReadByte();
+                    p.Name = Encoding.Unicode.GetString(rd.ReadBytes(nl * 2));
+                    p.Output = (rd.ReadByte() & 1) != 0;
+                    p.Value = ReadValue(rd, out p.Type, out p.Col);
+                    ps.Add(p);
+                }
+                if (!RunRpc(proc, ps, last) || last) break;
             }
+            Flush();
+        }
+
+        bool RunRpc(string proc, List<Param> ps, bool last)
+        {
             rpc = true; pending = null;
             var outs = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
             int ret = 0;
@@ -259,7 +270,13 @@ namespace SqlServerStandIn
                     foreach (var kv in runner.CallProc(pn, args, this, out ret)) outs[kv.Key] = kv.Value;
                 }
             }
-            catch (Exception e) { Fail(e); return; }
+            catch (Exception e)
+            {
+                if (pending != null) { var p = pending.Value; WriteDone(0xFF, (ushort)(0x01 | (p.hasCount ? 0x10 : 0)), p.cmd, p.count); pending = null; }
+                Error(e);
+                WriteDone(0xFE, 0x02, 0, 0);
+                return false;
+            }
             if (pending != null) { var pd = pending.Value; WriteDone(0xFF, (ushort)(0x01 | (pd.hasCount ? 0x10 : 0)), pd.cmd, pd.count); pending = null; }
             w.Write((byte)0x79); w.Write(ret);
             foreach (var p in ps.Where(x => x.Output))
@@ -268,8 +285,8 @@ namespace SqlServerStandIn
                 w.Write((byte)0xAC); w.Write((ushort)p.Ordinal); BVar(p.Name); w.Write((byte)1); w.Write(0); w.Write((ushort)0);
                 TypeInfo(p.Col); Value(p.Col, v);
             }
-            WriteDone(0xFE, 0, 0, 0);
-            Flush();
+            WriteDone(0xFE, (ushort)(last ? 0 : 1), 0, 0);
+            return true;
         }
 
         object ReadValue(BinaryReader r, out byte type, out Col col)

@@ -101,4 +101,29 @@ Public Class DataAccessTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProcedureFillsADataSetWithSeveralResultSets()
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Dim dutyId = CInt(New SqlCommand("INSERT INTO Duty (Dname, Site, FollowTheSun) VALUES ('Night', 1, 0); SELECT SCOPE_IDENTITY()", cn).ExecuteScalar())
+            Dim add As New SqlCommand("INSERT INTO Duty_Users (DutyId, UserId, PermissionId, Deleted) VALUES (@d, 1, 1, 0); " &
+                                      "INSERT INTO DutyDetails (DutyId, UserId, UserLevel, StartTime, EndTime) VALUES (@d, 1, 1, @s, DATEADD(hour, 8, @s))", cn)
+            add.Parameters.AddWithValue("@d", dutyId)
+            add.Parameters.AddWithValue("@s", New DateTime(2024, 1, 2, 8, 0, 0))
+            add.ExecuteNonQuery()
+
+            Dim cmd As New SqlCommand("dbo.stp_FillDutyDataByDutyId", cn) With {.CommandType = CommandType.StoredProcedure}
+            cmd.Parameters.AddWithValue("@dutyId", dutyId)
+            Dim ds As New DataSet()
+            Call New SqlDataAdapter(cmd).Fill(ds)
+
+            Assert.Equal(5, ds.Tables.Count)
+            Assert.Equal("Admin", ds.Tables(0).Rows(0)("Uname"))
+            Assert.Equal("Night", ds.Tables(1).Rows(0)("Dname"))
+            Assert.Equal(New DateTime(2024, 1, 2, 16, 0, 0), ds.Tables(2).Rows(0)("EndTime"))
+            Assert.Equal(1, ds.Tables(3).Rows.Count)
+            Assert.Equal(GetType(Integer), ds.Tables(4).Columns("ID").DataType)
+        End Using
+    End Sub
+
 End Class
