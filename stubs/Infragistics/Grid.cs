@@ -315,7 +315,7 @@ namespace Infragistics.Win.UltraWinGrid
             };
             View.SelectionChanged += (s, e) =>
             {
-                if (syncing) return;
+                if (syncing || Disposing || IsDisposed) return;
                 ChangeSelection(View.SelectedRows.Cast<DataGridViewRow>().OrderBy(r => r.Index).Select(r => RowAt(r.Index)).Where(r => r != null).ToList());
             };
             View.CurrentCellChanged += (s, e) => { if (!syncing && View.CurrentCell != null) { syncing = true; ActiveRow = RowAt(View.CurrentCell.RowIndex); syncing = false; } };
@@ -432,7 +432,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         protected override void OnModelReset()
         {
-            if (IsUpdating) return;
+            if (IsUpdating || Disposing || IsDisposed) return;
             syncing = true;
             try
             {
