@@ -163,8 +163,8 @@ namespace EngineStandIn
             if (parts.Length < 4)
                 return false;
             string sql = DestinationType == 7
-                ? "SELECT a.unumber, a.email, a.cell, a.phone FROM accounts a, Users_Groups_Array g WHERE g.unumber = a.unumber AND g.ugnumber = @p0 AND a.deleted = 0"
-                : "SELECT unumber, email, cell, phone FROM accounts WHERE unumber = @p0 AND deleted = 0";
+                ? "SELECT a.unumber, a.email, a.Pnumber2, a.Pnumber1 FROM accounts a, Users_Groups_Array g WHERE g.unumber = a.unumber AND g.ugnumber = @p0 AND a.deleted = 0"
+                : "SELECT unumber, email, Pnumber2, Pnumber1 FROM accounts WHERE unumber = @p0 AND deleted = 0";
             DataTable users = Db.Query(sql, Db.Int(parts[1]));
             foreach (DataRow user in users.Rows)
             {
@@ -176,8 +176,8 @@ namespace EngineStandIn
                 message["Tag"] = "";
                 message["UserNumber"] = user["unumber"].ToString();
                 message["UserEmailAddress"] = user["email"].ToString();
-                message["UserCellNumber"] = user["cell"].ToString();
-                message["UserPhoneNumber"] = user["phone"].ToString();
+                message["UserCellNumber"] = user[2].ToString();
+                message["UserPhoneNumber"] = user[3].ToString();
                 message["TemplateNumber"] = TemplateNumber.ToString();
                 modules.Send(CommType, message);
             }

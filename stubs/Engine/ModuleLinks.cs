@@ -163,7 +163,7 @@ namespace EngineStandIn
                 if (key.StartsWith("Module:", StringComparison.Ordinal))
                     settings[key.Substring(7)] = ConfigurationManager.AppSettings[key];
             StringBuilder admins = new StringBuilder();
-            foreach (DataRow admin in Db.Query("SELECT email, cell, phone FROM accounts WHERE role = 1 AND deleted = 0").Rows)
+            foreach (DataRow admin in Db.Query("SELECT email, Pnumber2, Pnumber1 FROM accounts WHERE role = 1 AND deleted = 0").Rows)
                 admins.Append("Email:" + admin[0] + "#$#Cell:" + admin[1] + "#$#Phone:" + admin[2] + "#$#");
             settings["AdminUsersList"] = admins.ToString();
             return settings;

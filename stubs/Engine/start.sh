@@ -7,7 +7,8 @@ root=$(cd "$here/../.." && pwd)
 listening() { (exec 3<>/dev/tcp/127.0.0.1/11000) 2>/dev/null; }
 listening && exit 0
 mkdir -p "$root/out/logs"
-cd "$root/out" && MONO_IOMAP=all nohup mono "$root/out/eyeShare Server.exe" >"$root/out/logs/engine.log" 2>&1 &
+cd "$root/out"
+MONO_IOMAP=all nohup mono "$root/out/eyeShare Server.exe" >"$root/out/logs/engine.log" 2>&1 &
 echo $! >"$root/out/logs/engine.pid"
 for i in $(seq 1 60); do
     listening && exit 0
