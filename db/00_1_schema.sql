@@ -28,7 +28,8 @@ CREATE TABLE dbo.TBL_TableColumns (
     [Filter] int NULL,
     Hidden int NULL,
     DBField nvarchar(max) NULL,
-    [Sort] int NULL
+    [Sort] int NULL,
+    CustomFieldRecordNumber int NULL
 );
 GO
 

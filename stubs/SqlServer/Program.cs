@@ -1,6 +1,8 @@
 // SQL Server stand-in: listens for TDS on 127.0.0.1 (setting "Port", 1433 by default) and keeps the database in SQLite.
-// On first start it creates the database from db/*.sql (file-name order, batches separated by GO lines).
+// On first start, and when db/ changed, it creates the database from db/*.sql (in the order of their number prefix, 00_* first;
+// batches separated by GO lines).
 using System;
+using System.Collections.Generic;
 using System.Configuration;
 using System.IO;
 using System.Linq;
@@ -39,8 +41,14 @@ namespace SqlServerStandIn
             string scripts = Setting("SQLSTUB_SCRIPTS", "Scripts", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "db"));
             bool fresh = args.Contains("--fresh") || Environment.GetEnvironmentVariable("SQLSTUB_FRESH") == "1";
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(dataFile)));
+            // the database is made again when db/ changed since it was made
+            var files = Directory.GetFiles(scripts, "*.sql").OrderBy(x => int.TryParse(new string(Path.GetFileName(x).TakeWhile(char.IsDigit).ToArray()), out int n) ? n : int.MaxValue)
+                .ThenBy(x => Path.GetFileName(x), StringComparer.Ordinal).ToList();
+            string stamp = string.Join(";", files.Select(f => Path.GetFileName(f) + ":" + BitConverter.ToString(System.Security.Cryptography.MD5.Create().ComputeHash(File.ReadAllBytes(f)))));
+            string stampFile = dataFile + ".scripts";
+            if (!fresh && File.Exists(dataFile) && (!File.Exists(stampFile) || File.ReadAllText(stampFile) != stamp)) fresh = true;
             if (fresh) foreach (var f in new[] { "", "-wal", "-shm" }) File.Delete(dataFile + f);
-            if (!File.Exists(dataFile)) Create(scripts);
+            if (!File.Exists(dataFile)) { Create(files); File.WriteAllText(stampFile, stamp); }
             var l = new TcpListener(IPAddress.Loopback, port);
             l.Start();
             Console.WriteLine("SQL Server stand-in on 127.0.0.1:" + port + ", data " + dataFile);
@@ -53,16 +61,15 @@ namespace SqlServerStandIn
         }
 
         // Runs db/*.sql into a new data file.
-        static void Create(string scripts)
+        static void Create(List<string> files)
         {
-            string tmp = dataFile;
             using (var db = Open())
             {
                 var r = new Runner(db);
                 r.Plain("CREATE TABLE __procs (name TEXT PRIMARY KEY COLLATE NOCASE, src TEXT)");
                 r.Plain("CREATE VIEW sys_databases AS SELECT 'eyeShare' AS name UNION ALL SELECT 'brilaVik' UNION ALL SELECT 'master'");
                 r.Plain("CREATE VIEW sys_objects AS SELECT name, type AS type_desc, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' ELSE 'X' END AS type FROM sqlite_master");
-                foreach (var f in Directory.GetFiles(scripts, "*.sql").OrderBy(x => Path.GetFileName(x), StringComparer.Ordinal))
+                foreach (var f in files)
                     foreach (var batch in Regex.Split(File.ReadAllText(f), @"^\s*GO\s*$", RegexOptions.Multiline | RegexOptions.IgnoreCase))
                     {
                         if (batch.Trim().Length == 0) continue;

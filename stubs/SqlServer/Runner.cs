@@ -396,8 +396,10 @@ namespace SqlServerStandIn
                         {
                             if (r.IsDBNull(i)) { row[i] = null; continue; }
                             try { row[i] = r.GetValue(i); }
-                            catch (FormatException) { row[i] = r.GetString(i); }
-                            catch (InvalidCastException) { row[i] = r.GetString(i); }
+                            catch (Exception e) when (e is FormatException || e is InvalidCastException)
+                            {
+                                try { row[i] = r.GetString(i); } catch (InvalidCastException) { row[i] = null; }
+                            }
                         }
                         rs.Rows.Add(row);
                     }
