@@ -1,8 +1,6 @@
 using System.ComponentModel;
 using System.Drawing;
 using System.IO;
-using telralor.enterprisesystem.eyeshare;
-using telralor.enterprisesystem.eyeshare.businessobjects;
 
 namespace ActivityLibrary
 {

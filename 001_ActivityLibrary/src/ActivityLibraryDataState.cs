@@ -19,7 +19,8 @@ namespace ActivityLibrary
 	public enum SolutionTypes
 	{
 		Automatic, 
-		Manual
+		Manual,
+		Best
 	}
 
 	/// <summary>
@@ -29,6 +30,7 @@ namespace ActivityLibrary
 	{
 		StoredValue,
 		UserDefinedValue,
-        CustomCondition
+        CustomCondition,
+        Text
 	}
 }

@@ -12,7 +12,6 @@ using Infragistics.Win;
 using CommonUiInfrastructure.Constants;
 using ActivityLibraryCommonUiInfrastructure;
 using ActivityLibraryCommonUiInfrastructure.UserControls;
-using Infragistics.Win.UltraWinToolbars;
 using System.Messaging;
 using CommonUiInfrastructure.Logs;
 
@@ -20,7 +19,6 @@ using System.Runtime.Serialization.Formatters.Binary;
 using System.ServiceModel;
 using System.ServiceProcess;
 
-using brilaVik_Missions.Utils.Enc;
 using ActivityLibraryCommonUiInfrastructure.ActivityEventsArgs;
 using ActivityLibraryUserControls.UserControls;
 using ActivityLibrary.BackEndLogic;

@@ -13,7 +13,6 @@ using System.Windows.Forms;
 using ActivityLibraryCommonUiInfrastructure;
 using Infragistics.Win;
 using System.ServiceProcess;
-using brilaVik_Missions.Utils.Enc;
 using System.Messaging;
 using System.Net.Mail;
 
@@ -68,7 +67,7 @@ namespace ActivityLibrary
                 // Setting a name looks up its number through the database; a null or empty name
                 // clears the text but leaves the old number in place.
                 if (!string.IsNullOrEmpty(value))
-                    _commandNumber = new BackEndLogic.DAL(1).GetCommandNumber(value);
+                    _commandNumber = new DAL(1).GetCommandNumber(value);
             }
         }
 
@@ -85,7 +84,7 @@ namespace ActivityLibrary
                 // Setting a negative number leaves the old command name in place, so the two
                 // fields can disagree after a reset to -1.
                 if (_commandNumber >= 0)
-                    _command = new BackEndLogic.DAL(1).GetCommandName(_commandNumber);
+                    _command = new DAL(1).GetCommandName(_commandNumber);
             }
         }
 

@@ -58,7 +58,7 @@ namespace ActivityLibrary
                 _sender.TheEvent = ucIncidentInformationWithEvent1.IncidentEvent;
 
                 // try to get the incident number
-                DAL dalQ = new DAL(QueryProvider.TableType.IdentificationTableType);
+                DAL dalQ = new DAL(1);
                 // Runs after Number and Classification are set, since the lookup uses them.
                 _sender.IncidentNumber = dalQ.GetIncidentNumber(_sender.Number, _sender.Classification);
 

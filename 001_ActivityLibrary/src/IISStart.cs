@@ -10,7 +10,6 @@ using ActivityLibrary.Themes;
 using CommonUiInfrastructure;
 using Infragistics.Win;
 using CommonUiInfrastructure.Constants;
-using brilaVik_Missions.Utils.Enc;
 using ActivityLibraryCommonUiInfrastructure;
 using System.ServiceModel;
 using System.ServiceProcess;

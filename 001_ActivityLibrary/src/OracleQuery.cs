@@ -17,7 +17,7 @@ namespace ActivityLibrary
         {
             InitializeComponent();
             // Set before TypeName; turned on for Oracle queries by default.
-            BrilaVikConnectionString = true;
+            EyeShareConnectionString = true;
             TypeName = this.GetType().Name;
         }
 

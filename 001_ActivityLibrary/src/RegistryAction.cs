@@ -5,7 +5,6 @@ using System.Diagnostics;
 using System.Windows.Forms;
 using System.Workflow.ComponentModel;
 using System.Workflow.ComponentModel.Design;
-using eye;
 using ActivityLibraryUserControls.DeviceUserControls;
 
 namespace ActivityLibrary

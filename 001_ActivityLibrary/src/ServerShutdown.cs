@@ -12,7 +12,6 @@ using System.Windows.Forms;
 using Microsoft.Win32;
 using System.Net.Mail;
 using System.Diagnostics;
-using Microsoft.Web.Administration;
 using ActivityLibraryUserControls;
 using System.Data.OleDb;
 using System.Data.SqlClient;
@@ -20,7 +19,6 @@ using System.Data.Odbc;
 using System.Security.Cryptography;
 using ActivityLibrary;
 using System.Security.Principal;
-using Microsoft.Exchange.WebServices.Data;
 using System.ComponentModel.Design.Serialization;
 
 namespace ActivityLibrary

@@ -13,7 +13,6 @@ using System.Windows.Forms;
 using Microsoft.Win32;
 using System.Net.Mail;
 using System.Diagnostics;
-using Microsoft.Web.Administration;
 using ActivityLibraryUserControls;
 using System.Data.OleDb;
 using System.Data.SqlClient;

@@ -14,14 +14,12 @@ using System.Windows.Forms;
 using Microsoft.Win32;
 using System.Net.Mail;
 using System.Diagnostics;
-using Microsoft.Web.Administration;
 using System.Data.OleDb;
 using System.Data.SqlClient;
 using System.Data.Odbc;
 using System.Security.Cryptography;
 using ActivityLibrary;
 using System.Security.Principal;
-using Microsoft.Exchange.WebServices.Data;
 using System.ComponentModel.Design.Serialization;
 
 namespace ActivityLibrary

@@ -15,7 +15,6 @@ using ActivityLibraryCommonUiInfrastructure.Enums;
 using CommonUiInfrastructure.Constants;
 using ActivityLibraryCommonUiInfrastructure.Interfaces;
 using System.Messaging;
-using brilaVik_Missions.Utils.Enc;
 using System.Net.Mail;
 using System.Net.Sockets;
 

@@ -43,6 +43,12 @@ namespace ActivityLibraryUserControls
             }
         }
 
+        public bool IsEnabled
+        {
+            get { return Enabled; }
+            set { Enabled = value; }
+        }
+
         public object IncidentNameValue
         {
             get { return cmbName.SelectedValue; }
