@@ -93,7 +93,8 @@ namespace EngineStandIn
                     return;
                 links.Remove(number);
             }
-            link.Proxy.Close();
+            if (link.Proxy != null)
+                link.Proxy.Close();
         }
 
         /// <summary>
@@ -118,6 +119,11 @@ namespace EngineStandIn
                 : ModuleProxy.ModuleProxy.GetModuleService(address, module["mport"].ToString(), "", (EngineCallback)this);
             lock (links)
                 links[number] = link;
+            if (link.Proxy == null)
+            {
+                Console.WriteLine("module " + number + " at " + address + ":" + module["mport"] + " does not answer");
+                return true;
+            }
             try
             {
                 InitData initData = new InitData();
@@ -174,6 +180,8 @@ namespace EngineStandIn
         /// </summary>
         static void Check(Link link)
         {
+            if (link.Proxy == null)
+                return;
             string[] status = link.Proxy.CheckStatus().Split(':');
             int state, waiting;
             link.Status.Up = status.Length >= 2 && status[0] == "Status" && int.TryParse(status[1], out state);
@@ -198,7 +206,7 @@ namespace EngineStandIn
             Link link;
             lock (links)
                 links.TryGetValue(commType, out link);
-            if (link != null)
+            if (link != null && link.Status.Up)
                 Send(link, message);
             else
                 SendToType(commType == 999991 ? 1 : commType == 999992 ? 2 : commType == 999993 ? CallerType : commType, message);
