@@ -262,7 +262,7 @@ namespace SqlServerStandIn
                     if (x.Text.Equals("dbo", StringComparison.OrdinalIgnoreCase)) { i++; continue; }
                     if (x.Text.Equals("sys", StringComparison.OrdinalIgnoreCase) && i + 2 < t.Count && t[i + 2].IsIdent) { o.Add(new Tok(TK.Word, "sys_" + t[i + 2].Text)); i += 2; continue; }
                     if (i + 2 < t.Count && t[i + 2].Text == "." && t[i + 2].Kind == TK.Op) { i += 2; continue; } // db..T
-                    if (i + 3 < t.Count && t[i + 2].Is("dbo")) continue; // db.dbo.T
+                    if (i + 3 < t.Count && t[i + 2].Is("dbo")) { i++; continue; } // db.dbo.T
                 }
                 o.Add(x);
             }

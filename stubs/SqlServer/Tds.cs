@@ -34,15 +34,24 @@ namespace SqlServerStandIn
                 {
                     var msg = ReadMessage(out byte type, out byte status);
                     if (msg == null) break;
-                    switch (type)
+                    try
                     {
-                        case 18: PreLogin(); break;
-                        case 16: Login(msg); break;
-                        case 1: Batch(msg, status); break;
-                        case 3: Rpc(msg, status); break;
-                        case 14: TranRequest(msg); break;
-                        case 6: WriteDone(0xFD, 0x20, 0, 0); Flush(); break;
-                        default: Error(new SqlError("Unsupported request type " + type)); WriteDone(0xFD, 0x02, 0, 0); Flush(); break;
+                        switch (type)
+                        {
+                            case 18: PreLogin(); break;
+                            case 16: Login(msg); break;
+                            case 1: Batch(msg, status); break;
+                            case 3: Rpc(msg, status); break;
+                            case 14: TranRequest(msg); break;
+                            case 6: WriteDone(0xFD, 0x20, 0, 0); Flush(); break;
+                            default: throw new SqlError("Unsupported request type " + type);
+                        }
+                    }
+                    catch (Exception e) when (!(e is IOException))
+                    {
+                        // a request that can't be read still gets an error the caller sees
+                        outp.SetLength(0); pending = null; rpc = false;
+                        Error(e); WriteDone(0xFD, 0x02, 0, 0); Flush();
                     }
                 }
             }
