@@ -36,6 +36,20 @@ Public Class DataAccessTests
         Dim stored = DashboardDataProvider.GetDashBoardData().Templates.Single(Function(x) x.Tnumber = copy.Tnumber)
         Assert.Equal("to copy", stored.Tdescription)
         Assert.NotEqual(t.Tnumber, copy.Tnumber)
+
+        ' a second copy of the same row takes the next free number
+        Dim second = DashboardDataProvider.CopyAndInsertObject(Of Template)(DashboardDataProvider.GetDashBoardData(), CStr(t.Tnumber), "Tname")
+        Assert.Equal(name & " Copy2", second.Tname)
+    End Sub
+
+    <Fact>
+    Public Sub GetByPkNeedsASingleColumnKey()
+        Dim db = DashboardDataProvider.GetDashBoardData()
+        ' a view has no key at all; DutyTimeFrames has a two-column key
+        Dim noKey = Assert.ThrowsAny(Of Exception)(Function() DashboardDataProvider.GetByPk(Of IncidentsView)(db, 1))
+        Assert.Contains("does not contain a Primary Key", noKey.Message)
+        Assert.Throws(Of InvalidOperationException)(Function() DashboardDataProvider.GetByPk(Of DutyTimeFrame)(db, 1))
+        Assert.Null(DashboardDataProvider.GetByPk(Of Account)(db, -1))
     End Sub
 
     <Fact>
