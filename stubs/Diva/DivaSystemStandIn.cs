@@ -127,7 +127,7 @@ namespace DIVASDKLib
         }
 
         /// <summary>
-        /// Ends a call that is not yet over and raises OnDisconnected once, in the caller's thread.
+        /// Ends a call that is not yet over; OnDisconnected follows once, as other events do.
         /// </summary>
         private bool End(DivaDiscReason reason)
         {
@@ -138,7 +138,7 @@ namespace DIVASDKLib
                 CallState = DivaCallStates.DivaCallState_Disconnected;
             }
             m_Ended.Set();
-            if (OnDisconnected != null && !m_Silenced) OnDisconnected();
+            Run(() => { if (OnDisconnected != null && !m_Silenced) OnDisconnected(); });
             return true;
         }
 

@@ -261,13 +261,11 @@ namespace CallerService
         {
             // Notify all those who wish to know when an action has timed out
             LocalEngineServiceContracts engine = e.CallerActionResultAttached.AttachedCallSession.CallbackEngine;
-            // The session's own callback engine is only used to decide whether to notify; the
-            // message itself goes to the shared Engine property.
             if (engine != null)
             {
                 try
                 {
-                    Engine.CallerActionTimedout(e.CallerActionResultAttached);
+                    engine.CallerActionTimedout(e.CallerActionResultAttached);
                 }
                 catch (Exception exc)
                 {
@@ -292,7 +290,7 @@ namespace CallerService
                     // the audio with the drop notice.
                     if (!string.IsNullOrEmpty(e.CallSessionAttached.SessionRecordPath))
                         e.CallSessionAttached.ReadRecordingFileToString();
-                    Engine.CallerSessionDropped(e.CallSessionAttached);
+                    engine.CallerSessionDropped(e.CallSessionAttached);
                     // The recording is cleared only after a successful send, keeping the audio off
                     // the session after delivery.
                     e.CallSessionAttached.SessionRecording = null;
@@ -317,7 +315,7 @@ namespace CallerService
             {
                 try
                 {
-                    Engine.CallerActionExecuting(e.CallerActionAttached);
+                    engine.CallerActionExecuting(e.CallerActionAttached);
                 }
                 catch (Exception exc)
                 {
@@ -337,7 +335,7 @@ namespace CallerService
             {
                 try
                 {
-                    Engine.CallerActionCompleted(e.CallerActionResultAttached);
+                    engine.CallerActionCompleted(e.CallerActionResultAttached);
                     // The recording is cleared after the result has gone to the engine, so it is
                     // not kept on the session.
                     e.CallerActionResultAttached.AttachedCallSession.SessionRecording = null;
@@ -596,9 +594,9 @@ namespace CallerService
             foreach (Match match in rx.Matches(adminUsersListVal))
             {
                 string tmpAdmin = match.Value;
-                // The pattern also matches "Phone:#" with no digits; the length check alone does
-                // not remove it.
-                if (tmpAdmin.Length > 3)
+                // The pattern also matches "Phone:#" with no digits, which the length check leaves
+                // out.
+                if (tmpAdmin.Length > "Phone:#".Length)
                 {
                     m_AdminUsersList.Add(tmpAdmin.Replace("Phone:", "").Replace("#", ""));
                 }
@@ -719,6 +717,14 @@ namespace CallerService
                 return "Status:0:" + requests.ToString();
             }
             return "ok no info";
+        }
+
+        /// <summary>
+        /// The caller takes its work through the caller contract; it has no module action.
+        /// </summary>
+        public string DoAction(SerializableDictionary parameters)
+        {
+            return "error not supported";
         }
 
         #endregion //ModuleService Methods
