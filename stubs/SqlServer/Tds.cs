@@ -179,7 +179,7 @@ namespace SqlServerStandIn
 
         void Error(Exception e)
         {
-            if (!(e is SqlError)) Console.Error.WriteLine(e);
+            Console.Error.WriteLine(e is SqlError ? "error " + (e as SqlError).Number + ": " + e.Message : e.ToString());
             string msg = e.Message; int num = (e as SqlError)?.Number ?? 50000;
             if (msg.Length > 2000) msg = msg.Substring(0, 2000);
             string srv = "sqlstub";
