@@ -367,7 +367,7 @@ namespace ActivityLibrary
         /// BuildFormula matches these exact strings, so a renamed entry falls into its default
         /// "=&amp;&amp;&amp; op value" branch.
         /// </summary>
-        public string[] conditionTypes = { "Equals", "Not Equals", "Contains", "Not Contains", ">", "=>", "<", "<=", "Regex","Formula" };
+        public string[] conditionTypes = { "Equals", "Not Equals", "Contains", "Not Contains", ">", ">=", "<", "<=", "Regex","Formula" };
 
         /// <summary>
         /// constructor
@@ -470,16 +470,7 @@ namespace ActivityLibrary
                     }
 
                     chkStoredValue.Checked =true;
-                    // Case-insensitive match. Any other value, including null or empty, is shown
-                    // as "Decline".
-                    if (!string.IsNullOrEmpty(returnValue.Value) && returnValue.Value.ToLower() == "accept")
-                    {
-                        cmbStoredValues.Text = "Accept";
-                    }
-                    else
-                    {
-                        cmbStoredValues.Text = "Decline";
-                    }
+                    cmbStoredValues.Text = returnValue.Value;
                     // Cleared after the handler ran, so on OK ConditionType is saved empty for
                     // this mode.
                     cmbConditionType.SelectedIndex = -1;
@@ -601,16 +592,7 @@ namespace ActivityLibrary
                 }
                 chkStoredValue.Checked = true;
 
-                // Exact, case-sensitive comparison, unlike the lower-cased check in
-                // Initialize(ReturnValue).
-                if (value == "Accept")
-                {
-                    cmbStoredValues.Text = "Accept";
-                }
-                else
-                {
-                    cmbStoredValues.Text = "Decline";
-                }
+                cmbStoredValues.Text = value;
                 tbUserDefined.Text = "";
             }
             else

@@ -117,7 +117,7 @@ namespace ActivityLibraryUserControls {
                         // with no match gets a null value.
                         string paramValue = paramsNameTypeValue.Where(p => p.Name == rowName && p.TypeName == rowType).Select(p => p.Value).FirstOrDefault();
                         row.Cells[2].Value = paramValue;
-                        matches++;
+                        if (paramsNameTypeValue.Any(p => p.Name == rowName && p.TypeName == rowType)) matches++;
                     }
                 }
 

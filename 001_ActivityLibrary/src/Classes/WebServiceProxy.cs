@@ -129,12 +129,12 @@ namespace ActivityLibrary.Classes
             object returnValue = null; 
             if (null != webServiceClass) 
             { 
-                // The lookup is made on the runtime type of the Assembly object itself, not on a
-                // proxy type inside it.
-                MethodInfo methodInfo = webServiceClass.GetType().GetMethod(methodName); 
+                // The method is looked up on the first proxy type in the assembly that has it.
+                Type proxyType = Array.Find(webServiceClass.GetTypes(), t => t.GetMethod(methodName) != null);
+                MethodInfo methodInfo = proxyType.GetMethod(methodName); 
                 // The arguments are passed as strings, so they must match the reflected method's
                 // parameter types exactly.
-                returnValue = methodInfo.Invoke(webServiceClass, args); 
+                returnValue = methodInfo.Invoke(Activator.CreateInstance(proxyType), args); 
             } 
             return returnValue; 
         }

@@ -69,8 +69,8 @@ namespace ActivityLibrary.Forms
 			this.SiteName = m_activity.SiteName;
 			ucSiteNameList1.SiteId = m_activity.SiteId;
 
-			userControlIncidentSelection1.IncidentType = m_activity.Type;
 			userControlIncidentSelection1.IncidentNumber = m_activity.IncidentNumber;
+			userControlIncidentSelection1.IncidentType = m_activity.Type;
 			userControlIncidentSelection1.IncidentNameNumber = m_activity.Number;
 			userControlIncidentSelection1.IncidentClassification = m_activity.Classification;
 		}

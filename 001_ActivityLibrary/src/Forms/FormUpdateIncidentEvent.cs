@@ -26,8 +26,8 @@ namespace ActivityLibrary.Forms
 
         private void FormUpdateIncidentEvent_Load(object sender, EventArgs e)
         {
-            userControlIncidentSelection1.IncidentType = m_activity.Type;
             userControlIncidentSelection1.IncidentNumber = m_activity.IncidentNumber;
+            userControlIncidentSelection1.IncidentType = m_activity.Type;
             userControlIncidentSelection1.IncidentNameNumber = m_activity.Number;
             userControlIncidentSelection1.IncidentClassification = m_activity.Classification;
             NewEvent = m_activity.NewEvent;
