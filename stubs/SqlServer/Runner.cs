@@ -292,7 +292,7 @@ namespace SqlServerStandIn
             Sqlite(Translator.Sql(t), c, cmd, null);
         }
 
-        public void Begin() { if (TranDepth++ == 0) Plain("BEGIN"); }
+        public void Begin() { if (TranDepth++ == 0) Plain("BEGIN IMMEDIATE"); } // takes the write lock at once, as SQLite cannot upgrade a read later
         public void Commit() { if (TranDepth > 0 && --TranDepth == 0) Plain("COMMIT"); }
         public void Rollback() { if (TranDepth > 0) { TranDepth = 0; Plain("ROLLBACK"); } }
         public void Plain(string sql) { using (var cmd = Db.CreateCommand()) { cmd.CommandText = sql; cmd.ExecuteNonQuery(); } }
