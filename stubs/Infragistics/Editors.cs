@@ -82,12 +82,13 @@ namespace Infragistics.Win.UltraWinEditors
         public event EventHandler ValueChanged;
         public EditorButtonsCollection ButtonsRight { get; }
         public EditorButtonsCollection ButtonsLeft { get; }
-        public Appearance Appearance { get { return appearance ?? (Appearance = new Appearance()); } set { appearance = value; DrawFilters.Apply(this, value); } }
+        public Appearance Appearance { get { return appearance ?? (Appearance = new Appearance()); } set { appearance = value; DrawFilters.Apply(this, value); if (value != null) value.Changed += (s, e) => DrawFilters.Apply(this, appearance); } }
         public Appearance NullTextAppearance { get; set; }
         public string NullText { get; set; }
         public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
         public UIElementBorderStyle BorderStyle2 { get; set; }
         public ShowInkButton ShowInkButton { get; set; }
+        public DefaultableBoolean UseFlatMode { get; set; }
         public bool UseAppStyling { get; set; }
         public bool AlwaysInEditMode { get; set; }
         public string Value { get { return Text; } set { Text = value; } }
@@ -109,10 +110,16 @@ namespace Infragistics.Win.UltraWinEditors
         {
             valueList.ValueListItems.ListChanged += (s, e) => Refill();
             base.DropDownStyle = ComboBoxStyle.DropDownList;
+            ButtonsRight = new EditorButtonsCollection(b => Controls.Add(b.CreateButton(Click_)));
+            ButtonsLeft = new EditorButtonsCollection(b => { Controls.Add(b.CreateButton(Click_)); b.Button.Dock = DockStyle.Left; });
         }
+        void Click_(EditorButton b) { EditorButtonClick?.Invoke(this, new EditorButtonEventArgs(b, this)); }
+        public event EditorButtonEventHandler EditorButtonClick;
+        public EditorButtonsCollection ButtonsRight { get; }
+        public EditorButtonsCollection ButtonsLeft { get; }
         public event EventHandler SelectionChanged;
         public event EventHandler ValueChanged;
-        public Appearance Appearance { get { return appearance ?? (Appearance = new Appearance()); } set { appearance = value; DrawFilters.Apply(this, value); } }
+        public Appearance Appearance { get { return appearance ?? (Appearance = new Appearance()); } set { appearance = value; DrawFilters.Apply(this, value); if (value != null) value.Changed += (s, e) => DrawFilters.Apply(this, appearance); } }
         public new ValueListItemsCollection Items { get { return valueList.ValueListItems; } }
         public ValueList ValueList { get { return valueList; } }
         public ValueListSortStyle SortStyle { get { return valueList.SortStyle; } set { valueList.SortStyle = value; Refill(); } }
@@ -123,6 +130,9 @@ namespace Infragistics.Win.UltraWinEditors
         public bool AlwaysInEditMode { get; set; }
         public Appearance ItemAppearance { get; set; }
         public ButtonDisplayStyle ButtonDisplayStyle { get; set; }
+        public ButtonDisplayStyle DropDownButtonDisplayStyle { get; set; }
+        /// <summary>Empties the list and the text.</summary>
+        public void Clear() { Items.Clear(); Text = ""; }
         public new DropDownStyle DropDownStyle
         {
             get { return base.DropDownStyle == ComboBoxStyle.DropDownList ? DropDownStyle.DropDownList : DropDownStyle.DropDown; }
@@ -194,6 +204,7 @@ namespace Infragistics.Win.UltraWinEditors
         public new Appearance Appearance { get; set; } = new Appearance();
         public bool UseAppStyling { get; set; }
         public bool Value { get { return Checked; } set { Checked = value; } }
+        public Color BackColorInternal { get { return BackColor; } set { BackColor = value; } }
         public GlyphStyle GlyphStyle { get; set; }
         protected override void OnCheckStateChanged(EventArgs e) { base.OnCheckStateChanged(e); AfterCheckStateChanged?.Invoke(this, e); }
         public void BeginInit() { }

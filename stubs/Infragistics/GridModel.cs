@@ -49,6 +49,7 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance RowAlternateAppearance { get; set; }
         public Appearance SelectedRowAppearance { get; set; }
         public Appearance ActiveRowAppearance { get; set; }
+        public Appearance ActiveCellAppearance { get; set; }
         public Appearance RowSelectorAppearance { get; set; }
         public UIElementBorderStyle BorderStyleCell { get; set; }
         public UIElementBorderStyle BorderStyleRow { get; set; }

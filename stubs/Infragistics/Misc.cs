@@ -64,12 +64,13 @@ namespace Infragistics.Win.Misc
     public partial class UltraGroupBox : GroupBox, ISupportInitialize
     {
         Appearance appearance;
-        public Appearance Appearance { get { return appearance ?? (Appearance = new Appearance()); } set { appearance = value; DrawFilters.Apply(this, value); } }
+        public Appearance Appearance { get { return appearance ?? (Appearance = new Appearance()); } set { appearance = value; DrawFilters.Apply(this, value); if (value != null) value.Changed += (s, e) => DrawFilters.Apply(this, appearance); } }
         public Appearance HeaderAppearance { get; set; }
         public Appearance ContentAreaAppearance { get; set; }
         public GroupBoxBorderStyle BorderStyle { get; set; }
         public GroupBoxViewStyle ViewStyle { get; set; }
         public GroupBoxCaptionAlignment CaptionAlignment { get; set; }
+        public Color BackColorInternal { get { return BackColor; } set { BackColor = value; } }
         public bool UseAppStyling { get; set; }
         public bool SupportThemes { get; set; }
         public void BeginInit() { }

@@ -204,6 +204,21 @@ namespace Infragistics.Win
         public virtual void Invalidate() { Control?.Invalidate(Rect); }
     }
 
+    /// <summary>Named appearances that items refer to by key.</summary>
+    public partial class AppearancesCollection : IEnumerable<Appearance>
+    {
+        readonly List<Appearance> list = new List<Appearance>();
+        public int Count { get { return list.Count; } }
+        public Appearance this[int index] { get { return list[index]; } }
+        public Appearance this[string key] { get { return list.FirstOrDefault(a => string.Equals(a.Key, key, StringComparison.OrdinalIgnoreCase)); } }
+        public Appearance Add(string key) { var a = new Appearance(key); list.Add(a); return a; }
+        public int Add(Appearance a) { list.Add(a); return list.Count - 1; }
+        public bool Exists(string key) { return this[key] != null; }
+        public void Clear() { list.Clear(); }
+        public IEnumerator<Appearance> GetEnumerator() { return list.GetEnumerator(); }
+        IEnumerator IEnumerable.GetEnumerator() { return list.GetEnumerator(); }
+    }
+
     public partial class UIElementsCollection : IEnumerable<UIElement>
     {
         readonly List<UIElement> list;
@@ -211,6 +226,7 @@ namespace Infragistics.Win
         public int Count { get { return list.Count; } }
         public UIElement this[int index] { get { return list[index]; } }
         public void Add(UIElement e) { list.Add(e); }
+        public void Remove(UIElement e) { list.Remove(e); }
         public void Clear() { list.Clear(); }
         public IEnumerator<UIElement> GetEnumerator() { return list.GetEnumerator(); }
         IEnumerator IEnumerable.GetEnumerator() { return list.GetEnumerator(); }
