@@ -1,6 +1,7 @@
 #region
 
 using System;
+using ASP;
 using System.Collections.Specialized;
 using System.Configuration;
 using System.Text;

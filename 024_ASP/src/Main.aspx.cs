@@ -19,8 +19,6 @@ using eyeShareUiInfrastructure.Structs;
 using CommonUiInfrastructure.Helpers;
 using System.Text;
 using System.Collections.Specialized;
-using CommonInfrastructure.Logger;
-using CommonUiInfrastructure.Authentication;
 using Syncfusion.Web.UI.WebControls.Shared;
 using UserControlType = eyeShareUiInfrastructure.Enums.Enums.UserControlType;
 

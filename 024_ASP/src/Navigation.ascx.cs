@@ -6,7 +6,6 @@ using System.Web.UI.WebControls;
 using System.Text;
 using Syncfusion.Web.UI.WebControls.Tools;
 using CommonUiInfrastructure.Helpers;
-using CommonUiInfrastructure.Configuration;
 
 /// <summary>
 /// navigation user control.

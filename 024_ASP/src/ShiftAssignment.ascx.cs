@@ -16,7 +16,6 @@ using System.Drawing;
 using System.Globalization;
 
 using eyeShareUiInfrastructure.Managers;
-using eyeShareService.DataEntities.dsDutyData.DutyDataTableAdapters;
 
 /// <summary>
 ///  Handles the assignment of shifts to a users or duty.

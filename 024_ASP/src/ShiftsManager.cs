@@ -1,4 +1,3 @@
-using eyeShareService.DataEntities.dsDutyDataTableAdapters;
 using System;
 using System.Collections.Generic;
 using System.Data.Linq;

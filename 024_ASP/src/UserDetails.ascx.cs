@@ -13,8 +13,6 @@ using Telerik.Web.UI;
 using ServicesGateway;
 using eyeShareService.DataEntities;
 using CommonUiInfrastructure.Helpers;
-using CommonUiInfrastructure.eyeShare.Helper;
-using CommonInfrastructure.eyeShare.Constants;
 using CommonInfrastructure.Utilities;
 
 public partial class UserDetails : System.Web.UI.UserControl

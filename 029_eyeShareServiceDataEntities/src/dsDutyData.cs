@@ -86,7 +86,7 @@ namespace eyeShareService.DataEntities
                 AddColumn("Dname", typeof(string));
                 AddColumn("Ddescp", typeof(string));
                 AddColumn("Site", typeof(int));
-                AddColumn("FollowTheSun", typeof(bool));
+                AddColumn("FollowTheSun", typeof(int));
                 AddColumn("DutyTimeFramesNumber", typeof(int));
             }
         }
@@ -99,7 +99,7 @@ namespace eyeShareService.DataEntities
             public string Dname { get { return Get<string>("Dname"); } set { Set("Dname", value); } }
             public string Ddescp { get { return Get<string>("Ddescp"); } set { Set("Ddescp", value); } }
             public int Site { get { return Get<int>("Site"); } set { Set("Site", value); } }
-            public bool FollowTheSun { get { return Get<bool>("FollowTheSun"); } set { Set("FollowTheSun", value); } }
+            public int FollowTheSun { get { return Get<int>("FollowTheSun"); } set { Set("FollowTheSun", value); } }
             public int DutyTimeFramesNumber { get { return Get<int>("DutyTimeFramesNumber"); } set { Set("DutyTimeFramesNumber", value); } }
         }
 

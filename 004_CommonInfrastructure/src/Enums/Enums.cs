@@ -99,4 +99,15 @@ namespace CommonInfrastructure.Enums
         Administrator = Administartor, Admin = Administartor,
         DutySupervisor = Operator, DutyViewer = AdvancedUser, ActiveUser = User
     }
+
+    /// <summary>
+    /// How much of a user's details a role sees, by the account's Role value.
+    /// </summary>
+    public enum ViewDetailsLevel : int
+    {
+        FULL = UserRole.Administartor,
+        MEDIUM = UserRole.Operator,
+        HIGH = UserRole.AdvancedUser,
+        LOW = UserRole.User
+    }
 }
