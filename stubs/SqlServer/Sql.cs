@@ -180,7 +180,8 @@ namespace SqlServerStandIn
                     List<Tok> n; int j;
                     if (next.Kind == TK.Op && next.Text == "(") { j = Lexer.Match(t, i + 1); n = Tr(t.GetRange(i + 2, j - i - 2)); }
                     else { j = i + 1; n = new List<Tok> { t[j].Kind == TK.Var ? new Tok(TK.Var, t[j].Text.ToLowerInvariant()) : t[j] }; }
-                    if (j + 1 < t.Count && t[j + 1].Is("PERCENT")) j++;
+                    bool percent = j + 1 < t.Count && t[j + 1].Is("PERCENT"); // TOP n PERCENT keeps every row here
+                    if (percent) j++;
                     int end = j + 1, d = 0;
                     for (; end < t.Count; end++)
                     {
@@ -190,7 +191,7 @@ namespace SqlServerStandIn
                         else if (d == 0 && (y.Text == ";" || y.Is("UNION") || y.Is("EXCEPT") || y.Is("INTERSECT"))) break;
                     }
                     var rest = new List<Tok>(t.GetRange(j + 1, end - j - 1));
-                    rest.Add(new Tok(TK.Word, "LIMIT")); rest.AddRange(n);
+                    if (!percent) { rest.Add(new Tok(TK.Word, "LIMIT")); rest.AddRange(n); }
                     t = new List<Tok>(t.Take(i).Concat(rest).Concat(t.Skip(end)));
                     // continue translating the moved tokens at position i
                     i--; continue;
