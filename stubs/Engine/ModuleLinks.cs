@@ -48,6 +48,8 @@ namespace EngineStandIn
 
         void Tick()
         {
+            if (!Monitor.TryEnter(timer))
+                return;
             try
             {
                 LoadAll();
@@ -57,6 +59,10 @@ namespace EngineStandIn
             catch (Exception e)
             {
                 Console.WriteLine("modules: " + e.Message);
+            }
+            finally
+            {
+                Monitor.Exit(timer);
             }
         }
 
@@ -93,8 +99,9 @@ namespace EngineStandIn
                     return;
                 links.Remove(number);
             }
+            // in the background: Mono 6.8 takes a minute to close a duplex session
             if (link.Proxy != null)
-                link.Proxy.Close();
+                ThreadPool.QueueUserWorkItem(delegate { link.Proxy.Close(); });
         }
 
         /// <summary>

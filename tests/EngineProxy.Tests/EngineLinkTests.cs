@@ -70,8 +70,8 @@ namespace EngineProxy.Tests
             ModuleServiceProxy server = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11000", "", parameters => "");
             InitData alert = new InitData();
             alert.SetDictionary(new Dictionary<string, string> { { "ReplayMode", "SendingToServer" }, { "ModuleNumber", "999999" }, { "From", "cmd" }, { "To", "admins" }, { "Subject", subject }, { "Body", "C: is at 95%" } });
+            // not closed: Mono 6.8 takes a minute to close a duplex session
             SerializableDictionary reply = server.Init(alert);
-            server.Close();
             Assert.True(reply.ContainsKey("ok"));
 
             string connectionString;
