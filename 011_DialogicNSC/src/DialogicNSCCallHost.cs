@@ -14,7 +14,7 @@ namespace DialogicNSC
       m_chId = id;
     }
     
-    public override ICallerHandler CreateCallHandler(ICallEventsDispatcher dispatcher)
+    protected override ICallerHandler CreateCallHandler(ICallEventsDispatcher dispatcher)
     {
       // The handler gets the host id plus one, so host 0 creates handler 1.
       ICallerHandler pCallHandler = new ManagedDialogicNSCCaller(m_chId + 1);

@@ -37,12 +37,12 @@ namespace DialogicNSC
     public LoggerBridgeDelegate_Wrapper m_loggerDelegateWrapper;
     public LoggerBridgeDelegateW_Wrapper m_loggerDelegateWrapperW;
 
-    public override CallHost CreateCallHost(int t, [MarshalAs(UnmanagedType.U1)] bool f, object i, CallManager cm)
+    protected override CallHost CreateCallHost(int t, [MarshalAs(UnmanagedType.U1)] bool f, object i, CallManager cm)
     {
       return new DialogicNSCCallHost(t, f, i, cm);
     }
 
-    public override object CreateSystemInstance()
+    protected override object CreateSystemInstance()
     {
       return null;
     }

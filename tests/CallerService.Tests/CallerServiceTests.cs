@@ -73,7 +73,7 @@ namespace CallerService.Tests
             TestProgram.Main();
         }
 
-        static Dictionary<string, string> Settings(string admins = "", string monitor = "1")
+        static Dictionary<string, string> Settings(string admins = "", string monitor = "1", string modem = "0")
         {
             return new Dictionary<string, string>
             {
@@ -81,7 +81,7 @@ namespace CallerService.Tests
                 { "GAASMonitorTimes", "1" }, { "GAASMonitorSuccess", "0" },
                 { "eyeShareServerAlertUpMessageBinary", Convert.ToBase64String(File.ReadAllBytes(Prompt)) },
                 { "eyeShareServerAlertDownMessageBinary", Convert.ToBase64String(File.ReadAllBytes(Prompt)) },
-                { "ModuleNumber", "7" }, { "PhoneLines", "1" }, { "DualRecording", "false" }, { "ModemType", "0" },
+                { "ModuleNumber", "7" }, { "PhoneLines", "1" }, { "DualRecording", "false" }, { "ModemType", modem },
             };
         }
 
@@ -161,6 +161,25 @@ namespace CallerService.Tests
             Assert.Contains("dropped 31", engine.Snapshot());
             Thread.Sleep(500);
             Assert.Equal("Status:0:0", engine.Caller.CheckStatus());
+        }
+
+        [Fact]
+        public void NscModemCallConnectsPlaysAndHangsUp()
+        {
+            var engine = new Engine();
+            var init = new InitData();
+            init.SetDictionary(Settings(modem: "1"));
+            engine.Caller.Init(init);
+            Assert.Equal("DialogicNSCCallManager", CallerServiceHost.manager.GetType().Name);
+            engine.Caller.MakeCall(Dial("5550100", 61, 17));
+            var session = engine.WaitFor(Of<DialActionResult>(61)).AttachedCallSession;
+            engine.Caller.AddCallerActions(new List<CallerAction>
+            {
+                new PlayAudioAction(session, Prompt, false, true, TimeSpan.FromSeconds(10)),
+                new DisconnectAction(session, TimeSpan.FromSeconds(10)),
+            });
+            Assert.Equal(ECallStatus.Finished, engine.WaitFor(Of<DisconnectActionResult>(61)).AttachedCallSession.CallStatus);
+            Assert.Contains("completed PlayAudioActionResult", engine.Snapshot());
         }
 
         [Fact]

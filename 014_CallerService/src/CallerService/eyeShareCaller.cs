@@ -673,7 +673,7 @@ namespace CallerService
                     {
                         // The NSC manager is loaded from a DLL next to the executable. If loading
                         // fails, m_CallManagerType keeps any earlier value, or null.
-                        m_CallManagerType = Assembly.LoadFile(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) + "\\DialogicNSCCaller.dll").GetType("DialogicNSC.DialogicNSCCallManager");
+                        m_CallManagerType = Assembly.LoadFile(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location), "DialogicNSCCaller.dll")).GetType("DialogicNSC.DialogicNSCCallManager");
                     }
                     catch
                     {
