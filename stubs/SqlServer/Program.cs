@@ -49,6 +49,12 @@ namespace SqlServerStandIn
             if (!fresh && File.Exists(dataFile) && (!File.Exists(stampFile) || File.ReadAllText(stampFile) != stamp)) fresh = true;
             if (fresh) foreach (var f in new[] { "", "-wal", "-shm" }) File.Delete(dataFile + f);
             if (!File.Exists(dataFile)) { Create(files); File.WriteAllText(stampFile, stamp); }
+            using (var db = Open())
+            using (var cmd = db.CreateCommand())
+            {
+                cmd.CommandText = "SELECT p.name, MIN(p.type LIKE '%char%' OR p.type LIKE '%text%') FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' GROUP BY p.name COLLATE NOCASE";
+                using (var r = cmd.ExecuteReader()) while (r.Read()) if (r.GetInt64(1) == 1) Translator.TextColumns.Add(r.GetString(0));
+            }
             var l = new TcpListener(IPAddress.Loopback, port);
             l.Start();
             Console.WriteLine("SQL Server stand-in on 127.0.0.1:" + port + ", data " + dataFile);

@@ -145,6 +145,14 @@ namespace SqlServerStandIn
 
         public static string Sql(List<Tok> t) => Lexer.Join(Tr(t));
 
+        // Columns declared with a text type (and no other type) in the database: '+' next to one joins text.
+        public static HashSet<string> TextColumns = new HashSet<string>(StringComparer.OrdinalIgnoreCase);
+        static string LastPart(List<Tok> o, int i)
+        {
+            while (i + 2 < o.Count && o[i + 1].Text == "." && o[i + 2].IsIdent) i += 2;
+            return o[i].Text;
+        }
+
         public static List<Tok> Tr(List<Tok> src)
         {
             var t = Names(src);
@@ -220,7 +228,8 @@ namespace SqlServerStandIn
             for (int i = 0; i < o.Count; i++)
             {
                 if (o[i].Kind != TK.Op || o[i].Text != "+") continue;
-                bool l = i > 0 && o[i - 1].IsText, r = i + 1 < o.Count && o[i + 1].IsText;
+                bool l = i > 0 && (o[i - 1].IsText || o[i - 1].IsIdent && TextColumns.Contains(o[i - 1].Text)),
+                     r = i + 1 < o.Count && (o[i + 1].IsText || o[i + 1].IsIdent && TextColumns.Contains(LastPart(o, i + 1)));
                 if (!l && i > 0 && o[i - 1].Kind == TK.Op && o[i - 1].Text == ")")
                 {
                     int d = 0, j = i - 1;
