@@ -39,16 +39,25 @@ public class DialogTests
             view.RootActivity = workflow;
             ActivityDesigner designer = view.GetDesigner(activity);
             Exception failure = null;
+            int ticks = 0;
             var timer = new Timer { Interval = 200 };
             timer.Tick += (s, e) =>
             {
+                timer.Stop();
+                if (++ticks > 100)
+                {
+                    // Nothing answered for 20 s: close what is open so the test fails instead of hanging.
+                    failure = new TimeoutException("The dialog did not close");
+                    foreach (Form open in Application.OpenForms.Cast<Form>().Where(f => f != host).ToArray())
+                        open.Close();
+                    return;
+                }
                 try
                 {
-                    foreach (Form open in Application.OpenForms.Cast<Form>().ToArray())
-                        if (open != host && fill(open))
-                            timer.Stop();
+                    if (!Application.OpenForms.Cast<Form>().ToArray().Any(open => open != host && open.Visible && fill(open)))
+                        timer.Start();
                 }
-                catch (Exception ex) { failure = ex; timer.Stop(); }
+                catch (Exception ex) { failure = ex; }
             };
             timer.Start();
             var click = new MouseEventArgs(MouseButtons.Left, 2, designer.Location.X + 5, designer.Location.Y + 5, 0);
