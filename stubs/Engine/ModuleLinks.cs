@@ -38,6 +38,7 @@ namespace EngineStandIn
         }
 
         readonly Dictionary<int, Link> links = new Dictionary<int, Link>();
+        readonly object checking = new object();
         Timer timer;
 
         public void Start()
@@ -48,7 +49,7 @@ namespace EngineStandIn
 
         void Tick()
         {
-            if (!Monitor.TryEnter(timer))
+            if (!Monitor.TryEnter(checking))
                 return;
             try
             {
@@ -62,7 +63,7 @@ namespace EngineStandIn
             }
             finally
             {
-                Monitor.Exit(timer);
+                Monitor.Exit(checking);
             }
         }
 
