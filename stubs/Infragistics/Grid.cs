@@ -243,7 +243,12 @@ namespace Infragistics.Win.UltraWinGrid
         internal void ColumnChanged(UltraGridColumn c) { OnColumnShown(c); }
         internal void RowsChanged() { OnModelReset(); }
         internal void RefreshRow(UltraGridRow r) { OnRowShown(r); }
-        internal void RefreshRows(bool reload) { OnModelReset(); Invalidate(true); }
+        internal void RefreshRows(bool reload)
+        {
+            if (InvokeRequired) { BeginInvoke((Action)(() => RefreshRows(reload))); return; }
+            if (reload) BuildRows();
+            OnModelReset(); Invalidate(true);
+        }
         internal virtual void AutoResize(UltraGridColumn c) { }
         internal virtual int DataAreaWidth { get { return ClientSize.Width; } }
         internal virtual void ScrollIntoView(UltraGridRow r) { }
@@ -425,6 +430,7 @@ namespace Infragistics.Win.UltraWinGrid
                 if (a.BackColor != Color.Empty && a.BackColor.A == 255) e.CellStyle.BackColor = a.BackColor;
                 if (a.ForeColor != Color.Empty) e.CellStyle.ForeColor = a.ForeColor;
             }
+            if (o.SelectedAppearancesEnabled == DefaultableBoolean.False) { e.CellStyle.SelectionBackColor = e.CellStyle.BackColor; e.CellStyle.SelectionForeColor = e.CellStyle.ForeColor; }
             if (e.Value is Image) return;
             if (!string.IsNullOrEmpty(c.Column.Format) && e.Value is IFormattable f) { e.Value = f.ToString(c.Column.Format, null); e.FormattingApplied = true; }
             else if (c.Column.ValueList is ValueList vl && vl.FindByDataValue(e.Value) is ValueListItem item) { e.Value = item.DisplayText; e.FormattingApplied = true; }
@@ -450,15 +456,19 @@ namespace Infragistics.Win.UltraWinGrid
                 var back = DisplayLayout.Appearance.BackColor;
                 if (back != Color.Empty && back.A == 255) View.BackgroundColor = back;
                 View.MultiSelect = DisplayLayout.Override.SelectTypeRow != SelectType.Single;
+                if (DisplayLayout.Appearance.FontData.SizeInPoints > 0) View.Font = DisplayLayout.Appearance.FontData.ToFont(Font);
+                if (DisplayLayout.Override.DefaultRowHeight > 0) View.RowTemplate.Height = DisplayLayout.Override.DefaultRowHeight;
                 if (View.Columns.Count > 0)
                 {
                     if (View.RowCount != Rows.Count) { View.RowCount = 0; View.RowCount = Rows.Count; }
+                    // rows are touched only where they differ from the template, so a long virtual list stays shared
                     for (int i = 0; i < Rows.Count; i++)
                     {
                         var r = Rows[i]; bool visible = !r.Hidden && !r.IsFilteredOut;
+                        if (visible && !r.HasHeight && (View.Rows.GetRowState(i) & DataGridViewElementStates.Visible) != 0) continue;
                         var vr = View.Rows[i];
                         if (vr.Visible != visible) vr.Visible = visible;
-                        int h = r.Height; if (h > 0 && vr.Height != h) vr.Height = h;
+                        if (r.HasHeight && vr.Height != r.Height) vr.Height = r.Height;
                     }
                 }
                 ShowSelection();

@@ -338,6 +338,7 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance Appearance { get { return appearance ?? (appearance = new Appearance()); } set { appearance = value; Refresh(); } }
         public bool HasAppearance { get { return appearance != null; } }
         public int Height { get { return height > 0 ? height : Band.Override.DefaultRowHeight; } set { height = value; Refresh(); } }
+        internal bool HasHeight { get { return height > 0; } }
         public bool Hidden { get { return hidden; } set { hidden = value; Band.Grid.RowsChanged(); } }
         public bool IsFilteredOut { get; internal set; }
         public bool IsDataRow { get { return true; } }

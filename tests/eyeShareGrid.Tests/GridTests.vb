@@ -144,6 +144,13 @@ Public Class GridTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
+        Using con As New SqlConnection(ParametersGrid.Connection)
+            con.Open()
+            Using cmd As New SqlCommand("DELETE FROM Parameters WHERE Name LIKE @p", con)
+                cmd.Parameters.AddWithValue("@p", ParametersGrid.Prefix & "%")
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
     End Sub
 
     <Fact>
