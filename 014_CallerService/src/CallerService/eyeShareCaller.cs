@@ -480,14 +480,15 @@ namespace CallerService
         {
             // After the configured number of down alerts the timer stops and the count resets.
             // With a count of 3, alerts go out on ticks one, two and three.
-            if (--m_MonitorCurrentTimes <= 0)
+            // The retry number is worked out after the decrement and before the reset: with a count
+            // of 3 the first tick logs 1 of 3, and the last logs 3 of 3.
+            int retry = m_MonitorTimes - --m_MonitorCurrentTimes;
+            if (m_MonitorCurrentTimes <= 0)
             {
                 m_TimerAlertAdmin.Enabled = false;
                 m_MonitorCurrentTimes = m_MonitorTimes;
             }
-            // The retry number is worked out after the decrement: with a count of 3 the first tick
-            // logs 1 of 3, and the last logs 3 of 3 once the count has reset.
-            TextLogger.Append(TextLogger.Level.ERROR, string.Format("[Monitor] Calling Admins to notify down after {0} seconds. retry number {1} of {2}", (m_MonitorTimeOut / 1000), (m_MonitorTimes - m_MonitorCurrentTimes), m_MonitorTimes));
+            TextLogger.Append(TextLogger.Level.ERROR, string.Format("[Monitor] Calling Admins to notify down after {0} seconds. retry number {1} of {2}", (m_MonitorTimeOut / 1000), retry, m_MonitorTimes));
             // Set before dialing so the next status check sends the recovery alert even if these
             // calls fail.
             m_DownMessageSent = true;
