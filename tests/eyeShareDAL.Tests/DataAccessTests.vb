@@ -140,4 +140,27 @@ Public Class DataAccessTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeletingFutureAssignmentsKeepsEarlierOnes()
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Dim dutyId = CInt(New SqlCommand("INSERT INTO Duty (Dname) VALUES ('Day'); SELECT SCOPE_IDENTITY()", cn).ExecuteScalar())
+            For Each start In {New DateTime(2024, 3, 1, 8, 0, 0), New DateTime(2024, 3, 2, 8, 0, 0), New DateTime(2024, 3, 3, 8, 0, 0)}
+                Dim add As New SqlCommand("INSERT INTO DutyDetails (DutyId, UserId, UserLevel, StartTime, EndTime) VALUES (@d, 1, 1, @s, @e)", cn)
+                add.Parameters.AddWithValue("@d", dutyId)
+                add.Parameters.AddWithValue("@s", start)
+                add.Parameters.AddWithValue("@e", start.AddHours(8))
+                add.ExecuteNonQuery()
+            Next
+            Dim del As New SqlCommand("dbo.stp_DutyDetails_DeleteFutureAssignmentsOfUserId", cn) With {.CommandType = CommandType.StoredProcedure}
+            del.Parameters.AddWithValue("@dutyId", dutyId)
+            del.Parameters.AddWithValue("@userId", 1)
+            del.Parameters.AddWithValue("@fromDate", New DateTime(2024, 3, 2))
+            Assert.Equal(2, del.ExecuteNonQuery())
+            Dim left As New SqlCommand("SELECT StartTime FROM DutyDetails WHERE DutyId = @d", cn)
+            left.Parameters.AddWithValue("@d", dutyId)
+            Assert.Equal(New DateTime(2024, 3, 1, 8, 0, 0), left.ExecuteScalar())
+        End Using
+    End Sub
+
 End Class
