@@ -73,9 +73,9 @@ Module Engine
           Next
 
 
-          mvarParam = ModuleInfoDictionary("ModuleSMSComm") + " -p " + QuoteArgument(SavedMessage("UserCellNumber")) + " " + QuoteArgument(arrangemsg(SendMsg, SavedMessage("Tag"), SavedMessage("SMSLength")))
+          mvarParam = ModuleInfoDictionary("ModuleSMSComm") + " -p " + SavedMessage("UserCellNumber") + " " + QuoteArgument(arrangemsg(SendMsg, SavedMessage("Tag"), SavedMessage("SMSLength")))
           writelog(2, "sending to  " & mvarAppPath & " " & mvarParam)
-          runthis(mvarAppPath, mvarParam, SavedMessage)
+          If runthis(mvarAppPath, mvarParam, SavedMessage) <> 0 Then Exit While
 
 
         End While
@@ -136,9 +136,10 @@ Module Engine
       Catch ex As Exception
       End Try
       ' The message is requeued, still stamped, whenever the reply is not "ok", including when the
-      ' call throws.
+      ' call throws, and waits for the next tick.
       If resp <> "ok" Then
         IncomingMessageQueue.Enqueue(SavedIncomingMessage)
+        Exit While
       End If
 
 

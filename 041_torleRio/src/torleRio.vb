@@ -140,8 +140,8 @@ Module torleRio
             Dim rs As Int32 = 0
             listp = System.Diagnostics.Process.GetProcesses()
             For Each p In listp
-                ' If either of these processes is running, the command is not started and
-                ' ReplayMode is left unchanged.
+                ' If either of these processes is running, the command is not started and the
+                ' message goes back on the queue for a later pass.
                 If LCase(p.ProcessName) = "brilaviksspp" Or LCase(p.ProcessName) = "normemex" Then
                     rs = 1
                     Exit For
@@ -168,6 +168,9 @@ Module torleRio
                 Else
                     NewMessage("ReplayMode") = "AlertSentError"
                 End If
+            Else
+                OutgoingMessageQueue.Enqueue(NewMessage)
+                Return rs
             End If
             P = Nothing
             rs = 0
@@ -384,7 +387,8 @@ Module torleRio
         ' Only lines containing "<Value>" are treated as messages. The text before it is the
         ' sender and the text after it is the body, and any further "<Value>" pieces are ignored.
         If InStr(Messages, "<Value>") <> 0 Then
-            tempa = Split(Messages, vbCrLf)
+            ' The helper ends its lines with CR LF on Windows and with LF under Mono.
+            tempa = Split(Replace(Messages, vbCrLf, vbLf), vbLf)
             For Each SMS In tempa
                 If InStr(SMS, "<Value>") <> 0 Then
 

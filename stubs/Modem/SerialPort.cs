@@ -30,7 +30,10 @@ public class SerialPort : IDisposable
     public void Open()
     {
         if (IsOpen) throw new InvalidOperationException("Port is already open");
-        string path = Path.IsPathRooted(PortName) ? PortName : Path.Combine(AppDomain.CurrentDomain.BaseDirectory, PortName);
+        // The program's folder; a program started by a Windows path ("...out\\brilaVik SMS Server\\x.exe") has its
+        // separators mended first.
+        string folder = Path.GetDirectoryName(Assembly.GetEntryAssembly().Location.Replace('\\', '/'));
+        string path = Path.IsPathRooted(PortName) ? PortName : Path.Combine(folder, PortName);
         reader = new FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1);
         writer = new FileStream(path, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1);
         new Thread(ReadLoop) { IsBackground = true }.Start(reader);

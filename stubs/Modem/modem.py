@@ -125,11 +125,13 @@ class Modem:
                 keep_sent('text', self.sending, body)
             self.refs += 1
             self.reply('\r\n+CMGS: %d\r\n\r\nOK\r\n' % self.refs)
-        except Exception:
+        except Exception as e:
+            print('! bad PDU', repr(body), e, flush=True)
             self.reply('\r\n+CMS ERROR: 304\r\n')
         self.sending = None
 
     def command(self, line):
+        print('<', line, flush=True)
         cmd = line.upper().replace(' ', '')
         if not cmd:
             return
