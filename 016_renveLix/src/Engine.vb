@@ -28,7 +28,9 @@ Module Engine
                     RetriveAllEmailsPOP()
                 End If
             End If
-            While IncomingMessageQueue.Count > 0
+            ' Each queued message is tried once per tick, so an unreachable server doesn't hold the
+            ' timer in the loop.
+            For pending As Integer = 1 To IncomingMessageQueue.Count
                 Dim incomingMessages As Dictionary(Of String, String) = IncomingMessageQueue.Dequeue()
                 Dim Response As String = ""
 
@@ -43,11 +45,11 @@ Module Engine
                 End Try
 
                 ' Any reply other than "ok", including a swallowed exception, requeues the message
-                ' for another try.
+                ' for the next tick.
                 If Response <> "ok" Then
                     IncomingMessageQueue.Enqueue(incomingMessages)
                 End If
-            End While
+            Next
         End If
     End Sub
 
@@ -62,7 +64,7 @@ Module Engine
 
     Sub timer6()
         Try
-            While SendServerAcknowledgeMessageQueue.Count > 0
+            For pending As Integer = 1 To SendServerAcknowledgeMessageQueue.Count
                 Dim Response As String = ""
                 Dim incomingMessages As Dictionary(Of String, String) = SendServerAcknowledgeMessageQueue.Dequeue()
 
@@ -80,7 +82,7 @@ Module Engine
                         SendServerAcknowledgeMessageQueue.Enqueue(incomingMessages)
                     End If
                 End If
-            End While
+            Next
         Catch
             writelog(2, "Error timer 6 " & Err.Description)
         End Try
