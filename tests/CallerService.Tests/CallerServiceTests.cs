@@ -118,10 +118,14 @@ namespace CallerService.Tests
             {
                 new PlayAudioAction(session, Prompt, false, true, TimeSpan.FromSeconds(10)),
                 new GetDTMFAction(session, "0123456789", GetDTMFAction.ETerminationType.NumberOfDigits, 2, "", false, TimeSpan.FromSeconds(10)),
+                new SendDTMFAction(session, "34", TimeSpan.FromSeconds(10)),
+                new RecordVoiceAction(session, "#", 1, TimeSpan.FromSeconds(10)),
                 new DisconnectAction(session, TimeSpan.FromSeconds(10)),
             });
 
             Assert.Equal("12", engine.WaitFor(Of<GetDTMFActionResult>(1)).CollectedDigits);
+            // One second of 8 kHz mu-law after the header.
+            Assert.Equal(8000 + 46, Convert.FromBase64String(engine.WaitFor(Of<RecordVoiceActionResult>(1)).FileBytesBase64).Length);
             var hungUp = engine.WaitFor(Of<DisconnectActionResult>(1));
             Assert.Equal(ECallStatus.Finished, hungUp.AttachedCallSession.CallStatus);
             Assert.Equal(new[]
@@ -129,6 +133,8 @@ namespace CallerService.Tests
                 "executing DialAction", "completed DialActionResult",
                 "executing PlayAudioAction", "completed PlayAudioActionResult",
                 "executing GetDTMFAction", "completed GetDTMFActionResult",
+                "executing SendDTMFAction", "completed SendDTMFActionResult",
+                "executing RecordVoiceAction", "completed RecordVoiceActionResult",
                 "executing DisconnectAction", "completed DisconnectActionResult",
             }, engine.Snapshot());
         }
