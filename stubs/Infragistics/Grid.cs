@@ -324,7 +324,11 @@ namespace Infragistics.Win.UltraWinGrid
                 ChangeSelection(View.SelectedRows.Cast<DataGridViewRow>().OrderBy(r => r.Index).Select(r => RowAt(r.Index)).Where(r => r != null).ToList());
             };
             View.CurrentCellChanged += (s, e) => { if (!syncing && View.CurrentCell != null) { syncing = true; ActiveRow = RowAt(View.CurrentCell.RowIndex); syncing = false; } };
-            View.ColumnHeaderMouseClick += (s, e) => HeaderClicked(View.Columns[e.ColumnIndex].Tag as UltraGridColumn);
+            View.ColumnHeaderMouseClick += (s, e) =>
+            {
+                var c = View.Columns[e.ColumnIndex].Tag as UltraGridColumn;
+                if (e.Button == MouseButtons.Right) ShowFilterMenu(c, View.PointToClient(Cursor.Position)); else HeaderClicked(c);
+            };
             View.ColumnWidthChanged += (s, e) =>
             {
                 var c = e.Column.Tag as UltraGridColumn; if (syncing || c == null) return;
@@ -358,7 +362,7 @@ namespace Infragistics.Win.UltraWinGrid
                 if (!e.Handled && e.KeyCode == Keys.Delete && !View.IsCurrentCellInEditMode && Selected.Rows.Count > 0) { e.Handled = true; DeleteRows(Selected.Rows.ToArray(), true); }
             };
             View.KeyUp += (s, e) => OnKeyUp(e);
-            View.MouseClick += (s, e) => OnMouseClick(e);
+            View.MouseClick += (s, e) => { if (View.HitTest(e.X, e.Y).Type != DataGridViewHitTestType.ColumnHeader) OnMouseClick(e); };
             View.MouseDoubleClick += (s, e) => OnMouseDoubleClick(e);
             View.MouseUp += (s, e) => { dragStart = Point.Empty; OnMouseUp(e); };
             View.MouseDown += (s, e) =>
@@ -418,6 +422,29 @@ namespace Infragistics.Win.UltraWinGrid
             var dirs = cols.ToDictionary(x => x, x => x.SortIndicatorValue);
             dirs[c] = c.SortIndicatorValue == SortIndicator.Ascending ? SortIndicator.Descending : SortIndicator.Ascending;
             ChangeSort(band, cols, dirs);
+        }
+
+        /// <summary>The column's filter drop-down: (All) and the values that BeforeRowFilterDropDownPopulate gives, or the column's distinct texts.</summary>
+        void ShowFilterMenu(UltraGridColumn c, Point at)
+        {
+            if (c == null || DisplayLayout.Override.AllowRowFiltering != DefaultableBoolean.True || c.AllowRowFiltering == DefaultableBoolean.False) return;
+            var list = new ValueList();
+            if (!OnFilterDropDownPopulate(c, list))
+                foreach (var t in Rows.Select(r => r.Cells[c].Text).Distinct().OrderBy(t => t)) list.ValueListItems.Add(t, t);
+            var filter = c.Band.ColumnFilters[c];
+            var menu = new ContextMenuStrip();
+            menu.Items.Add("(All)", null, (s, e) => { filter.FilterConditions.Clear(); OnFilterChanged(c); });
+            foreach (var item in list.ValueListItems)
+            {
+                var value = item.DataValue;
+                menu.Items.Add(item.DisplayText, null, (s, e) =>
+                {
+                    filter.FilterConditions.Clear();
+                    filter.FilterConditions.Add(new FilterCondition(c, FilterComparisionOperator.Equals, value));
+                    OnFilterChanged(c);
+                });
+            }
+            menu.Show(View, at);
         }
 
         void View_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
