@@ -70,7 +70,8 @@ namespace System.Workflow.ComponentModel.Design
 
         void IDesigner.Initialize(IComponent component)
         {
-            Initialize((Activity)component);
+            Activity = (Activity)component;
+            Initialize(Activity);
         }
 
         void IDesigner.DoDefaultAction()
