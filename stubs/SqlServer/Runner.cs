@@ -463,8 +463,7 @@ namespace SqlServerStandIn
                 return;
             }
             // proc name: possibly a multi-part name
-            int j = i; var name = "";
-            while (j < t.Count && (t[j].IsIdent || t[j].Text == ".")) { if (t[j].IsIdent) name = t[j].Text; j++; }
+            int j = i; var name = DottedName(t, ref j);
             var args = new List<Arg>();
             if (j < t.Count)
                 foreach (var a in Lexer.Split(t, j, t.Count))
@@ -487,6 +486,14 @@ namespace SqlServerStandIn
             }
             var outs = CallProc(name, args, c.Sink, out _);
             foreach (var a in args) if (a.OutVar != null && outs.TryGetValue(a.Name ?? "", out var v)) c.Vars[a.OutVar] = v;
+        }
+
+        // The last part of a name such as dbo.proc or [db].[dbo].[proc]; j moves past it.
+        static string DottedName(List<Tok> t, ref int j)
+        {
+            string name = t[j++].Text;
+            while (j + 1 < t.Count && t[j].Text == "." && t[j].Kind == TK.Op && t[j + 1].IsIdent) { name = t[j + 1].Text; j += 2; }
+            return name;
         }
 
         public class ProcParam { public string Name; public string Type; public List<Tok> Default; public bool Output; }
@@ -552,8 +559,7 @@ namespace SqlServerStandIn
             }
             if (k.Is("PROC") || k.Is("PROCEDURE"))
             {
-                int j = 2; string name = null;
-                while (j < t.Count && (t[j].IsIdent || t[j].Text == ".")) { if (t[j].IsIdent) name = t[j].Text; j++; }
+                int j = 2; string name = DottedName(t, ref j);
                 using (var cmd = Db.CreateCommand())
                 {
                     cmd.CommandText = "INSERT OR REPLACE INTO __procs (name, src) VALUES (@n, @s)";
