@@ -5,6 +5,8 @@ here=$(cd "$(dirname "$0")" && pwd)
 root=$(cd "$here/../.." && pwd)
 [ -x "$root/stubs/SqlServer/start.sh" ] && "$root/stubs/SqlServer/start.sh"
 listening() { (exec 3<>/dev/tcp/127.0.0.1/11000) 2>/dev/null; }
+exec 9>"${TMPDIR:-/tmp}/engine-standin.lock"
+flock 9
 listening && exit 0
 mkdir -p "$root/out/logs"
 cd "$root/out"
