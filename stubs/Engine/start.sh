@@ -10,7 +10,7 @@ flock 9
 listening && exit 0
 mkdir -p "$root/out/logs"
 cd "$root/out"
-MONO_IOMAP=all nohup mono "$root/out/eyeShare Server.exe" >"$root/out/logs/engine.log" 2>&1 &
+MONO_IOMAP=all nohup mono "$root/out/eyeShare Server.exe" >"$root/out/logs/engine.log" 2>&1 9>&- &
 echo $! >"$root/out/logs/engine.pid"
 for i in $(seq 1 60); do
     listening && exit 0
