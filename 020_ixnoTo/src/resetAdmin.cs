@@ -5,7 +5,6 @@ using Microsoft.Win32;
 using System.Data;
 using System.Data.SqlClient;
 
-using brilaVik_Enc;
 using brilaVik_ResetAdminPassword;
 
 
@@ -15,7 +14,7 @@ namespace ixnoTo
     {
 
         private SqlConnection m_conn;
-        private brilaVikEncryptor m_encryptor = new brilaVikEncryptor();
+        private EyeShare_Encr.EyeShare_Encr m_encryptor = new EyeShare_Encr.EyeShare_Encr();
 
         public static void Main(string[] args)
         {
@@ -78,9 +77,8 @@ namespace ixnoTo
 
                     object dbCountObj = sqlDBCountCmd.ExecuteScalar();
 
-                    // COUNT(*) always returns a row, so this is non-null even when the database is
-                    // absent; the update runs whenever the query succeeds.
-                    if (dbCountObj != null)
+                    // The update runs only when the database exists.
+                    if (Convert.ToInt32(dbCountObj) > 0)
                     {
                         
                         sqlUpdateAdminPasswordCmd.ExecuteNonQuery();
