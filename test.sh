@@ -6,7 +6,8 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build All.sln -nologo -v q -clp:ErrorsOnly
 for s in stubs/*/start.sh; do [ -f "$s" ] && bash "$s"; done
-status=0
-dotnet test All.sln --no-build -nologo || status=$?
+dotnet test All.sln --no-build -nologo 2>&1 | tee /tmp/test-run.log
+status=${PIPESTATUS[0]}
+awk '/(Passed|Failed)! +- Failed: /{gsub(",","");f+=$4;p+=$6} END{print p" passed, "f" failed"}' /tmp/test-run.log
 for s in stubs/*/stop.sh; do [ -f "$s" ] && bash "$s" || true; done
 exit $status
