@@ -10,6 +10,7 @@ namespace ActivityLibrary
     /// <summary>
     /// Starts an IIS application pool.
     /// </summary>
+    [Designer(typeof(ApplicationPoolStartDesigner), typeof(IDesigner))]
     [ToolboxBitmap(typeof(ApplicationPoolStart), "Resources.getOperatingSystem.png")]
     public class ApplicationPoolStart : BaseActivityWithHost
     {

@@ -10,6 +10,7 @@ namespace ActivityLibrary
     /// <summary>
     /// Calculates a formula over workflow values.
     /// </summary>
+    [Designer(typeof(FunctionCalculatorDesigner), typeof(IDesigner))]
     [ToolboxBitmap(typeof(FunctionCalculator), "Resources.functionCalculator.png")]
     public class FunctionCalculator : BaseActivity
     {

@@ -10,6 +10,7 @@ namespace ActivityLibrary
     /// <summary>
     /// Records the caller in an IVR call session until a digit is pressed or the time runs out.
     /// </summary>
+    [Designer(typeof(RecordAudioTheme), typeof(IDesigner))]
     [ToolboxBitmap(typeof(RecordAudio), "Resources.recordAudio.png")]
     public class RecordAudio : BaseActivityWithTimeout, IMakeCallDependentActivity
     {

@@ -10,6 +10,7 @@ namespace ActivityLibrary
     /// <summary>
     /// Saves an IVR recording held in a variable to the log or to a file on a host.
     /// </summary>
+    [Designer(typeof(SaveAudioRecordingTheme), typeof(IDesigner))]
     [ToolboxBitmap(typeof(SaveAudioRecording), "Resources.saveAudioRecording.png")]
     public class SaveAudioRecording : BaseActivityWithHost
     {

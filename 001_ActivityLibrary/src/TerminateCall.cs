@@ -10,6 +10,7 @@ namespace ActivityLibrary
     /// <summary>
     /// Ends an IVR call session.
     /// </summary>
+    [Designer(typeof(TerminateCallTheme), typeof(IDesigner))]
     [ToolboxBitmap(typeof(TerminateCall), "Resources.terminateCall.png")]
     public class TerminateCall : BaseActivityWithTimeout, IMakeCallDependentActivity
     {
