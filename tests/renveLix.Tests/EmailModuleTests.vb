@@ -150,7 +150,6 @@ End Class
 ''' through 048 and inits it; records what the module calls back.
 ''' </summary>
 Public Class EngineSide
-    Implements IDisposable
 
     Public ReadOnly Received As New List(Of SerializableDictionary)
     Public Answer As String = "ok"
@@ -183,9 +182,5 @@ Public Class EngineSide
         Assert.Equal("5", [Module].Init(init)("ModuleNumber"))
         ' Mail left from an earlier run.
         renveLix.Engine.timer3()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        [Module].Close()
     End Sub
 End Class
