@@ -68,7 +68,7 @@ public class SchedulerWebService : System.Web.Services.WebService
 
         var apps = from dd in dutyDetails
                    where dd.UserId == userId && dd.UserLevel == userLevel &&
-                   ((start >= dd.StartTime && start < dd.EndTime) || (end > dd.StartTime && end <= dd.EndTime))
+                   start < dd.EndTime && end > dd.StartTime
                    select dd;
 
         dsDutyData.DutyDetailsRow[] appArr = apps.ToArray();

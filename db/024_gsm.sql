@@ -1,0 +1,13 @@
+-- The GSM duty site (024): a duty's members come with their permission on that duty (Duty_Users.PermissionId),
+-- which the site reads from the Accounts rows to tell the duty's supervisor from its members.
+ALTER PROCEDURE dbo.stp_FillDutyDataByDutyId @dutyId int AS
+BEGIN
+    SELECT a.*, s.Name AS SiteName, s.Status AS SiteStatus, s.TimeZone AS ZoneName, s.TimeZone AS ZoneTime, a.FName + ' ' + a.LName AS FullName, du.PermissionId
+    FROM dbo.Accounts a INNER JOIN dbo.Duty_Users du ON du.UserId = a.Unumber AND du.DutyId = @dutyId AND du.Deleted = 0
+         LEFT OUTER JOIN dbo.Sites s ON s.Number = a.Site;
+    SELECT * FROM dbo.Duty WHERE Dnumber = @dutyId;
+    SELECT * FROM dbo.DutyDetails WHERE DutyId = @dutyId ORDER BY StartTime;
+    SELECT * FROM dbo.Duty_Users WHERE DutyId = @dutyId AND Deleted = 0;
+    SELECT * FROM dbo.DutyTimeFrames WHERE DutyId = @dutyId ORDER BY TimeFrameIndex;
+END
+GO
