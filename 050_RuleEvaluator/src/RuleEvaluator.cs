@@ -141,12 +141,14 @@ namespace RuleEvaluator
             ConditionNode f = GetConditionNode(from);
             ConditionNode t = GetConditionNode(to);
 
-            // The edge is added to the live graph only long enough to test it and is always
-            // removed afterwards, leaving the graph unchanged.
+            // The edge is added to the live graph only long enough to test it and removed
+            // afterwards unless it was already there, leaving the graph unchanged.
+            bool existed = m_conditionsDependency.GetAdj(f).Contains(t);
             m_conditionsDependency.AddEdge(f, t);
             bool cyclic = m_conditionsDependency.IsCyclic();
 
-            m_conditionsDependency.RemoveEdge(f, t);
+            if (!existed)
+                m_conditionsDependency.RemoveEdge(f, t);
             return cyclic;
         }
 

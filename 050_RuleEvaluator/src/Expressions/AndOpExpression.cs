@@ -3,7 +3,7 @@ namespace RuleEvaluator.Expressions
     using System;
     using System.Collections.Generic;
 
-    using RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
 
     /// <summary>
     /// This class represents an AND operator between given expressions 

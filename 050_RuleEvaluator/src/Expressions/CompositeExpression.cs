@@ -2,7 +2,7 @@ namespace RuleEvaluator.Expressions
 {
     using System.Collections.Generic;
 
-    using RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
 
     /// <summary>
     /// This class is base for other composite expressions classes (... operators and so on).

@@ -4,7 +4,7 @@ namespace RuleEvaluator.Expressions
     using System.Data;
     using System.Linq;
 
-    using RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
 
     /// <summary>
     /// This class represents a simple ContainsExpression

@@ -2,7 +2,7 @@ namespace RuleEvaluator.Expressions
 {
     using System;
 
-    using RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
 
     /// <summary>
     /// This class represents the NOT operator on a given expression 

@@ -2,8 +2,8 @@ namespace RuleEvaluator.Expressions
 {
     using System.Collections.Generic;
 
-    using RuleEvaluator.Builder;
-    using RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Builder;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
 
     /// <summary>
     /// This class represents an OR operator between given expressions 

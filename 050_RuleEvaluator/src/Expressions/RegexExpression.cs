@@ -4,7 +4,7 @@ namespace RuleEvaluator.Expressions
     using System.Linq;
     using System.Text.RegularExpressions;
 
-    using RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
 
     /// <summary>
     /// This class represents a simple Regular Expression match

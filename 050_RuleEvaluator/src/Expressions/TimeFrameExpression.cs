@@ -3,8 +3,8 @@ namespace RuleEvaluator.Expressions
     using System;
     using System.Collections.Generic;
 
-    using RuleEvaluator.Builder.ExpressionBuilders;
-    using RuleEvaluator.Data;
+    using global::RuleEvaluator.Builder.ExpressionBuilders;
+    using global::RuleEvaluator.Data;
 
     /// <summary>
     /// This class represents an expression which evaluates a TimeFrame

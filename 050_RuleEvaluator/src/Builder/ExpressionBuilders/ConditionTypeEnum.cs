@@ -10,6 +10,7 @@ namespace RuleEvaluator.Builder.ExpressionBuilders
         BODY = 3,
         DESTINATION = 6,
         DEVICE_OR_PROCESS = 7,
+        PROCESS = 9,
         CLASSIFICATION = 8,
         SERVICE = 10, 
         CONDITION = 11,
