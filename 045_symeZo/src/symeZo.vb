@@ -193,7 +193,7 @@ Module symeZo
         Catch
             writelog(2, "Unable to communicate with Microsoft MQ Server " & Err.Description)
             ServiceAvailable = False
-            Interval = ConfigurationManager.AppSettings("QueueGetInterval")
+            Interval = WaitInterval
             Return False
         End Try
         Try
