@@ -44,6 +44,13 @@ namespace WorkflowVerifier
             return _result;
         }
 
+        /// <summary>
+        /// True when one element carries both attribute values, such as a destination type and its number.
+        /// </summary>
+        private bool HasElementWithAttributes(XDocument xDoc, string typeName, string typeValue, string numberName, string number)
+        {
+            return GetElementsByAttribute(xDoc, typeName, typeValue).Any(el => el.Attribute(numberName) != null && el.Attribute(numberName).Value == number);
+        }
 
         /// <summary>
         /// This Method is to check if a Code can be Deleted according to Value and Workflow
@@ -186,11 +193,7 @@ namespace WorkflowVerifier
                 for (int i = 0; i < _dst.Workflow.Count; i++)
                 {
                     XDocument xDoc = XDocument.Parse(_dst.Workflow[i].Xoml);
-                    // The type test and the number test are separate searches over the whole
-                    // document. A workflow with a Group destination 3 and a User destination 5
-                    // counts as referring to group 5.
-                    if ((GetElementsByAttribute(xDoc, "DestinationType", "Group").Count() > 0 &&
-                        GetElementsByAttribute(xDoc, "DestinationNumber", groupNumber.ToString()).Count() > 0) ||
+                    if (HasElementWithAttributes(xDoc, "DestinationType", "Group", "DestinationNumber", groupNumber.ToString()) ||
                         !CanObjectBeDeletedFromCommunicate(xDoc, CommunicateVerificationType.Group, groupNumber))
                     {
                         _result.Add(_dst.Workflow[i].Name);
@@ -264,8 +267,7 @@ namespace WorkflowVerifier
                 for (int i = 0; i < _dst.Workflow.Count; i++)
                 {
                     XDocument xDoc = XDocument.Parse(_dst.Workflow[i].Xoml);
-                    if ((GetElementsByAttribute(xDoc, "DestinationType", "Shift").Count() > 0 &&
-                        GetElementsByAttribute(xDoc, "DestinationNumber", shiftNumber.ToString()).Count() > 0) ||
+                    if (HasElementWithAttributes(xDoc, "DestinationType", "Shift", "DestinationNumber", shiftNumber.ToString()) ||
                         !CanObjectBeDeletedFromCommunicate(xDoc, CommunicateVerificationType.Shift, shiftNumber))
                     {
                         _result.Add(_dst.Workflow[i].Name);
@@ -313,10 +315,7 @@ namespace WorkflowVerifier
                 for (int i = 0; i < _dst.Workflow.Count; i++)
                 {
                     XDocument xDoc = XDocument.Parse(_dst.Workflow[i].Xoml);
-                    // As with destinations, MessageType and TemplateNumber are matched
-                    // independently, not on the same element.
-                    if ((GetElementsByAttribute(xDoc, "MessageType", "Template").Count() > 0 &&
-                        GetElementsByAttribute(xDoc, "TemplateNumber", templateNumber.ToString()).Count() > 0) ||
+                    if (HasElementWithAttributes(xDoc, "MessageType", "Template", "TemplateNumber", templateNumber.ToString()) ||
                         !CanObjectBeDeletedFromCommunicate(xDoc, CommunicateVerificationType.Template, templateNumber))
                     {
                         _result.Add(_dst.Workflow[i].Name);
@@ -366,8 +365,7 @@ namespace WorkflowVerifier
                 for (int i = 0; i < _dst.Workflow.Count; i++)
                 {
                     XDocument xDoc = XDocument.Parse(_dst.Workflow[i].Xoml);
-                    if ((GetElementsByAttribute(xDoc, "DestinationType", "User").Count() > 0 &&
-                       GetElementsByAttribute(xDoc, "DestinationNumber", userNumber.ToString()).Count() > 0) ||
+                    if (HasElementWithAttributes(xDoc, "DestinationType", "User", "DestinationNumber", userNumber.ToString()) ||
                        !CanObjectBeDeletedFromCommunicate(xDoc, CommunicateVerificationType.User, userNumber) ||
                        GetElementsByAttribute(xDoc, "UserId", userNumber.ToString()).Count() > 0)
                     {
@@ -443,15 +441,14 @@ namespace WorkflowVerifier
                 switch (type)
                 {
                     case CommunicateVerificationType.User:
-                        // The first entry whose type matches decides the result. A later entry
-                        // with the same type but a different number is never checked.
                         if (_innerData.Length > 1 && _innerData[0] == "User")
                         {
                             int _val;
                             // A field that fails to parse leaves _val at 0, so an unparseable
                             // number is treated as a reference to item 0.
                             int.TryParse(_innerData[1], out _val);
-                            return indexer == _val;
+                            if (indexer == _val)
+                                return true;
                         }
                         break;
 
@@ -460,7 +457,8 @@ namespace WorkflowVerifier
                         {
                             int _val;
                             int.TryParse(_innerData[1], out _val);
-                            return indexer == _val;
+                            if (indexer == _val)
+                                return true;
                         }
                         break;
 
@@ -471,30 +469,30 @@ namespace WorkflowVerifier
                         {
                             int _val;
                             int.TryParse(_innerData[1], out _val);
-                            return indexer == _val;
+                            if (indexer == _val)
+                                return true;
                         }
                         break;
 
                     case CommunicateVerificationType.Timeframe:
-                        // A timeframe entry has no type tag. The seventh field of the first entry
+                        // A timeframe entry has no type tag. The seventh field of every entry
                         // with more than six fields is read, whatever kind of entry it is.
                         if (_innerData.Length > 6)
                         {
                             int _val;
                             int.TryParse(_innerData[6], out _val);
-                            return indexer == _val;
+                            if (indexer == _val)
+                                return true;
                         }
                         break;
 
                     case CommunicateVerificationType.Template:
-                        // Only a length above 9 is checked before field 12 is read. An entry with
-                        // 10 to 12 fields whose tenth field is "Template" throws
-                        // IndexOutOfRangeException.
-                        if (_innerData.Length > 9 && _innerData[9] == "Template")
+                        if (_innerData.Length > 12 && _innerData[9] == "Template")
                         {
                             int _val;
                             int.TryParse(_innerData[12], out _val);
-                            return indexer == _val;
+                            if (indexer == _val)
+                                return true;
                         }
                         break;
                 }
