@@ -1,0 +1,167 @@
+// Stand-in for the common web-control layer of Syncfusion.Shared.Web that the grid web control (052) derives
+// from: the callback-enabled data-bound control, auto-format support, the script provider and the licence check.
+using System;
+using System.ComponentModel;
+using System.Security;
+using System.Security.Permissions;
+using System.Web.UI;
+using System.Web.UI.Design;
+using System.Web.UI.WebControls;
+
+namespace Syncfusion.Web.UI.WebControls.Shared
+{
+    public static class Utilities
+    {
+        public static bool IsStringEmpty(string s) { return string.IsNullOrEmpty(s); }
+
+        /// <summary>True where the code runs with the rights to read its licence.</summary>
+        public static bool IsSecurityPermissionAvailable()
+        {
+            try
+            {
+                new SecurityPermission(PermissionState.Unrestricted).Demand();
+                return true;
+            }
+            catch (SecurityException)
+            {
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// The licence check of the library. No licence of the library can be had here, so this stand-in
+        /// always refuses, as the check does without one.
+        /// </summary>
+        public static void ValidateLicense(Type type)
+        {
+            throw new LicenseException(type, null, "No licence for " + type.FullName + " is installed on this machine.");
+        }
+    }
+}
+
+namespace Syncfusion.Web.UI.WebControls.Shared.Common
+{
+    /// <summary>A control that offers named auto formats, each a stylesheet.</summary>
+    public interface IAutoFormat
+    {
+        string AutoFormat { get; }
+        string[] AutoFormats { get; }
+        bool HasItems { get; }
+        string GetAutoFormatCSSLink(string sAutoFormat);
+        CommonAutoFormatBase GetCurrentAutoFormat();
+    }
+
+    /// <summary>The settings of one auto format, named after the control's format when it was made.</summary>
+    public abstract class CommonAutoFormatBase
+    {
+        protected CommonAutoFormatBase(IAutoFormat host)
+        {
+            Host = host;
+            Name = host.AutoFormat;
+        }
+
+        public IAutoFormat Host { get; }
+        public string Name { get; }
+    }
+
+    /// <summary>Base of a control's auto-format helper.</summary>
+    public abstract class AutoFormatImpl
+    {
+        protected AutoFormatImpl(IAutoFormat host) { AutoFormatControl = host; }
+
+        public IAutoFormat AutoFormatControl { get; }
+
+        protected string[] GetAutoFormats(IAutoFormat host) { return host.AutoFormats; }
+    }
+
+    /// <summary>Converts an auto-format name for the property grid, offering the control's formats.</summary>
+    public class AutoFormatAsStringConverter : StringConverter
+    {
+        public override bool GetStandardValuesSupported(ITypeDescriptorContext context) { return context?.Instance is IAutoFormat; }
+
+        public override StandardValuesCollection GetStandardValues(ITypeDescriptorContext context)
+        {
+            return new StandardValuesCollection(((IAutoFormat)context.Instance).AutoFormats);
+        }
+    }
+
+    /// <summary>The callback settings of a control: whether callbacks are on and what the page shows meanwhile.</summary>
+    public class CallbackEnabler
+    {
+        public bool EnableCallbacks { get; set; } = true;
+        public bool ShowWaitingPopupOnCallback { get; set; }
+        public string WaitingPopupText { get; set; }
+        public string DisableOnCallbackElementID { get; set; }
+        public string AfterCallbackResponseScriptInternal { get; set; }
+    }
+
+    /// <summary>
+    /// A data-bound control that answers client callbacks: the callback argument goes to RaiseCallbackEvent and
+    /// the answer is the control rendered again, followed by the script of its client object.
+    /// </summary>
+    public abstract class CallbackDataBoundControl : DataBoundControl, ICallbackEventHandler
+    {
+        readonly string clientObjectIdPrefix;
+
+        protected CallbackDataBoundControl(string clientObjectIdPrefix, string waitingPopupText)
+        {
+            this.clientObjectIdPrefix = clientObjectIdPrefix;
+            CallbackEnabler.WaitingPopupText = waitingPopupText;
+        }
+
+        public CallbackEnabler CallbackEnabler { get; } = new CallbackEnabler();
+
+        protected bool DesignTime { get { return Context == null || DesignMode; } }
+
+        public string ClientObjectId { get { return clientObjectIdPrefix + ClientID; } }
+
+        protected virtual void RaiseCallbackEvent(string eventArgument) { }
+
+        protected virtual string GetCallbackResult()
+        {
+            using (System.IO.StringWriter sw = new System.IO.StringWriter())
+            {
+                RenderControl(new HtmlTextWriter(sw));
+                return sw.ToString();
+            }
+        }
+
+        protected virtual string GetClientInstanceTypeName() { return "Object"; }
+
+        protected virtual string GetClientObjectPropertySettingScript() { return ""; }
+
+        protected virtual void RegisterResourceFiles() { }
+
+        protected override void OnPreRender(EventArgs e)
+        {
+            base.OnPreRender(e);
+            if (Page == null)
+                return;
+            RegisterResourceFiles();
+            string script = "window." + ClientObjectId + " = new " + GetClientInstanceTypeName() + "();" + GetClientObjectPropertySettingScript();
+            Page.ClientScript.RegisterStartupScript(GetType(), ClientObjectId, script, true);
+        }
+
+        void ICallbackEventHandler.RaiseCallbackEvent(string eventArgument) { RaiseCallbackEvent(eventArgument); }
+
+        string ICallbackEventHandler.GetCallbackResult() { return GetCallbackResult(); }
+    }
+}
+
+namespace Syncfusion.Web.UI.WebControls.Shared.Common.Designers
+{
+    /// <summary>An auto format offered by the designer: applying it sets the control's format name.</summary>
+    public class CommonDesignerAutoFormat : DesignerAutoFormat
+    {
+        public CommonDesignerAutoFormat(string name, string cssLinkUrl) : base(name) { CssLinkUrl = cssLinkUrl; }
+
+        public string CssLinkUrl { get; }
+
+        public override void Apply(Control control)
+        {
+            PropertyDescriptor autoFormat = TypeDescriptor.GetProperties(control)["AutoFormat"];
+            if (autoFormat != null)
+                autoFormat.SetValue(control, Name);
+        }
+    }
+}
