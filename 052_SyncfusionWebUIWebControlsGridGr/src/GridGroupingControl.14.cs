@@ -18,7 +18,7 @@ using Syncfusion.Windows.Forms.Grid;
 using Syncfusion.Windows.Forms.Grid.Grouping;
 using Syncfusion.Web.Shared;
 using System.Xml.Serialization;
-
+using Syncfusion.Web.UI.WebControls.Shared.Common;
 
 using Syncfusion.Web.UI.WebControls.Shared;
 

@@ -11,6 +11,7 @@ using System.Drawing.Design;
 using System.Xml.Serialization;
 using System.Security.Permissions;
 using Syncfusion.Grouping;
+using Syncfusion.Web.UI.WebControls.Shared.Common;
 using Syncfusion.Web.UI.WebControls.Grid.Grouping;
 using Syncfusion.Web.UI.WebControls.Grid.Grouping.Design;
 using Syncfusion.Windows.Forms.Grid;

@@ -85,6 +85,13 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common
         }
     }
 
+    /// <summary>A control whose callback answer carries script that the page runs afterwards.</summary>
+    public interface IScriptProviderService
+    {
+        bool RefreshNeedsScript { get; }
+        string GetCallbackResultScript();
+    }
+
     /// <summary>The callback settings of a control: whether callbacks are on and what the page shows meanwhile.</summary>
     public class CallbackEnabler
     {
@@ -117,13 +124,25 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common
 
         protected virtual void RaiseCallbackEvent(string eventArgument) { }
 
+        /// <summary>The control rendered again, then the script of every control in it that provides one.</summary>
         protected virtual string GetCallbackResult()
         {
             using (System.IO.StringWriter sw = new System.IO.StringWriter())
             {
                 RenderControl(new HtmlTextWriter(sw));
-                return sw.ToString();
+                System.Text.StringBuilder scripts = new System.Text.StringBuilder();
+                AppendScripts(this, scripts);
+                return sw.ToString() + (scripts.Length > 0 ? "<script type=\"text/javascript\">" + scripts + "</script>" : "");
             }
+        }
+
+        static void AppendScripts(Control control, System.Text.StringBuilder scripts)
+        {
+            IScriptProviderService provider = control as IScriptProviderService;
+            if (provider != null && provider.RefreshNeedsScript)
+                scripts.Append(provider.GetCallbackResultScript());
+            foreach (Control child in control.Controls)
+                AppendScripts(child, scripts);
         }
 
         protected virtual string GetClientInstanceTypeName() { return "Object"; }
