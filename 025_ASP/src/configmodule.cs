@@ -53,6 +53,11 @@ public class ConfigModule
             throw new Exception("No valid license could be found, please install a valid license to eyeShare Server and restart the eyeShare Reporting web site");
         }
 
+        // The login page reads the product's settings (the authentication method) from here.
+        System.Collections.Specialized.NameValueCollection appSettings = new System.Collections.Specialized.NameValueCollection();
+        foreach (eyeShareService.DataEntities.dsSettings.SettingsRow setting in ServicesGateway.eyeShareServiceGateway.FillSettingsData().Settings)
+            appSettings.Add(setting.Name, setting.Value);
+        context.Application["ApplicationSettings"] = appSettings;
 
         // Define base url resolution
         System.Collections.Specialized.NameValueCollection baseUrlCfg = 
@@ -60,9 +65,9 @@ public class ConfigModule
         string isAutomaticResolve = baseUrlCfg != null ? baseUrlCfg["AutomaticResolve"] : null;
         string eyeShareReportServerBaseUrl = config["eyeShareReportServerBaseUrl"];
         // The request's URL is used when the section is absent, automatic resolution is on, or no
-        // base URL is set. A section without "AutomaticResolve" makes this throw.
+        // base URL is set.
         if (baseUrlCfg == null ||
-            isAutomaticResolve.Equals("true",
+            string.Equals(isAutomaticResolve, "true",
                                       StringComparison.CurrentCultureIgnoreCase) ||
             string.IsNullOrEmpty(eyeShareReportServerBaseUrl))
         {

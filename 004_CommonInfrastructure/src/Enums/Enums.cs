@@ -66,6 +66,8 @@ namespace CommonInfrastructure.Enums
         // The duty's supervisor edits its schedule; its members are scheduled on it.
         Manager = Supervisor, Edit = Supervisor, EDIT = Supervisor,
         Scheduler = User, NotManager = User,
+        // The reporting site's duty planner: the one who edits a duty's schedule.
+        Write = Supervisor, DutyPlannerAndOrganizer = Supervisor,
         // A logged-in user who only views the duty, one refused the edit, and a guest.
         Read = 3, Forbidden = 4, Undefined = 5
     }
@@ -97,7 +99,9 @@ namespace CommonInfrastructure.Enums
         AdvancedUser = 3,
         User = 4,
         Administrator = Administartor, Admin = Administartor,
-        DutySupervisor = Operator, DutyViewer = AdvancedUser, ActiveUser = User
+        DutySupervisor = Operator, DutyViewer = AdvancedUser, ActiveUser = User,
+        // The event center's operator, who signs in to the reporting site without a duty.
+        LawDude = Operator
     }
 
     /// <summary>

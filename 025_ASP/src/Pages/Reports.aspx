@@ -1,4 +1,4 @@
-<%@ Page Language="C#" MasterPageFile="~/Pages/FrameMaster.master" AutoEventWireup="true" CodeFile="Reports.aspx.cs" Inherits="Pages_Reports" Title="" %>
+<%@ Page Language="C#" MasterPageFile="~/Pages/FrameMaster.master" AutoEventWireup="true" CodeBehind="Reports.aspx.cs" Inherits="Pages_Reports" Title="" %>
 <%@ Register Src="~/UserControls/ReportsMenu.ascx" TagName="ReportsMenu" TagPrefix="uc" %>
 <%@ Register Src="~/UserControls/ReportsWelcomeScreen.ascx" TagName="ReportsWelcomeScreen" TagPrefix="uc" %>
 <%@ Register Assembly="Microsoft.ReportViewer.WebForms" Namespace="Microsoft.Reporting.WebForms" TagPrefix="rsweb" %>

@@ -1,0 +1,1 @@
+<%@ Control Language="C#" Inherits="ASP.toolbars_navigation_ascx" ClassName="NavigationToolbar" %>
