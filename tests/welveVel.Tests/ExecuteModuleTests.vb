@@ -1,0 +1,97 @@
+Imports System.IO
+Imports ModuleComm.Commons.DataContracts
+Imports Xunit
+
+''' <summary>
+''' The remote-execution module as the engine drives it (048 ModuleProxy), hosted in the test process:
+''' a request goes out with DoAction, Engine.timer3 dispatches it and, once its job is done, returns its
+''' result to the engine.
+''' </summary>
+Public Class ExecuteModuleTests
+    Implements IClassFixture(Of EngineSide)
+
+    Private ReadOnly engine As EngineSide
+
+    Public Sub New(ByVal engine As EngineSide)
+        Me.engine = engine
+        engine.Received.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Sends the request and returns its result, as the engine receives it.
+    ''' </summary>
+    Private Function Run(ByVal body As String, ByVal subject As Dictionary(Of String, String)) As SerializableDictionary
+        Dim line As String = Guid.NewGuid().ToString("N")
+        engine.Module.DoAction(New SerializableDictionary From {
+            {"Body", body}, {"LineNumber", line}, {"TimeoutDate", Now.AddMinutes(5).ToString()},
+            {"Subject", String.Join("<CBCRLF>", subject.Select(Function(p) p.Key & "<Value>" & p.Value))}})
+        Dim until As Date = Now.AddSeconds(60)
+        Do
+            welveVel.Engine.timer3()
+            Dim result = engine.Received.FirstOrDefault(Function(m) m("LineNumber") = line AndAlso m("ReplayMode") = "ExecutorResults")
+            If result IsNot Nothing Then Return result
+            Threading.Thread.Sleep(100)
+        Loop While Now < until
+        Throw New TimeoutException(body & " gave no result")
+    End Function
+
+    <Fact>
+    Public Sub CSharpCodeRunsWithItsParameters()
+        Dim result = Run("SourceCode", New Dictionary(Of String, String) From {
+            {"Language", "CSharp"}, {"a", "2"}, {"b", "40"},
+            {"SourceCode", "namespace dValuate { public class EvalRunTime { public string Execute(int a, int b) { return ""sum "" + (a + b); } } }"}})
+        Assert.Equal("sum 42", result("ExecutionResult"))
+        Assert.Contains(engine.Received, Function(m) m("LineNumber") = result("LineNumber") AndAlso m("ReplayMode") = "Executing")
+    End Sub
+
+    <Fact>
+    Public Sub CompileErrorComesBackAsTheResult()
+        Dim result = Run("SourceCode", New Dictionary(Of String, String) From {
+            {"Language", "CSharp"}, {"SourceCode", "namespace dValuate { public class EvalRunTime { public string Execute() { return undefinedName; } } }"}})
+        Assert.Contains("undefinedName", result("ExecutionResult"))
+    End Sub
+
+    <Fact>
+    Public Sub ReadingAFileAgainGivesOnlyItsNewLines()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "welvevel-" & Guid.NewGuid().ToString("N") & ".log")
+        File.WriteAllText(path, "first line of the application log, longer than its hashed head" & vbCrLf & "second line" & vbCrLf)
+        Dim first = Run("ReadContinueFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", path}})
+        Assert.Contains("second line", first("ExecutionResult"))
+        File.AppendAllText(path, "third line" & vbCrLf)
+        Dim second = Run("ReadContinueFile", New Dictionary(Of String, String) From {
+            {"HostName", "localhost"}, {"Path", path}, {"LastPosition", first("LastPosition")}, {"HashString", first("HashString")}})
+        Assert.Contains("third line", second("ExecutionResult"))
+        Assert.DoesNotContain("second line", second("ExecutionResult"))
+    End Sub
+
+    <Fact>
+    Public Sub AMissingFileIsAnError()
+        Dim result = Run("ReadFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", "/tmp/welvevel-none.txt"}})
+        Assert.Contains("<Error>", result("ExecutionResult"))
+    End Sub
+End Class
+
+''' <summary>
+''' The engine's side: the module's host, opened through 048 and inited; records what the module calls
+''' back.
+''' </summary>
+Public Class EngineSide
+
+    Public ReadOnly Received As New List(Of SerializableDictionary)
+    Public ReadOnly [Module] As ModuleProxy.ModuleServiceProxy
+
+    Public Sub New()
+        welveVel.AsynchronousSocketListener.StartListening()
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+        [Module] = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11106", "",
+            Function(message)
+                SyncLock Received
+                    Received.Add(message)
+                End SyncLock
+                Return "ok"
+            End Function)
+        Dim init As New InitData
+        init.SetDictionary(New Dictionary(Of String, String) From {{"ModuleNumber", "6"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"}})
+        Assert.Equal("6", [Module].Init(init)("ModuleNumber"))
+    End Sub
+End Class
