@@ -65,6 +65,22 @@ Public Class ExecuteModuleTests
     End Sub
 
     <Fact>
+    Public Sub AWrittenSheetReadsBack()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "welvevel-" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim table As New DataTable("disks")
+        table.Columns.Add("Drive")
+        table.Columns.Add("Free")
+        table.Rows.Add("C:", "12%")
+        Dim xml As New StringWriter
+        table.WriteXml(xml, XmlWriteMode.WriteSchema)
+        Dim written = Run("WriteXLS", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", path}, {"Value", xml.ToString()}})
+        Assert.Contains("Success", written("ExecutionResult"))
+        Dim read = Run("ReadFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", path}})
+        Assert.Contains("<Drive>C:</Drive>", read("ExecutionResult"))
+        Assert.Contains("<Free>12%</Free>", read("ExecutionResult"))
+    End Sub
+
+    <Fact>
     Public Sub AMissingFileIsAnError()
         Dim result = Run("ReadFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", "/tmp/welvevel-none.txt"}})
         Assert.Contains("<Error>", result("ExecutionResult"))
