@@ -156,7 +156,7 @@ Public Class ConditionsControl
                     If RulesUsedCond.Count > 0 Then
                         DeleteItemInt.Checked = False
                         For Each Rulecon In RulesUsedCond
-                            remarkStr = remarkStr + "<font color=""darkblue"">Rule " + GetInfo.rule_Ordernumber(Rulecon.Rnumber).ToString + "</font><BR/>"
+                            remarkStr = remarkStr + "<font color=""darkblue"">Rule " + GetInfo.get_rule_Ordernumber(Rulecon.Rnumber).ToString + "</font><BR/>"
                         Next
                         ' ConCount starts as the number of selected rows and drops once per
                         ' referenced condition; conhas makes sure a condition with several kinds
@@ -168,7 +168,7 @@ Public Class ConditionsControl
                     If ConditionTags.Count > 0 Then
                         DeleteItemInt.Checked = False
                         For Each Rulecon In ConditionTags
-                            remarkStr = remarkStr + "<font color=""darkblue"">Condition " + CStr(GetInfo.condition_name(Rulecon.CCNumber)) + "</font><BR/>"
+                            remarkStr = remarkStr + "<font color=""darkblue"">Condition " + CStr(GetInfo.get_condition_name(Rulecon.CCNumber)) + "</font><BR/>"
                         Next
                         If conhas = False Then
 

@@ -2,12 +2,12 @@ Imports System.Drawing.Imaging
 Public Module ControlHelper
     Private Const WM_SETREDRAW As Integer = 11
     Private Declare Ansi Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    Public Sub SuspendDrawing(ByVal target As Control)
+    <System.Runtime.CompilerServices.Extension()> Public Sub SuspendDrawing(ByVal target As Control)
         ' wParam 0 stops painting; pair every call with ResumeDrawing or the control stays
         ' unpainted.
         SendMessage(target.Handle, WM_SETREDRAW, 0, 0)
     End Sub
-    Public Sub ResumeDrawing(ByVal target As Control)
+    <System.Runtime.CompilerServices.Extension()> Public Sub ResumeDrawing(ByVal target As Control)
         ResumeDrawing(target, True)
     End Sub
     Private Sub ResumeDrawing(ByVal target As Control, ByVal redraw As Boolean)

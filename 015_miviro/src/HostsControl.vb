@@ -84,7 +84,7 @@ Public Class HostsControl
             Case 5
                 Return GetInfo.GetSiteName(ColumnData)
             Case 4
-                Return GetInfo.OSName(ColumnData)
+                Return GetInfo.GetOSName(ColumnData)
             Case Else
                 Return ColumnData
         End Select
@@ -169,7 +169,7 @@ Public Class HostsControl
                     If removed_list_of_conds.Count > 0 Then
                         itm.Checked = False
                         For Each citizencond As Conditions_Array In removed_list_of_conds
-                            remark = remark & "<font color=""darkblue"">Condition " & GetInfo.condition_name(citizencond.CCNumber) & "</font><BR/>"
+                            remark = remark & "<font color=""darkblue"">Condition " & GetInfo.get_condition_name(citizencond.CCNumber) & "</font><BR/>"
                         Next
                         If Not found_item_to_remove_checked_status Then
                             count_to_remove = count_to_remove - 1

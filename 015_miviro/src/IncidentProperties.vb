@@ -158,7 +158,7 @@ Public Class IncidentProperties
                     ' rows are deleted before the server is told to refresh.
                     If sqlreader.Read() Then
                         ' Notification
-                        MyNotification.LoadNotification(Notification.IsOKCancelEnum.OK, Notification.MessageTypeEnum.Information, "Incident " & GetDeviceName(hostnumber) & " - " & ComboBox1.Text & " already exists", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
+                        MyNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.Message, "Incident " & GetDeviceName(hostnumber) & " - " & ComboBox1.Text & " already exists", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                         ' Close the Sql Reader
                         sqlreader.Close()
                         closedb(cnSql)

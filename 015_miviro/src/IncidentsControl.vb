@@ -341,7 +341,7 @@ Public Class IncidentsControl
                         itemToDelete.Checked = False
 
                         For Each condition As eyeShareDAL.Conditions_Array In conditionsArray
-                            str = str & "<font color=""darkblue"">Condition " & condition_name(condition.CCNumber) & "</font><BR/>"
+                            str = str & "<font color=""darkblue"">Condition " & get_condition_name(condition.CCNumber) & "</font><BR/>"
                         Next
                         If canDelete = False Then
                             atLeastOneChecked = atLeastOneChecked - 1

@@ -289,11 +289,11 @@ Public Class Loader
 
         DashboardForm = New DashboardPage
         Application.DoEvents()
-        Management = New MainManagement
+        Public_Subs.Management = New MainManagement
         DashboardForm.MdiParent = Me
-        Management.MdiParent = Me
+        Public_Subs.Management.MdiParent = Me
         DashboardForm.Dock = DockStyle.Fill
-        Management.Dock = DockStyle.Fill
+        Public_Subs.Management.Dock = DockStyle.Fill
         Public_Subs.LoaderForm.MinimumSize = New Size(1024, 600)
         Me.ShowInTaskbar = True
         loading.Close()
@@ -318,7 +318,7 @@ Public Class Loader
         If Not FirstTimeLoading Then
             Me.SuspendDrawing()
         End If
-        Management.Hide()
+        Public_Subs.Management.Hide()
 
         Me.RadTitleBar2.Visible = False
         Me.RadTitleBar1.Visible = True
@@ -330,8 +330,8 @@ Public Class Loader
         Me.RadTitleBar1.TitleBarElement.Caption = "eyeShare Dashboard"
         SetWindowText(Me.Handle, "eyeShare Dashboard")
         Dim grid As eyeShareGrid.Grid
-        If Management.SplitContainer1.Panel2.Tag IsNot Nothing Then
-            grid = DirectCast(Management.SplitContainer1.Panel2.Tag, eyeShareGrid.Grid)
+        If Public_Subs.Management.SplitContainer1.Panel2.Tag IsNot Nothing Then
+            grid = DirectCast(Public_Subs.Management.SplitContainer1.Panel2.Tag, eyeShareGrid.Grid)
             ' Stops the management grid from refreshing automatically while the dashboard is
             ' showing.
             grid.DoAutomaticRefresh = False
@@ -354,11 +354,11 @@ Public Class Loader
         Me.RadTitleBar2.Visible = True
         Me.RadTitleBar1.Visible = False
         Me.RadTitleBar2.BringToFront()
-        Management.Show()
+        Public_Subs.Management.Show()
         DashboardForm.Hide()
-        If Management.SplitContainer1.Panel2.Tag IsNot Nothing Then
+        If Public_Subs.Management.SplitContainer1.Panel2.Tag IsNot Nothing Then
             Dim reloadData As Boolean = False
-            Dim grid As eyeShareGrid.Grid = DirectCast(Management.SplitContainer1.Panel2.Tag, eyeShareGrid.Grid)
+            Dim grid As eyeShareGrid.Grid = DirectCast(Public_Subs.Management.SplitContainer1.Panel2.Tag, eyeShareGrid.Grid)
             Select Case grid.GetType
                 ' Every grid is reloaded, but automatic refresh is only turned back on for these
                 ' three types.

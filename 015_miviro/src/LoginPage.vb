@@ -296,18 +296,18 @@ Public Class LoginPage
 
                 LicenseInstalled = True
                 brilaVikFreeEdition = False
-                Loader.brilaVikEditionCheck()
+                Loader.eyeShareEditionCheck()
             Case "Trial"
                 m.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageWarning, "brilaVik TRIAL license will expire in " & days.ToString & " days ", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                 LicenseInstalled = True
                 brilaVikFreeEdition = False
-                Loader.brilaVikEditionCheck()
+                Loader.eyeShareEditionCheck()
 
 
             Case "Free"
                 brilaVikFreeEdition = True
                 LicenseInstalled = True
-                Loader.brilaVikEditionCheck()
+                Loader.eyeShareEditionCheck()
             Case "NoLicense"
 
 

@@ -185,7 +185,7 @@ Partial Public Class Modules
                 If othercards <> "" Then
                     ModemCB.Items.Clear()
                     Dim strArray() As String = Split(othercards, "(*$*)")
-                    For Each str In strArray
+                    For Each str As String In strArray
                         Dim t() As String = Split(str, " ")
                         ' Each stored entry drops its first space-separated word and the space
                         ' after it. For example, "3 Dialogic JCT" splits to t(0) = "3", and Mid

@@ -2,7 +2,7 @@ Imports eyeshare_ActivityLibrary.EngineProxy
 Imports eyeShareCommServiceDevice
 Imports eyeShareDAL.General
 
-Public Class Server
+Partial Public Class Server
 
     ''' <summary>
     ''' this function is to get engine service (web service) instance
@@ -20,7 +20,7 @@ Public Class Server
                 ' An existing proxy is reused as is and its channel state is not checked. A broken
                 ' proxy is replaced only after some Catch sets engineInstance to Nothing.
                 If engineInstance Is Nothing Then
-                    engineInstance = EngineProxy.GetEngineService(eyeShareServerIP, eyeShareServerPort)
+                    engineInstance = EngineProxy.EngineProxy.GetEngineService(eyeShareServerIP, eyeShareServerPort)
                     If engineInstance IsNot Nothing Then
                         engineInstance.Open()
                         ServerCommunicateion = True

@@ -388,7 +388,7 @@ Partial Public Class SettingsControl
                 Loader.eyeShareEditionCheck()
                 ' Menus are enabled only when the license mode is not "Free".
                 If LicenseMode <> "Free" Then
-                    Management.EnableMenus()
+                    Public_Subs.Management.EnableMenus()
                 End If
             Else
                 ' A blank reply still produces a readable error.

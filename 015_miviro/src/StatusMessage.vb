@@ -59,7 +59,7 @@ Public Class StatusMessage
             If opendb(lconnection) = 1 Then
                 ' The same update also sets Update_Dashboard to whatever SetIncidentsRefresh(1)
                 ' returns.
-                lcmd = New SqlCommand("update incidents set statusmessage = @statusmessage , Update_Dashboard = " & SetIncidentsRefresh(1) & "  where number = @number", lconnection)
+                lcmd = New SqlCommand("update incidents set statusmessage = @statusmessage , Update_Dashboard = " & get_IncidentsRefreshit(1) & "  where number = @number", lconnection)
                 lcmd.Parameters.AddWithValue("@statusmessage", UltraTextEditor1.Text)
                 lcmd.Parameters.AddWithValue("@number", IncidentNumber)
                 lcmd.ExecuteNonQuery()

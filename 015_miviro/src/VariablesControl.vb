@@ -138,7 +138,7 @@ Public Class VariablesControl
                             ' There is one line per dashboard column that uses the variable, named
                             ' by the owning user. WorkflowCount holds the number of such columns
                             ' here.
-                            Str += "<font color=""darkblue"">" & user_full_name(Col.UserNumber) & "</font><BR/>"
+                            Str += "<font color=""darkblue"">" & get_user_full_name(Col.UserNumber) & "</font><BR/>"
                         Next
                         DeleteItem.Remark = "<font color=""darkred"">You may not delete this variable. varialbe is being referenced as column in the following users dashboard settings: </font><BR/>" & Str
                         Count -= 1

@@ -36,18 +36,20 @@ Namespace eyeShare.Classes
         Err = 2
     End Enum
 
-    ' objects.otype, the kind of a message object.
+    ' The object type codes of Conditions_Array and objects (Conditions.GetObjectTypeName): message
+    ' objects are 1 to 6, rule objects begin at 7.
     Public Enum Objecttype
         Messageobject = 1
-        targetaddress = 2
-        Subject = 3
-        Body = 4
+        Subject = 2
+        Body = 3
+        targetaddress = 6
     End Enum
     Public Enum OBJECTSEQ
         messagesource = 1
-        targetaddress = 2
-        messagesubject = 3
-        messagebody = 4
+        messagesubject = 2
+        messagebody = 3
+        targetaddress = 6
+        ruletype = 7
     End Enum
 
     ' Public_Subs.NotificationResult as Notification sets it.

@@ -28,7 +28,7 @@ Namespace eyeShare.Classes
         ''' <summary>An incident as the dialogs look it up by number.</summary>
         Public Class IncidentLoader
             Public Name, Classification As String
-            Public Type, ObjectNumber, ClassNumber As Integer
+            Public Number, Type, ObjectNumber, ClassNumber As Integer
             Public IsProblem As Boolean
         End Class
 
@@ -164,7 +164,7 @@ Namespace eyeShare.Classes
                     conn.Open()
                     Using rd As SqlDataReader = cmd.ExecuteReader()
                         While rd.Read()
-                            IncidentListLoader(rd("Number")) = New IncidentLoader With {.Name = rd("Object_Name").ToString(), .Type = Val(rd("Object_Type").ToString()),
+                            IncidentListLoader(rd("Number")) = New IncidentLoader With {.Number = rd("Number"), .Name = rd("Object_Name").ToString(), .Type = Val(rd("Object_Type").ToString()),
                                 .Classification = rd("Class_Name").ToString(), .ObjectNumber = Val(rd("Host_number").ToString()),
                                 .ClassNumber = Val(rd("Class_number").ToString()), .IsProblem = rd("IsProblem").ToString() = "True" OrElse rd("IsProblem").ToString() = "1"}
                         End While

@@ -45,7 +45,7 @@ Namespace WSRenvelin
             MyBase.New
             ' Default endpoint. Assigning Url before a call redirects every operation and is
             ' subject to the credential rule in the Url setter.
-            Me.Url = "http://license-server.example/WSProxy/Service.asmx"
+            Me.Url = Global.miviro.My.MySettings.Default.miviro_WSRenvelin_Service
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 Me.UseDefaultCredentials = true
                 Me.useDefaultCredentialsSetExplicitly = false
