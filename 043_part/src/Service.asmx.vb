@@ -118,6 +118,10 @@ Public Class Service
 
         MSGReceived("GAASIPAddress") = BrilaVik_IP_ADDR
         MSGReceived("From") = Source
+        MSGReceived("Device") = Device
+        MSGReceived("Classification") = Classification
+        MSGReceived("Info") = Info
+        MSGReceived("State") = State
 
         If BrilaVik_IP_ADDR = "" Then
             writelog(1, "Missing brilaVik Server IP address")
