@@ -144,7 +144,7 @@ namespace WorkflowDesigner
 
         public string GetXoml(string name)
         {
-            DataTable dataSet = this.RunQuery(Queries.GetXomlByName1 + name + Queries.GetXomlByName2);
+            DataTable dataSet = this.RunQuery(Queries.GetXomlByName1 + Escape(name) + Queries.GetXomlByName2);
             if (dataSet == null || dataSet.Rows.Count != 1)
             {
                 return string.Empty;
@@ -207,7 +207,7 @@ namespace WorkflowDesigner
             DataTable dataSet;
             int? workflowFound = null;
 
-            string sqlQuery = string.Format(Queries.GetWorkflowByNameAndType, name, (int)wfType);
+            string sqlQuery = string.Format(Queries.GetWorkflowByNameAndType, Escape(name), (int)wfType);
              dataSet = RunQuery(sqlQuery);
 
             if (dataSet != null && dataSet.Rows.Count != 0)
@@ -241,17 +241,17 @@ namespace WorkflowDesigner
             {
                 switch (state)
                 {
-                    case ActivityLibrary.DataState.insert:
+                    case ActivityLibrary.DataState.Added:
                         InsertCodeActivityList(workflowId, activityName, compiledAssemblyId);
 
                         break;
 
-                    case ActivityLibrary.DataState.delete:
+                    case ActivityLibrary.DataState.Deleted:
                         DeleteCodeActivity(activityName, workflowId);
 
                         break;
 
-                    case ActivityLibrary.DataState.edit:
+                    case ActivityLibrary.DataState.Modified:
                         UpdateCodeActivityList(workflowId, activityName, compiledAssemblyId);
 
                         break;
@@ -316,16 +316,22 @@ namespace WorkflowDesigner
 
         public int SaveNewWorkflow(string name, string description, string xoml, int status, string details, int CreatedUserId, string creationDate, WorkflowType wfType, int categoryId)
         {
-            string sqlQuery = string.Format(Queries.SaveNewWorkflow, name, description, xoml, status, details, creationDate, creationDate, CreatedUserId, CreatedUserId, (int)wfType, categoryId);
+            string sqlQuery = string.Format(Queries.SaveNewWorkflow, Escape(name), Escape(description), xoml, status, Escape(details), creationDate, creationDate, CreatedUserId, CreatedUserId, (int)wfType, categoryId);
             this.RunNonQuery(sqlQuery);
             return GetMaxWorkflowId();
         }
 
         public void SaveExistingWorkflow(string name, string description, string xoml, int pnumber, int status, string details, int modifiedUserId, string modificationDate)
         {
-            string sqlQuery = string.Format(Queries.SaveExistingWorkflow, name, description, xoml, status, details, modifiedUserId, modificationDate, pnumber);
+            string sqlQuery = string.Format(Queries.SaveExistingWorkflow, Escape(name), Escape(description), xoml, status, Escape(details), modifiedUserId, modificationDate, pnumber);
             this.RunNonQuery(sqlQuery);
 
+        }
+
+        /// <summary>Doubles single quotes so a value can sit inside a quoted SQL literal.</summary>
+        private static string Escape(string value)
+        {
+            return value == null ? null : value.Replace("'", "''");
         }
 
         #region IDisposable Members

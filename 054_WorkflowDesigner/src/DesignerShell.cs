@@ -1703,7 +1703,7 @@ namespace WorkflowDesigner
                             }
                         }
                     }
-                    else
+                    else if (ifNode.ChildNodes.Count == 2)
                     {
                         int ifEmptyId = -1;
                         int ifNotEmptyId = -1;
