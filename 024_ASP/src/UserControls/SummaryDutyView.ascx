@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeBehind="SummaryDutyView.ascx.cs" Inherits="SummaryDutyView" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="SummaryDutyView" %>
 <%@ Register Assembly="Telerik.Web.UI" Namespace="Telerik.Web.UI" TagPrefix="telerik" %>
 <link href="../Style/BlueTable.css" rel="Stylesheet" />
 <link href="../Style/Grid.css" rel="stylesheet" type="text/css" />

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="Actions.ascx.cs" Inherits="Actions" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="Actions" %>
 <%@ Register Assembly="Syncfusion.Tools.Web" Namespace="Syncfusion.Web.UI.WebControls.Tools"
     TagPrefix="cc1" %>
 <cc1:ToolBar ID="tbActions" runat="server" CustomCSS="../../Style/Office2003BlueToolBar.css"

@@ -1,7 +1,7 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="ShiftScheduling.ascx.cs" Inherits="ShiftScheduling" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="ShiftScheduling" %>
 <%@ Register Assembly="Telerik.Web.UI" Namespace="Telerik.Web.UI" TagPrefix="telerik" %>
-<%@ Register Assembly="Syncfusion.Shared.Web" Namespace="Syncfusion.Web.UI.WebControls.Shared" TagPrefix="syncfusion" %>
-<%@ Register Assembly="Lorlano.Net" Namespace="Lorlano.Net" TagPrefix="lorlano" %>
+<%@ Register Assembly="Syncfusion.Tools.Web" Namespace="Syncfusion.Web.UI.WebControls.Shared" TagPrefix="syncfusion" %>
+<%@ Register Assembly="LorlanoNet" Namespace="Lorlano.Net" TagPrefix="lorlano" %>
 <%@ Register Src="~/UserControls/Toolbars/SchedulerTypes.ascx" TagName="SchedulerTypes" TagPrefix="uc" %>
 <%@ Register Src="~/UserControls/Toolbars/SchedulerActions.ascx" TagName="SchedulerActions" TagPrefix="uc" %>
 <%@ Register Src="~/UserControls/AppointmetQuickEdit.ascx" TagName="AppointmetQuickEdit" TagPrefix="uc" %>
@@ -67,6 +67,7 @@
 <tr valign="top" >
     <td>
             <asp:Panel ID="pnlSched" runat="server" Width="100%" BorderColor="Red">
+    <table cellpadding="0" cellspacing="0" width="100%"><tr><td style="vertical-align:top"><div><div>
     <asp:Label ID="lblFromDate" runat="server" /> -
     <asp:Label ID="lblToDate" runat="server" />
         </div>            

@@ -1,4 +1,4 @@
-<%@ Control Language="C#" AutoEventWireup="true" CodeFile="About.ascx.cs" Inherits="About" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="About" %>
 <table class="Login" cellspacing="0" cellpadding="0" style="width: 400px;" border="0">
     <tr>
         <td class="GrayTopLeftHeader">
