@@ -355,7 +355,10 @@ Public Class Form1
 
         Try
             Dim rdic As Dictionary(Of String, String) 'This queue holds messages from actign to the eyeShareserverservice indicating that the message has been sent to renvelin.
-            While SendServerAcknowledgeMessageQueue.Count > 0
+            ' Only what waits at this tick is tried, so a failed item waits for the next tick.
+            Dim waiting As Integer = SendServerAcknowledgeMessageQueue.Count
+            While waiting > 0
+                waiting -= 1
                 rdic = DirectCast(SendServerAcknowledgeMessageQueue.Dequeue, Dictionary(Of String, String))
                 Dim Acknowledge As String = ""
                 rdic("ReplayMode") = "AlertSent" 'This queue tells eyeShareserverservice to reply 

@@ -49,7 +49,7 @@ namespace Syncfusion.Windows.Forms.Tools
     /// <summary>One ribbon tab: a panel that holds the tab's tool strips.</summary>
     public partial class ToolStripTabItem : ToolStripButton
     {
-        public partial class TabPanel : Panel { public Point ScrollPosition { get; set; } }
+        public partial class TabPanel : Panel { public int ScrollPosition { get; set; } }
         public TabPanel Panel { get; } = new TabPanel { Dock = DockStyle.Fill };
         public int Position { get; set; }
     }
@@ -101,6 +101,7 @@ namespace Syncfusion.Windows.Forms.Tools
         }
 
         public RibbonHeader Header { get; }
+        [System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Content)]
         public OfficeMenu OfficeMenu { get; } = new OfficeMenu();
         public RibbonSystemText SystemText { get; } = new RibbonSystemText();
         public Font CaptionFont { get; set; }
