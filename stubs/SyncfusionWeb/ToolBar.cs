@@ -27,7 +27,8 @@ namespace Syncfusion.Web.UI.WebControls.Tools
         public string CustomCSS { get; set; }
         public string ClientObjectId { get; set; }
         public bool EnableCallbacks { get; set; }
-        public string DefaultItemLook { get; set; }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public ToolBarItemLookDefault DefaultItemLook { get; set; }
 
         [PersistenceMode(PersistenceMode.InnerProperty)]
         public ToolBarItemCollection Items { get { return items; } }
@@ -63,7 +64,7 @@ namespace Syncfusion.Web.UI.WebControls.Tools
                 {
                     continue;
                 }
-                ToolBarItemLook look = itemLooks.Find(item.Look ?? DefaultItemLook);
+                ToolBarItemLook look = itemLooks.Find(item.Look) ?? DefaultItemLook;
                 ToolBarItemLookCSSSet css = look == null ? null : (item.Disabled ? look.StateDataActive : look.StateDataDefault);
                 writer.AddAttribute(HtmlTextWriterAttribute.Class, css == null ? "toolbarItem" : css.ItemCSSClass);
                 writer.AddAttribute(HtmlTextWriterAttribute.Title, item.ToolTip ?? "");
@@ -132,10 +133,11 @@ namespace Syncfusion.Web.UI.WebControls.Tools
     public class ToolBarItemLook
     {
         public string ID { get; set; }
-        public ToolBarItemLookCSSSet StateDataActive { get; set; }
-        public ToolBarItemLookCSSSet StateDataPushed { get; set; }
-        public ToolBarItemLookCSSSet StateDataDefault { get; set; }
-        public ToolBarItemLookCSSSet StateDataHover { get; set; }
+        // Markup sets their classes as sub-properties (CSSClassSet-ItemCSSClass), so each state exists.
+        public ToolBarItemLookCSSSet StateDataActive { get; set; } = new ToolBarItemLookCSSSet();
+        public ToolBarItemLookCSSSet StateDataPushed { get; set; } = new ToolBarItemLookCSSSet();
+        public ToolBarItemLookCSSSet StateDataDefault { get; set; } = new ToolBarItemLookCSSSet();
+        public ToolBarItemLookCSSSet StateDataHover { get; set; } = new ToolBarItemLookCSSSet();
     }
 
     public class ToolBarItemLookDefault : ToolBarItemLook { }
@@ -156,6 +158,7 @@ namespace Syncfusion.Web.UI.WebControls.Tools
             public string ItemCSSClass { get; set; }
             public string TextCellCSSClass { get; set; }
             public string TextCSSClass { get; set; }
+            public ToolBarItemLookCSSSet CSSClassSet { get { return this; } }
         }
 
         public class DefaultToolBarItemLookCSSSetActive : ToolBarItemLookCSSSet { }
