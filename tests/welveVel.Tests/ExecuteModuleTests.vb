@@ -81,6 +81,15 @@ Public Class ExecuteModuleTests
     End Sub
 
     <Fact>
+    Public Sub ARegistryValueIsQueriedAndDeleted()
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\Tests").SetValue("Owner", "operations")
+        Dim value As New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"RegistryKey", "HKEY_LOCAL_MACHINE"}, {"Path", "SOFTWARE\brilaVik\Tests\Owner"}}
+        Assert.Contains("<Result>operations</Result>", Run("RegistryQuery", value)("ExecutionResult"))
+        Run("RegistryDelete", value)
+        Assert.Contains("<Error>No such key</Error>", Run("RegistryQuery", value)("ExecutionResult"))
+    End Sub
+
+    <Fact>
     Public Sub AMissingFileIsAnError()
         Dim result = Run("ReadFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", "/tmp/welvevel-none.txt"}})
         Assert.Contains("<Error>", result("ExecutionResult"))
