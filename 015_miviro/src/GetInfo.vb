@@ -17,7 +17,7 @@ Module GetInfo
         Dim objrd As SqlClient.SqlDataReader
         ' When opendb returns False, the query is skipped and the default set above is returned.
         ' The other lookups in this module follow the same rule.
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' CheckDeleted limits the match to non-deleted accounts, so a deleted user then gives
             ' "". Without it, deleted accounts are named too.
             If CheckDeleted Then
@@ -46,7 +46,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT uname, lname , fname  FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -77,7 +77,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Reads every non-deleted account and compares "fname lname" in code. When several
             ' accounts share a full name, the last one read wins. No match gives 0. Column 0 is
             ' taken as the user number.
@@ -105,7 +105,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Only non-deleted accounts match the login name. Column 0 is the user number, and 0
             ' means no match.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where uname  =  '" & cont(objectn) & "' and deleted = 0", connection)
@@ -130,7 +130,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -158,7 +158,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -183,7 +183,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -207,7 +207,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -231,7 +231,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -255,7 +255,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -279,7 +279,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -303,7 +303,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Column 1 of users_groups is the group name.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM users_groups where ugnumber = @ugnumber", connection)
             objcommand.Parameters.AddWithValue("@ugnumber", objectn)
@@ -328,7 +328,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM users_groups where ugname = @ugname", connection)
             objcommand.Parameters.AddWithValue("@ugname", objectn)
             objrd = objcommand.ExecuteReader()
@@ -352,7 +352,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM modules_groups where mgnumber = @mgnumber", connection)
             objcommand.Parameters.AddWithValue("@mgnumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -377,7 +377,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM duty where dnumber = @dnumber", connection)
             objcommand.Parameters.AddWithValue("@dnumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -400,7 +400,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM duty where dname = @dname", connection)
             objcommand.Parameters.AddWithValue("@dname", objectn)
             objrd = objcommand.ExecuteReader()
@@ -423,7 +423,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Deleted modules are still named here. The number, description, IP and port lookups
             ' skip deleted modules.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM modules where  mnumber = @mnumber", connection)
@@ -448,7 +448,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             get_module_number = 0
             ' Only non-deleted modules match the name. No match gives 0, and so does a failed
             ' connection through the function's default.
@@ -474,7 +474,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM modules where deleted = 0 and mnumber = @mnumber", connection)
             objcommand.Parameters.AddWithValue("@mnumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -497,7 +497,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM modules where deleted = 0 and mnumber = @mnumber", connection)
             objcommand.Parameters.AddWithValue("@mnumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -520,7 +520,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM modules where deleted = 0 and mnumber = @mnumber", connection)
             objcommand.Parameters.AddWithValue("@mnumber", objectn)
             objrd = objcommand.ExecuteReader()
@@ -543,7 +543,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Only workflows with WorkflowType 0 match. get_actionplan_number matches any type. No
             ' match or no connection gives 0.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM plans where name  =  '" & cont(WorkflowName) & "' and WorkflowType = 0", connection)
@@ -632,7 +632,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT hname FROM hosts where hnumber = @hnumber", connection)
             objcommand.Parameters.AddWithValue("@hnumber", objectn)
             Try
@@ -662,7 +662,7 @@ Module GetInfo
         Dim objrd As SqlClient.SqlDataReader
         ' The default is set before the connection is tried, so a failed connection also gives 0.
         get_device_type = 0
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM hosts where hnumber = @hnumber", connection)
             objcommand.Parameters.AddWithValue("@hnumber", objectn)
             Try
@@ -690,7 +690,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Column 1 of Classifications_type is the name, the same column
             ' get_classification_name reads.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM Classifications_type where cnumber = @cnumber", connection)
@@ -725,7 +725,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Dim mtempval As Integer
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             Try
                 objcommand = New SqlClient.SqlCommand("SELECT olevel from objects where otype = 1 and tname = '" & cont(from) & "'", connection)
                 objrd = objcommand.ExecuteReader()
@@ -769,7 +769,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             get_device_level = 0
             objcommand = New SqlClient.SqlCommand("SELECT * FROM hosts where hname = '" & cont(objectn) & "'", connection)
             Try
@@ -794,7 +794,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             get_device_number_level = 0
             objcommand = New SqlClient.SqlCommand("SELECT * FROM hosts where hnumber = '" & objectn & "'", connection)
             Try
@@ -822,7 +822,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             GetDeviceNumber = 0
             ' tp selects the device type: 0 and 1 filter on that devicetype, and 3 ignores it. Any
             ' other value leaves objcommand unset, so ExecuteReader throws; the error is logged
@@ -861,7 +861,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             get_class_number = 0
             ' Does the same lookup as get_classification_number. No match gives 0.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM classifications_type where cname = '" & cont(objectn) & "'", connection)
@@ -891,7 +891,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Returns "" when no classification has the number.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM Classifications_type where cnumber = " & objectn, connection)
             Try
@@ -919,7 +919,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             get_classification_number = 0
             objcommand = New SqlClient.SqlCommand("SELECT * FROM Classifications_type where  cname = '" & cont(objectn) & "'", connection)
             Try
@@ -949,7 +949,7 @@ Module GetInfo
         Dim objrd As SqlClient.SqlDataReader
         ' Matches on both name and type. No match gives 0.
         get_object_number = 0
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM objects where tname = '" & cont(objectn) & "' and otype = " & tp, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -976,7 +976,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM objects where onumber =" & objectn, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1006,7 +1006,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM objects where tname = @tname and otype = " & objecttype, connection)
             objcommand.Parameters.AddWithValue("@tname", objectname)
             Try
@@ -1036,7 +1036,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM objects where onumber =" & objectn, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1067,7 +1067,7 @@ Module GetInfo
         Dim objrd As SqlClient.SqlDataReader
         ' 0 stands for "no incident found" as well as for a stored state of 0.
         get_incident_state = 0
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT state1 FROM incidents where Number =" & objectn, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1095,7 +1095,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         get_incident_Name = ""
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT Object_Name, Class_Name FROM incidents where Number =" & objectn, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1128,7 +1128,7 @@ Module GetInfo
         ' 0.
         Dim mtmp As Array = Split(objectn, " - ")
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT Number FROM incidents where object_name = @object_name and class_name = @class_name", connection)
                 objcommand.Parameters.AddWithValue("@object_name", Trim(mtmp(0)))
                 objcommand.Parameters.AddWithValue("@class_name", Trim(mtmp(1)))
@@ -1156,7 +1156,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT Number FROM incidents where object_name = '" & cont(Name) & "' and class_name = '" & cont(Classification) & "' and Object_Type = " & Type, connection)
                 Try
                     objrd = objcommand.ExecuteReader()
@@ -1192,7 +1192,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM log where eventnumber = @eventnumber and status = 2", connection)
             objcommand.Parameters.AddWithValue("@eventnumber", eventnumber)
             Try
@@ -1223,7 +1223,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TBL_Remarks where HistoryID = @HistoryID", connection)
             objcommand.Parameters.AddWithValue("@HistoryID", HistoryID)
             Try
@@ -1254,7 +1254,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM log where eventnumber = @eventnumber and status = 2 and unumber <> " & usernumber & " order by number DESC", connection)
             objcommand.Parameters.AddWithValue("@eventnumber", eventnumber)
             Try
@@ -1286,7 +1286,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM log where ( eventnumber = @eventnumber or eventnumber = @eventnumber0 ) and status = 3", connection)
             objcommand.Parameters.AddWithValue("@eventnumber", eventnumber)
             ' Event numbers may be stored with a leading zero, so both forms are matched. Example:
@@ -1318,7 +1318,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT Object_Name FROM Incidents where Number = " & Number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1346,7 +1346,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT Class_Name FROM Incidents where Number = " & Number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1373,7 +1373,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Checks one problem-incident link and returns its State.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TBL_Problems_Array where pnumber = " & pnumber & " and incident_number = " & Number, connection)
             Try
@@ -1404,7 +1404,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' No row gives "", and get_object_name_global passes that straight through.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TBL_Problems where pnumber = " & pnumber, connection)
             Try
@@ -1432,7 +1432,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Returns 0 when no problem has the name. When names repeat, the first row returned
             ' wins.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TBL_Problems where name = @name", connection)
@@ -1463,7 +1463,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TBL_Problems where pnumber = " & pnumber, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1490,7 +1490,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM Incidents where Number = " & incident_number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1519,7 +1519,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Does the same lookup as GetProblemNumber and gives 0 when no problem has the name.
             objcommand = New SqlClient.SqlCommand("SELECT Pnumber FROM TBL_Problems where Name = @Name", connection)
             objcommand.Parameters.AddWithValue("@Name", Name)
@@ -1548,7 +1548,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' With tp = 1 the update runs before the read, so the caller gets the new value.
             ' Example: 41 is stored; the call raises it to 42 and returns 42. Any other tp only
             ' reads.
@@ -1582,7 +1582,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Column 1 of TimeFrames is the name. No match gives "".
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TimeFrames where tnumber = @tnumber", connection)
             objcommand.Parameters.AddWithValue("@tnumber", objectn)
@@ -1608,7 +1608,7 @@ Module GetInfo
         Dim objrd As SqlClient.SqlDataReader
         ' The result is a string, "0" when no time frame has the name.
         get_TimeFrame_number = "0"
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM TimeFrames where name  =  '" & cont(objectn) & "'", connection)
             objrd = objcommand.ExecuteReader()
             If objrd.Read Then
@@ -1629,7 +1629,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT timezone FROM TimeFrames where tnumber  =  " & TimeZoneNumber, connection)
             objrd = objcommand.ExecuteReader()
             If objrd.Read Then
@@ -1658,7 +1658,7 @@ Module GetInfo
             Dim objcommand As SqlClient.SqlCommand
             Dim connection As New SqlClient.SqlConnection(connectionstring)
             Dim objrd As SqlClient.SqlDataReader
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT * FROM TimeFrames where tnumber  =  '" & timeFrameID & "'", connection)
                 objrd = objcommand.ExecuteReader()
                 If objrd.Read Then
@@ -1730,7 +1730,7 @@ Module GetInfo
                 Dim QueryKnowledgebase As SqlClient.SqlCommand
                 Dim connection As New SqlClient.SqlConnection(connectionstring)
                 Dim objrd As SqlClient.SqlDataReader
-                If opendb(connection) = True Then
+                If opendb(connection) = 1 Then
                     ' create and run query
                     QueryKnowledgebase = New SqlClient.SqlCommand("SELECT Number FROM TBL_Incidents_Solutions where ((Type = 0 or type = 1 or type = 2) and objectnumber = " & IncidentNumber & ") or (type = 3 and objectnumber = " & Incident.ObjectNumber & ") or (type = 4 and objectnumber = " & Incident.ObjectNumber & ") or (type = 6 and objectnumber =  " & Incident.ClassNumber & ") or (type = 7) ", connection)
                     objrd = QueryKnowledgebase.ExecuteReader()
@@ -1762,7 +1762,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim mlist As New ArrayList
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' The argument goes through get_problem_number_by_incident, so it is used as an
             ' incident number. The list holds every incident linked to that incident's problem. An
             ' incident with no row yields problem number 0, and the rows with pnumber 0 are
@@ -1795,7 +1795,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM Incidents where Number = " & incident_number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1826,7 +1826,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM Incidents where Number = " & incident_number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1856,7 +1856,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' The numbers 999999 and 999998 are answered without a lookup, as types "6" and "7".
             ' Get_ModuleName names them CMD Line and Web Service. objectn is untyped, so both the
             ' Integer 999999 and the string "999999" match.
@@ -1906,7 +1906,7 @@ Module GetInfo
         get_module_number_by_type = 0
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM modules where deleted = 0 and mtype = " & objectn, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -1934,7 +1934,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             Try
@@ -1962,7 +1962,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM accounts where unumber = @unumber", connection)
             objcommand.Parameters.AddWithValue("@unumber", objectn)
             Try
@@ -1992,7 +1992,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Any workflow type matches. When names repeat, the row the database returns first
                 ' wins. GetWorkflowID returns the highest number instead.
                 objcommand = New SqlClient.SqlCommand("SELECT PNumber FROM plans where name  =  '" & cont(objectn) & "'", connection)
@@ -2021,7 +2021,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT Name FROM plans where pnumber  =  " & objectn, connection)
                 objrd = objcommand.ExecuteReader()
                 If objrd.Read Then
@@ -2048,7 +2048,7 @@ Module GetInfo
         get_template_number = 0
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Returns 0 when no template has the name.
             objcommand = New SqlClient.SqlCommand("SELECT * FROM templates where tname  =  '" & cont(objectn) & "'", connection)
             objrd = objcommand.ExecuteReader()
@@ -2072,7 +2072,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         AlertWithKnowledgeBase = False
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             ' Row number 1 of settings holds the global switches. The flag is True only when the
             ' stored value is 1, and the escalation flags below read the same row the same way.
             QuerySettings = New SqlClient.SqlCommand("SELECT AlertWithSolution FROM settings where number = 1", connection)
@@ -2099,7 +2099,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         EmailCurrentEscalation = False
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             QuerySettings = New SqlClient.SqlCommand("SELECT EmailCurrentEscalation FROM settings where number = 1", connection)
             objrd = QuerySettings.ExecuteReader()
             If objrd.Read Then
@@ -2124,7 +2124,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         SMSCurrentEscalation = False
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             QuerySettings = New SqlClient.SqlCommand("SELECT SMSCurrentEscalation FROM settings where number = 1", connection)
             objrd = QuerySettings.ExecuteReader()
             If objrd.Read Then
@@ -2149,7 +2149,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         VoiceCurrentEscalation = False
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             QuerySettings = New SqlClient.SqlCommand("SELECT VoiceCurrentEscalation FROM settings where number = 1", connection)
             objrd = QuerySettings.ExecuteReader()
             If objrd.Read Then
@@ -2174,7 +2174,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         EmailPreviousEscalation = False
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             QuerySettings = New SqlClient.SqlCommand("SELECT EmailPreviousEscalation FROM settings where number = 1", connection)
             objrd = QuerySettings.ExecuteReader()
             If objrd.Read Then
@@ -2199,7 +2199,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         EmailFutureEscalation = False
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             QuerySettings = New SqlClient.SqlCommand("SELECT EmailFutureEscalation FROM settings where number = 1", connection)
             objrd = QuerySettings.ExecuteReader()
             If objrd.Read Then
@@ -2225,7 +2225,7 @@ Module GetInfo
         Dim mlist As New ArrayList
         Dim objrd, objrd2 As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' For each problem this incident is linked to, the incident's own number is added
                 ' once if any incident of that problem has state1 = 3. Example: incident 12 is
                 ' linked to problems 4 and 9, and only problem 9 has a state-3 incident; the
@@ -2267,7 +2267,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns "" when no condition has the number.
                 objcommand = New SqlClient.SqlCommand("SELECT * FROM Conditions where number = @number", connection)
                 objcommand.Parameters.AddWithValue("@number", objectn)
@@ -2294,7 +2294,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns 0 when no condition has the name.
                 objcommand = New SqlClient.SqlCommand("SELECT * FROM Conditions where name = @name", connection)
                 objcommand.Parameters.AddWithValue("@name", objectn)
@@ -2324,7 +2324,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns "" when no global parameter has the number.
                 objcommand = New SqlClient.SqlCommand("SELECT name FROM TBL_Global_Parameters where number = @number", connection)
                 objcommand.Parameters.AddWithValue("@number", objectn)
@@ -2352,7 +2352,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns 0 when no global parameter has the name.
                 objcommand = New SqlClient.SqlCommand("SELECT number FROM TBL_Global_Parameters where name = @name", connection)
                 objcommand.Parameters.AddWithValue("@name", objectn)
@@ -2554,7 +2554,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Only sites with status 0 match. No match gives 0.
                 objcommand = New SqlClient.SqlCommand("SELECT * FROM sites where status = 0 and name = @name", connection)
                 objcommand.Parameters.AddWithValue("@name", sitename)
@@ -2583,7 +2583,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT site FROM accounts where  unumber = " & usernumber, connection)
                 objrd = objcommand.ExecuteReader()
                 If objrd.Read Then
@@ -2612,7 +2612,7 @@ Module GetInfo
         Dim Temp As Boolean = False
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT Deleted FROM accounts where unumber = @unumber", connection)
                 objcommand.Parameters.AddWithValue("@unumber", UserNumber)
                 objrd = objcommand.ExecuteReader()
@@ -2643,7 +2643,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT * FROM incidents where Number = " & incident_number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -2673,7 +2673,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns the raw "R,G,B" text, and "" when there is no account.
                 objcommand = New SqlClient.SqlCommand("SELECT UserColor FROM accounts where unumber =" & usernumber, connection)
                 objrd = objcommand.ExecuteReader()
@@ -2696,7 +2696,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT UserColor FROM accounts where unumber =" & usernumber, connection)
                 objrd = objcommand.ExecuteReader()
                 If objrd.Read Then
@@ -2737,7 +2737,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns the color of the account with the highest unumber, deleted accounts
                 ' included.
                 objcommand = New SqlClient.SqlCommand("SELECT UserColor FROM accounts order by unumber DESC", connection)
@@ -2857,7 +2857,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT dashboardmode FROM accounts where unumber =" & UserNumber, connection)
                 objrd = objcommand.ExecuteReader()
                 If objrd.Read Then
@@ -2887,7 +2887,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 ' Returns 0 when the rule has no row or the query fails.
                 objcommand = New SqlClient.SqlCommand("SELECT ronumber FROM rules where rnumber =" & RuleNumber, connection)
                 objrd = objcommand.ExecuteReader()
@@ -2913,7 +2913,7 @@ Module GetInfo
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
         Try
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT ActiveDirectoryID from accounts where unumber = " & UserNumber, connection)
                 objrd = objcommand.ExecuteReader()
                 If objrd.Read Then
@@ -2971,7 +2971,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT host_number FROM Incidents where Number = " & Number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -2999,7 +2999,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT class_number FROM Incidents where Number = " & Number, connection)
             Try
                 objrd = objcommand.ExecuteReader()
@@ -3050,7 +3050,7 @@ Module GetInfo
             Dim objcommand As SqlClient.SqlCommand
             Dim connection As New SqlClient.SqlConnection(connectionstring)
             Dim objrd As SqlClient.SqlDataReader
-            If opendb(connection) = True Then
+            If opendb(connection) = 1 Then
                 objcommand = New SqlClient.SqlCommand("SELECT number FROM Incidents where object_name = @object_name and class_name = @class_name", connection)
                 objcommand.Parameters.AddWithValue("@object_name", ObjectName)
                 objcommand.Parameters.AddWithValue("@class_name", Classification)
@@ -3277,7 +3277,7 @@ Module GetInfo
         Dim objcommand As SqlClient.SqlCommand
         Dim connection As New SqlClient.SqlConnection(connectionstring)
         Dim objrd As SqlClient.SqlDataReader
-        If opendb(connection) = True Then
+        If opendb(connection) = 1 Then
             objcommand = New SqlClient.SqlCommand("SELECT timezone FROM sites where number =" & SiteNumber, connection)
             objrd = objcommand.ExecuteReader()
             If objrd.Read Then
