@@ -160,7 +160,7 @@ Public Class KnowledgeBaseControl
                         delitem.Enabled = False
                         delitem.WorkflowCount = workflows.Count
                         Dim reference As String = ""
-                        For Each workflow In workflows
+                        For Each workflow As String In workflows
                             reference += "<font color=""darkblue"">" & workflow & "</font><BR/>"
                         Next
                         delitem.Remark = "<font color=""darkred"">You may not delete this knowledge base. this knowledge base is being referenced by the following workflows: </font><BR/>" & reference
