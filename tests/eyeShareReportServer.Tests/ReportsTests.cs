@@ -43,6 +43,11 @@ public class ReportsTests
     private static T NewPage<T>() where T : Page, new()
     {
         T page = new T();
+        // The request a page processes, as ProcessRequest hands it.
+        typeof(Page).GetField("_context", Members).SetValue(page, HttpContext.Current);
+        typeof(Page).GetField("_application", Members).SetValue(page, HttpContext.Current.Application);
+        typeof(Page).GetField("_response", Members).SetValue(page, HttpContext.Current.Response);
+        typeof(Page).GetField("_request", Members).SetValue(page, HttpContext.Current.Request);
         foreach (FieldInfo field in typeof(T).GetFields(Members).Where(f => typeof(Control).IsAssignableFrom(f.FieldType) && !f.IsStatic))
         {
             Control control = (Control)Activator.CreateInstance(field.FieldType);
