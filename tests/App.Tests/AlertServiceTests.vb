@@ -35,6 +35,17 @@ Public Class AlertServiceTests
         Return Xml.Linq.XElement.Parse(site.Get("Service.asmx/" & method, query)).Value
     End Function
 
+    ''' <summary>The recorded value, waiting a few seconds for the engine's row under a loaded machine.</summary>
+    Private Shared Function RecordedSoon(ByVal subjectOrFrom As String, ByVal column As String) As Object
+        Dim value As Object = Recorded(subjectOrFrom, column)
+        For i As Integer = 1 To 20
+            If value IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(500)
+            value = Recorded(subjectOrFrom, column)
+        Next
+        Return value
+    End Function
+
     Private Shared Function Recorded(ByVal subjectOrFrom As String, ByVal column As String) As Object
         Using connection As New SqlConnection("Data Source=127.0.0.1,1433;Initial Catalog=brilaVik;User ID=sa;Password=sa")
             Using command As New SqlCommand("SELECT " & column & " FROM engine_messages WHERE Subject = @p OR MsgFrom = @p", connection)
@@ -49,7 +60,7 @@ Public Class AlertServiceTests
     Public Sub EmailAlertReachesTheEngine()
         Dim subject As String = "Disk full " & Guid.NewGuid().ToString("N")
         Assert.Equal("0", Answer("BrilaVikWebService_Email_Format", "127.0.0.1", "web form", "admins", subject, "C: at 95%", "<b>C:</b>"))
-        Assert.Equal(999998, CInt(Recorded(subject, "ModuleNumber")))
+        Assert.Equal(999998, CInt(RecordedSoon(subject, "ModuleNumber")))
         Assert.Equal("C: at 95%", Recorded(subject, "Body"))
         Assert.Contains("OriginalBody=<b>C:</b>" & vbLf, CStr(Recorded(subject, "Params")))
     End Sub
@@ -58,7 +69,7 @@ Public Class AlertServiceTests
     Public Sub IncidentAlertReachesTheEngineWithItsDetails()
         Dim source As String = "monitor " & Guid.NewGuid().ToString("N")
         Assert.Equal("0", Answer("BrilaVikWebService_Incident_Format", "127.0.0.1", source, "host7", "disk", "C: full", "down"))
-        Dim params As String = CStr(Recorded(source, "Params"))
+        Dim params As String = CStr(RecordedSoon(source, "Params"))
         Assert.Contains("ModuleNumber=999998" & vbLf, params)
         Assert.Contains("Device=host7" & vbLf, params)
         Assert.Contains("Classification=disk" & vbLf, params)
