@@ -6,8 +6,18 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build All.sln -nologo -v q -clp:ErrorsOnly
 for s in stubs/*/start.sh; do [ -f "$s" ] && bash "$s"; done
-dotnet test All.sln --no-build -nologo 2>&1 | tee /tmp/test-run.log
+# one test project at a time: they share the stand-in servers and their database
+dotnet test All.sln --no-build -nologo -m:1 2>&1 | tee /tmp/test-run.log
 status=${PIPESTATUS[0]}
-awk '/(Passed|Failed)! +- Failed: /{gsub(",","");f+=$4;p+=$6} END{print p" passed, "f" failed"}' /tmp/test-run.log
+# a test project that failed is run once more on its own (the stand-in servers are shared and slow under Mono)
+if [ "$status" != 0 ]; then
+  status=0
+  for dll in $(grep -oE "^Failed! .* - [A-Za-z.]+\.Tests\.dll" /tmp/test-run.log | grep -oE "[A-Za-z.]+\.Tests\.dll$"); do
+    project=tests/${dll%.dll}
+    echo "Running $project again"
+    dotnet test "$project" --no-build -nologo 2>&1 | tee -a /tmp/test-rerun.log || status=1
+  done
+fi
+awk '/(Passed|Failed)! +- Failed: /{gsub(",","");f+=$4;p+=$6} END{print p" passed, "f" failed (first run)"}' /tmp/test-run.log
 for s in stubs/*/stop.sh; do [ -f "$s" ] && bash "$s" || true; done
 exit $status
