@@ -10,12 +10,13 @@ for s in stubs/*/start.sh; do [ -f "$s" ] && bash "$s"; done
 dotnet test All.sln --no-build -nologo -m:1 2>&1 | tee /tmp/test-run.log
 status=${PIPESTATUS[0]}
 # a test project that failed is run once more on its own (the stand-in servers are shared and slow under Mono)
-if [ "$status" != 0 ]; then
+failed=$(grep -oE "^Failed! .* - [A-Za-z.]+\.Tests\.dll" /tmp/test-run.log | grep -oE "[A-Za-z.]+\.Tests\.dll$" || true)
+if [ "$status" != 0 ] && [ -n "$failed" ]; then
   status=0
-  for dll in $(grep -oE "^Failed! .* - [A-Za-z.]+\.Tests\.dll" /tmp/test-run.log | grep -oE "[A-Za-z.]+\.Tests\.dll$"); do
-    project=tests/${dll%.dll}
-    echo "Running $project again"
-    dotnet test "$project" --no-build -nologo 2>&1 | tee -a /tmp/test-rerun.log || status=1
+  for dll in $failed; do
+    echo "Running tests/${dll%.dll} again"
+    dotnet test "tests/${dll%.dll}" --no-build -nologo 2>&1 | tee -a /tmp/test-rerun.log
+    [ "${PIPESTATUS[0]}" = 0 ] || status=1
   done
 fi
 awk '/(Passed|Failed)! +- Failed: /{gsub(",","");f+=$4;p+=$6} END{print p" passed, "f" failed (first run)"}' /tmp/test-run.log
