@@ -9,10 +9,13 @@ for s in stubs/*/start.sh; do [ -f "$s" ] && bash "$s"; done
 # one test project at a time: they share the stand-in servers and their database
 dotnet test All.sln --no-build -nologo -m:1 2>&1 | tee /tmp/test-run.log
 status=${PIPESTATUS[0]}
-# a test project that failed is run once more on its own (the stand-in servers are shared and slow under Mono)
+# a test project that failed is run once more on its own, on freshly started stand-in servers (they are
+# shared, and a write lock left by one project's session can hold up the next)
 failed=$(grep -oE "^Failed! .* - [A-Za-z.]+\.Tests\.dll" /tmp/test-run.log | grep -oE "[A-Za-z.]+\.Tests\.dll$" || true)
 if [ "$status" != 0 ] && [ -n "$failed" ]; then
   status=0
+  for s in stubs/*/stop.sh; do [ -f "$s" ] && bash "$s" || true; done
+  for s in stubs/*/start.sh; do [ -f "$s" ] && bash "$s"; done
   for dll in $failed; do
     echo "Running tests/${dll%.dll} again"
     dotnet test "tests/${dll%.dll}" --no-build -nologo 2>&1 | tee -a /tmp/test-rerun.log
