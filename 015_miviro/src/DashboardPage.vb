@@ -28,6 +28,28 @@ Public Class DashboardPage
 
     End Sub
 
+    ''' <summary>Reads the user's dashboard settings, columns, severities and event names, then builds the grid and the active logs tab.</summary>
+    Private Sub Init()
+        LoadDashboardSettings()
+        LoadColumnsDetails()
+        LoadDashboardSeverites()
+        LoadEventNames()
+        DashboardGridControl = New DashboardGrid
+        DashboardGridControl.Dock = DockStyle.Fill
+        SplitContainer2.Panel1.Controls.Add(DashboardGridControl)
+        Dim ActiveLogsTabCtrl As New DetailedActiveLogsControl("")
+        ActiveLogsTabCtrl.Dock = DockStyle.Fill
+        ActiveLogsTab.Controls.Add(ActiveLogsTabCtrl)
+        ActiveLogsTab.Tag = ActiveLogsTabCtrl
+    End Sub
+
+    Private Sub Dashboard_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        DashboardGridControl.LoadSettings()
+        show_dashboard()
+        UpdateCharts()
+        Timer2.Enabled = True
+    End Sub
+
     Public Sub ReloadDashboardData()
         ' The grid is reloaded before the charts are rebuilt.
         DashboardGridControl.ReloadData("")

@@ -58,6 +58,14 @@ Namespace eyeShare.Classes
         OK = 2
     End Enum
 
+    ' modules.Mtype of an SMS server and its Voicerepeat when it sends through a command (Modules.save).
+    Public Enum Mte
+        LinkToInformationRecording = 2
+    End Enum
+    Public Enum ModuleVoiceContainer
+        MainInformation = 1
+    End Enum
+
     Public Enum EXomlValidationStatus
         XomlIsOK
         XomlNotCompiled
