@@ -70,32 +70,19 @@ Public Class ScomModuleTests
 End Class
 
 ''' <summary>
-''' The engine's side: a fresh Operations Manager stand-in, the module's host, opened through 048 and
-''' inited with the console's row of a SCOM module; records what the module calls back.
+''' The engine's side, with a fresh Operations Manager stand-in, inited with the console's row of a SCOM
+''' module.
 ''' </summary>
-Public Class EngineSide
-
-    Public ReadOnly Received As New List(Of SerializableDictionary)
-    Public ReadOnly [Module] As ModuleProxy.ModuleServiceProxy
+Partial Public Class EngineSide
 
     Public Sub New()
         If Directory.Exists(Path.Combine(ManagementGroup.Root, "scom1")) Then Directory.Delete(Path.Combine(ManagementGroup.Root, "scom1"), True)
         ManagementGroup.Install("scom1")
         briraTra.AsynchronousSocketListener.StartListening()
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        [Module] = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11112", "",
-            Function(message)
-                SyncLock Received
-                    Received.Add(message)
-                End SyncLock
-                Return "ok"
-            End Function)
-        Dim init As New InitData
-        init.SetDictionary(New Dictionary(Of String, String) From {
+        Open("11112", New Dictionary(Of String, String) From {
             {"ModuleNumber", "12"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"},
             {"ModulePOP3", "LAB"}, {"ModulePOP3User", "scomuser"}, {"ModulePOP3Pass", "secret"},
             {"ModuleSMTP", "scom1"}, {"ModuleSMTPOut", "1"}, {"Voicetype", "0"}, {"Voicetypes", "CustomField1"}})
-        Assert.Equal("12", [Module].Init(init)("ModuleNumber"))
         Assert.Equal(60000, briraTra.brilaVikSystemCenterServer.PollingInterval)
     End Sub
 End Class

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Messaging
 Imports IBM.WMQ
 Imports ModuleComm.Commons.DataContracts
 Imports Xunit
@@ -57,6 +58,32 @@ Public Class MqModuleTests
     End Sub
 
     <Fact>
+    Public Sub MsmqMessagesReachTheEngineAndTheOutQueue()
+        Directory.CreateDirectory(Path.Combine(MessageQueue.Root, "private$", "alerts.in"))
+        Directory.CreateDirectory(Path.Combine(MessageQueue.Root, "private$", "alerts.out"))
+        symeZo.symeZo.QueueType = 1
+        symeZo.symeZo.InQueueName = ".\private$\alerts.in"
+        symeZo.symeZo.OutQueueName = ".\private$\alerts.out"
+        Try
+            Call New MessageQueue(".\private$\alerts.in").Send("Backlog on ORDERS")
+            symeZo.Engine.timer3()
+            Assert.Equal("Backlog on ORDERS", engine.Received.Single()("Body"))
+            engine.Module.DoAction(New SerializableDictionary From {{"Body", "Drain ORDERS"}, {"Tag", "(#23#)"}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+            symeZo.Engine.timer4()
+            Dim landed = New MessageQueue(".\private$\alerts.out").GetAllMessages().Single()
+            landed.Formatter = New XmlMessageFormatter(New String() {"System.String,mscorlib"})
+            Assert.Equal("Drain ORDERS", landed.Body)
+            symeZo.Engine.timer6()
+            Assert.Equal("AlertSent", engine.Received.Last()("ReplayMode"))
+        Finally
+            symeZo.symeZo.QueueType = 0
+            symeZo.symeZo.InQueueName = "IN.Q"
+            symeZo.symeZo.OutQueueName = "OUT.Q"
+            Directory.Delete(MessageQueue.Root, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnreachableMsmqBacksOff()
         symeZo.symeZo.QueueType = 1
         Try
@@ -70,13 +97,9 @@ Public Class MqModuleTests
 End Class
 
 ''' <summary>
-''' The engine's side: an empty QM1, the module's host, opened through 048 and inited with the
-''' console's row of an IBM MQ module; records what the module calls back.
+''' The engine's side, with an empty QM1, inited with the console's row of an IBM MQ module.
 ''' </summary>
-Public Class EngineSide
-
-    Public ReadOnly Received As New List(Of SerializableDictionary)
-    Public ReadOnly [Module] As ModuleProxy.ModuleServiceProxy
+Partial Public Class EngineSide
 
     Public Sub New()
         Dim manager As String = Path.Combine(MQQueueManager.Root, "QM1")
@@ -84,19 +107,9 @@ Public Class EngineSide
         Directory.CreateDirectory(Path.Combine(manager, "IN.Q"))
         Directory.CreateDirectory(Path.Combine(manager, "OUT.Q"))
         symeZo.AsynchronousSocketListener.StartListening()
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        [Module] = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11109", "",
-            Function(message)
-                SyncLock Received
-                    Received.Add(message)
-                End SyncLock
-                Return "ok"
-            End Function)
-        Dim init As New InitData
-        init.SetDictionary(New Dictionary(Of String, String) From {
+        Open("11109", New Dictionary(Of String, String) From {
             {"ModuleNumber", "13"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"},
             {"ModulePOP3", "QM1"}, {"ModulePOP3User", "IN.Q"}, {"ModuleSMTP", "127.0.0.1"},
             {"ModuleSMTPOut", "SYSTEM.DEF.SVRCONN"}, {"Voicetype", "0"}, {"Voicetypes", "OUT.Q"}})
-        Assert.Equal("13", [Module].Init(init)("ModuleNumber"))
     End Sub
 End Class

@@ -97,26 +97,12 @@ Public Class ExecuteModuleTests
 End Class
 
 ''' <summary>
-''' The engine's side: the module's host, opened through 048 and inited; records what the module calls
-''' back.
+''' The engine's side, inited with the console's row of an executor module.
 ''' </summary>
-Public Class EngineSide
-
-    Public ReadOnly Received As New List(Of SerializableDictionary)
-    Public ReadOnly [Module] As ModuleProxy.ModuleServiceProxy
+Partial Public Class EngineSide
 
     Public Sub New()
         welveVel.AsynchronousSocketListener.StartListening()
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        [Module] = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11106", "",
-            Function(message)
-                SyncLock Received
-                    Received.Add(message)
-                End SyncLock
-                Return "ok"
-            End Function)
-        Dim init As New InitData
-        init.SetDictionary(New Dictionary(Of String, String) From {{"ModuleNumber", "6"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"}})
-        Assert.Equal("6", [Module].Init(init)("ModuleNumber"))
+        Open("11106", New Dictionary(Of String, String) From {{"ModuleNumber", "6"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"}})
     End Sub
 End Class
