@@ -1,5 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Threading
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("miviro.Tests")>
+
 
 Namespace eyeShare.Classes
 
@@ -32,7 +34,16 @@ Namespace eyeShare.Classes
             Public IsProblem As Boolean
         End Class
 
-        Public connectionstring As String
+        ' The database the engine names; files that import DashboardDataProvider's members read the same value as its
+        ' ConnectionString, so both names are one.
+        Public Property connectionstring As String
+            Get
+                Return eyeShareDAL.DashboardDataProvider.ConnectionString
+            End Get
+            Set(value As String)
+                eyeShareDAL.DashboardDataProvider.ConnectionString = value
+            End Set
+        End Property
         Public engineInstance As EngineProxy.EngineServiceProxy
         Public eyeShareSettings As New SystemSettings
         Public Recover_ENCR As New EyeShare_Encr.EyeShare_Encr
@@ -44,7 +55,10 @@ Namespace eyeShare.Classes
         Public LoggedInUserName, userfirstname, userlastname, userrolename As String
         Public productkey As String = ""
         Public LicenseMode As String = ""
-        Public LicenseInstalled, eyeShareFreeEdition, ServerKeepAlive, TutorialsShow, ViewAllIncidents As Boolean
+        Public LicenseInstalled, eyeShareFreeEdition, TutorialsShow, ViewAllIncidents As Boolean
+        ' Server.ServerCommunicateion reaches the engine only while this is on; the dashboard's refresh turns it off
+        ' when the engine fails and back on when it answers again.
+        Public ServerKeepAlive As Boolean = True
         Public BottomPanelView As Boolean = True
         Public eyeShareServerIP As String = ""
         Public eyeShareServerPort As String = "11000"
