@@ -1,6 +1,7 @@
 // Stand-in for System.Workflow.ComponentModel.Serialization (Windows Workflow Foundation 3): the XOML
 // markup serializer. It writes an activity tree as XOML (one element per activity, x:Name, and each
-// settable property whose value differs from a new activity's as an attribute) and reads it back.
+// settable property as an attribute: an activity type's own properties unless null or at their
+// [DefaultValue], WF3's only where they differ from a new activity's) and reads it back.
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Globalization;
@@ -71,8 +72,14 @@ namespace System.Workflow.ComponentModel.Serialization
             foreach (PropertyInfo property in SerializableProperties(type))
             {
                 TypeConverter converter = TypeDescriptor.GetConverter(property.PropertyType);
-                string value = converter.ConvertToInvariantString(property.GetValue(activity, null));
-                if (value == null || (fresh != null && value == converter.ConvertToInvariantString(property.GetValue(fresh, null))))
+                object raw = property.GetValue(activity, null);
+                string value = converter.ConvertToInvariantString(raw);
+                DefaultValueAttribute defaultValue = (DefaultValueAttribute)Attribute.GetCustomAttribute(property, typeof(DefaultValueAttribute));
+                if (raw == null || (defaultValue != null && Equals(defaultValue.Value, raw)))
+                    continue;
+                // WF3's own properties are dependency properties, written when set; an activity
+                // type's plain properties are written whatever their value.
+                if (property.DeclaringType.Assembly == typeof(Activity).Assembly && fresh != null && value == converter.ConvertToInvariantString(property.GetValue(fresh, null)))
                     continue;
                 writer.WriteAttributeString(property.Name, value);
             }

@@ -13,7 +13,7 @@ public class XomlTests
     public void WorkflowOfActivitiesRoundTripsThroughXoml()
     {
         var workflow = new SequentialWorkflowActivity { Name = "Workflow1" };
-        var ping = new Ping { Name = "ping1", Timeout = System.TimeSpan.FromSeconds(30) };
+        var ping = new Ping { Name = "ping1", TimeInSeconds = 30 };
         var ifElse = new IfElseActivity { Name = "ifElse1" };
         var branch = new IfElseBranchActivity { Name = "branch1" };
         branch.Activities.Add(new ReturnValue { Name = "returnValue1", Value = "Success", UseStoredValue = true, Type = ActivityLibrary.ValueType.StoredValue });

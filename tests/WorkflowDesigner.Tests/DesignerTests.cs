@@ -112,4 +112,34 @@ public class DesignerTests
         Assert.Contains("cannot have an empty branch (sequenceActivity2)", Verify(reopened));
         reopened.Hide();
     }
+
+    // A loaded workflow: a wait, then an IfElse with one branch that starts with a ReturnValue.
+    static string OneBranchIfElse(bool returnValueIsValid)
+    {
+        var workflow = new SequentialWorkflowActivity { Name = "Workflow1" };
+        workflow.Activities.Add(new ActivityLibrary.Wait { Name = "wait1" });
+        var ifElse = new IfElseActivity { Name = "ifElseActivity1" };
+        var branch = new IfElseBranchActivity { Name = "ifElseBranchActivity1" };
+        branch.Activities.Add(new ActivityLibrary.ReturnValue { Name = "returnValue1", Value = "Success", UseBranchWhenTimeout = true, IsValid = returnValueIsValid });
+        ifElse.Activities.Add(branch);
+        workflow.Activities.Add(ifElse);
+        var xoml = new System.IO.StringWriter();
+        using (var writer = System.Xml.XmlWriter.Create(xoml))
+            new System.Workflow.ComponentModel.Serialization.WorkflowMarkupSerializer().Serialize(writer, workflow);
+        return xoml.ToString();
+    }
+
+    [Fact]
+    public void VerifiesAOneBranchIfElseAndFlagsAnActivityWithInvalidInput()
+    {
+        DesignerShell shell = Open(new DesignerShell("one branch", "", OneBranchIfElse(true), Connection, Toolbox, WorkflowType.General));
+        Assert.StartsWith("Workflow status: OK", Verify(shell));
+        shell.Hide();
+
+        shell = Open(new DesignerShell("one branch", "", OneBranchIfElse(false), Connection, Toolbox, WorkflowType.General));
+        string verification = Verify(shell);
+        Assert.Contains("1 error(s)", verification);
+        Assert.Contains("The input data in activity returnValue1 is invalid", verification);
+        shell.Hide();
+    }
 }
