@@ -11,3 +11,7 @@ BEGIN
     SELECT * FROM dbo.DutyTimeFrames WHERE DutyId = @dutyId ORDER BY TimeFrameIndex;
 END
 GO
+
+-- A fresh install has no directory connected, and the console then sets sign-in to its own hash ("eyeShare",
+-- SettingsControl's disablebuttons), one of the methods the sites' Login pages check.
+UPDATE dbo.TBL_Settings SET [Value] = 'eyeShare' WHERE [Name] = 'ActiveDirectoryAuthentication';

@@ -1,13 +1,16 @@
 using System;
+using System.Collections;
 using System.Data;
 
 namespace eyeShareService.DataEntities
 {
     /// <summary>
-    /// Common part of the typed tables of the data sets: rows of type TRow, columns by name.
+    /// Common part of the typed tables of the data sets: rows of type TRow, columns by name. A collection of
+    /// its rows, so that a paged GridView bound to the table counts them (Mono takes a data source that is
+    /// enumerable as it is, before asking it for its list).
     /// </summary>
     [Serializable]
-    public abstract class TypedDataTable<TRow> : TypedTableBase<TRow> where TRow : DataRow
+    public abstract class TypedDataTable<TRow> : TypedTableBase<TRow>, ICollection where TRow : DataRow
     {
         private readonly Func<DataRowBuilder, TRow> newRow;
 
@@ -25,6 +28,21 @@ namespace eyeShareService.DataEntities
         public TRow this[int index]
         {
             get { return (TRow)Rows[index]; }
+        }
+
+        void ICollection.CopyTo(Array array, int index)
+        {
+            Rows.CopyTo(array, index);
+        }
+
+        bool ICollection.IsSynchronized
+        {
+            get { return false; }
+        }
+
+        object ICollection.SyncRoot
+        {
+            get { return Rows; }
         }
 
         protected DataColumn AddColumn(string name, Type type)

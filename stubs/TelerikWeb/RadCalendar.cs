@@ -28,20 +28,47 @@ namespace Telerik.Web.UI
         public DateTime Date { get; set; }
     }
 
+    /// <summary>A day drawn in its own style: a date, or with Repeatable "Today" the current day.</summary>
     public class RadCalendarDay
     {
+        private readonly TableItemStyle itemStyle = new TableItemStyle();
+
         public string Repeatable { get; set; }
         public DateTime Date { get; set; }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public TableItemStyle ItemStyle { get { return itemStyle; } }
+
+        public bool IsDay(DateTime day)
+        {
+            return Repeatable == "Today" ? day == DateTime.Today : day == Date.Date;
+        }
     }
 
+    /// <summary>Names of the page's client functions the calendar calls.</summary>
+    public class CalendarClientEvents
+    {
+        /// <summary>Called with the day's link before it posts back; returning false cancels.</summary>
+        public string OnDateClick { get; set; }
+    }
+
+    [ParseChildren(true)]
     public class RadCalendar : WebControl, IPostBackEventHandler
     {
         public event EventHandler<SelectedDatesEventArgs> SelectionChanged;
         public event EventHandler<DefaultViewChangedEventArgs> DefaultViewChanged;
 
         private readonly List<RadDate> selectedDates = new List<RadDate>();
+        private readonly List<RadCalendarDay> specialDays = new List<RadCalendarDay>();
+        private readonly CalendarClientEvents clientEvents = new CalendarClientEvents();
 
         public RadCalendar() : base(HtmlTextWriterTag.Table) { }
+
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public List<RadCalendarDay> SpecialDays { get { return specialDays; } }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public CalendarClientEvents ClientEvents { get { return clientEvents; } }
+        public bool ShowRowHeaders { get; set; }
+        public FirstDayOfWeek FirstDayOfWeek { get; set; }
 
         public IList<RadDate> SelectedDates { get { return selectedDates; } }
 
@@ -77,18 +104,20 @@ namespace Telerik.Web.UI
                 for (int i = 0; i < 7; i++, day = day.AddDays(1))
                 {
                     bool selected = selectedDates.Exists(d => d.Date.Date == day);
-                    writer.AddAttribute(HtmlTextWriterAttribute.Class, selected ? "rcSelected" : (day.Month == first.Month ? "" : "rcOtherMonth"));
+                    RadCalendarDay special = specialDays.Find(d => d.IsDay(day));
+                    writer.AddAttribute(HtmlTextWriterAttribute.Class, (selected ? "rcSelected" : (day.Month == first.Month ? "" : "rcOtherMonth")) + (special == null ? "" : " " + special.ItemStyle.CssClass));
                     writer.RenderBeginTag(HtmlTextWriterTag.Td);
-                    Link(writer, day.Day.ToString(), "day|" + day.Ticks);
+                    Link(writer, day.Day.ToString(), "day|" + day.Ticks, clientEvents.OnDateClick);
                     writer.RenderEndTag();
                 }
                 writer.RenderEndTag();
             }
         }
 
-        private void Link(HtmlTextWriter writer, string html, string argument)
+        private void Link(HtmlTextWriter writer, string html, string argument, string onClick = null)
         {
-            writer.AddAttribute(HtmlTextWriterAttribute.Href, "javascript:" + Page.ClientScript.GetPostBackEventReference(this, argument));
+            writer.AddAttribute(HtmlTextWriterAttribute.Href, "javascript:" + (string.IsNullOrEmpty(onClick) ? "" : "if (" + onClick + "(this, null) !== false) ")
+                + Page.ClientScript.GetPostBackEventReference(this, argument));
             writer.RenderBeginTag(HtmlTextWriterTag.A);
             writer.Write(html);
             writer.RenderEndTag();
@@ -117,7 +146,16 @@ namespace Telerik.Web.UI
         public string DisplayDateFormat { get; set; }
     }
 
-    /// <summary>A date picker: a text box holding the date in DateFormat.</summary>
+    /// <summary>The time list of a date/time picker: times Interval apart, in Columns.</summary>
+    public class TimeView
+    {
+        public int Columns { get; set; }
+        public TimeSpan Interval { get; set; }
+        public CultureInfo Culture { get; set; }
+    }
+
+    /// <summary>A date picker: an HTML date input holding the date.</summary>
+    [ParseChildren(true), ValidationProperty("SelectedDate")]
     public class RadDatePicker : WebControl, IPostBackDataHandler
     {
         private readonly RadDateInput dateInput = new RadDateInput();
@@ -131,8 +169,11 @@ namespace Telerik.Web.UI
 
         public DateTime MinDate { get; set; }
         public DateTime MaxDate { get; set; }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
         public RadDateInput DateInput { get { return dateInput; } }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
         public RadCalendar Calendar { get { return calendar; } }
+        public CultureInfo Culture { get; set; }
         public string Skin { get; set; }
         public bool EnableEmbeddedSkins { get; set; }
 
@@ -153,6 +194,12 @@ namespace Telerik.Web.UI
             writer.AddAttribute(HtmlTextWriterAttribute.Name, UniqueID);
             writer.AddAttribute(HtmlTextWriterAttribute.Id, ClientID + "_dateInput");
             writer.AddAttribute(HtmlTextWriterAttribute.Type, this is RadDateTimePicker ? "datetime-local" : "date");
+            RadDateTimePicker withTime = this as RadDateTimePicker;
+            if (withTime != null && withTime.TimeView.Interval > TimeSpan.Zero)
+            {
+                writer.AddAttribute("step", ((int)withTime.TimeView.Interval.TotalSeconds).ToString());
+            }
+            writer.AddAttribute("min", MinDate.ToString(this is RadDateTimePicker ? "yyyy-MM-ddTHH:mm" : "yyyy-MM-dd", CultureInfo.InvariantCulture));
             writer.AddAttribute(HtmlTextWriterAttribute.Value, SelectedDate.HasValue ? SelectedDate.Value.ToString(this is RadDateTimePicker ? "yyyy-MM-ddTHH:mm" : "yyyy-MM-dd", CultureInfo.InvariantCulture) : "");
             writer.RenderBeginTag(HtmlTextWriterTag.Input);
             writer.RenderEndTag();
@@ -169,5 +216,11 @@ namespace Telerik.Web.UI
         void IPostBackDataHandler.RaisePostDataChangedEvent() { }
     }
 
-    public class RadDateTimePicker : RadDatePicker { }
+    public class RadDateTimePicker : RadDatePicker
+    {
+        private readonly TimeView timeView = new TimeView();
+
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public TimeView TimeView { get { return timeView; } }
+    }
 }

@@ -83,6 +83,28 @@ namespace Telerik.Web.UI
         public TimeSlot TimeSlot { get; private set; }
     }
 
+    /// <summary>Settings of the month view.</summary>
+    public class MonthView
+    {
+        public MonthView() { VisibleAppointmentsPerDay = int.MaxValue; }
+
+        public bool AdaptiveRowHeight { get; set; }
+        /// <summary>No slot of the month view posts back an insert.</summary>
+        public bool ReadOnly { get; set; }
+        public bool ShowResourceHeaders { get; set; }
+        /// <summary>The most appointments drawn in one day.</summary>
+        public int VisibleAppointmentsPerDay { get; set; }
+        public string HeaderDateFormat { get; set; }
+    }
+
+    /// <summary>Settings of the week view.</summary>
+    public class WeekView
+    {
+        /// <summary>The format of each day's column header.</summary>
+        public string ColumnHeaderDateFormat { get; set; }
+    }
+
+    [ParseChildren(true)]
     public class RadScheduler : DataBoundControl, IPostBackEventHandler
     {
         public event EventHandler<AppointmentUpdateEventArgs> AppointmentUpdate;
@@ -92,6 +114,10 @@ namespace Telerik.Web.UI
         public event EventHandler<TimeSlotCreatedEventArgs> TimeSlotCreated;
 
         private readonly List<Appointment> appointments = new List<Appointment>();
+        private readonly MonthView monthView = new MonthView();
+        private readonly WeekView weekView = new WeekView();
+        private DateTime selectedDate = DateTime.Today;
+        private SchedulerViewType selectedView = SchedulerViewType.DayView;
 
         public RadScheduler()
         {
@@ -108,16 +134,21 @@ namespace Telerik.Web.UI
         public string DataStartField { get; set; }
         public string DataEndField { get; set; }
         public string DataSubjectField { get; set; }
+        /// <summary>Kept across postbacks (in control state) also with the view state off.</summary>
         public DateTime SelectedDate
         {
-            get { return (DateTime)(ViewState["SelectedDate"] ?? DateTime.Today); }
-            set { ViewState["SelectedDate"] = value.Date; }
+            get { return selectedDate; }
+            set { selectedDate = value.Date; }
         }
         public SchedulerViewType SelectedView
         {
-            get { return (SchedulerViewType)(ViewState["SelectedView"] ?? SchedulerViewType.DayView); }
-            set { ViewState["SelectedView"] = value; }
+            get { return selectedView; }
+            set { selectedView = value; }
         }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public MonthView MonthView { get { return monthView; } }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public WeekView WeekView { get { return weekView; } }
         public bool ReadOnly { get; set; }
         public Unit RowHeight { get; set; }
         public bool ShowAllDayRow { get; set; }
@@ -202,6 +233,24 @@ namespace Telerik.Web.UI
             }
         }
 
+        protected override void OnInit(EventArgs e)
+        {
+            base.OnInit(e);
+            Page.RegisterRequiresControlState(this);
+        }
+
+        protected override object SaveControlState()
+        {
+            return new Pair(selectedDate, selectedView);
+        }
+
+        protected override void LoadControlState(object state)
+        {
+            Pair pair = (Pair)state;
+            selectedDate = (DateTime)pair.First;
+            selectedView = (SchedulerViewType)pair.Second;
+        }
+
         protected override void OnPreRender(EventArgs e)
         {
             base.OnPreRender(e);
@@ -230,29 +279,49 @@ namespace Telerik.Web.UI
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "RadScheduler " + CssClass);
             writer.RenderBeginTag(HtmlTextWriterTag.Table);
             List<TimeSlot> slots = Slots().ToList();
+            bool month = SelectedView == SchedulerViewType.MonthView;
             int columns = SelectedView == SchedulerViewType.WeekView ? 7 : 1;
-            int rows = SelectedView == SchedulerViewType.MonthView ? slots.Count : 24;
+            int rows = month ? slots.Count : 24;
+            if (!month && (columns == 7 || ShowHeader))
+            {
+                writer.RenderBeginTag(HtmlTextWriterTag.Tr);
+                writer.RenderBeginTag(HtmlTextWriterTag.Th);
+                writer.RenderEndTag();
+                for (int c = 0; c < columns; c++)
+                {
+                    writer.AddAttribute(HtmlTextWriterAttribute.Class, "rsHeader");
+                    writer.RenderBeginTag(HtmlTextWriterTag.Th);
+                    writer.WriteEncodedText(VisibleRangeStart.AddDays(c).ToString(WeekView.ColumnHeaderDateFormat ?? "D", Culture));
+                    writer.RenderEndTag();
+                }
+                writer.RenderEndTag();
+            }
+            bool readOnly = ReadOnly || (month && MonthView.ReadOnly);
             for (int r = 0; r < rows; r++)
             {
                 writer.RenderBeginTag(HtmlTextWriterTag.Tr);
                 writer.AddAttribute(HtmlTextWriterAttribute.Class, "rsHeader");
                 writer.RenderBeginTag(HtmlTextWriterTag.Th);
-                writer.WriteEncodedText(SelectedView == SchedulerViewType.MonthView ? slots[r].Start.ToString("d", Culture) : slots[r].Start.ToString("HH:mm", Culture));
+                writer.WriteEncodedText(month ? slots[r].Start.ToString("d", Culture) : slots[r].Start.ToString("HH:mm", Culture));
                 writer.RenderEndTag();
                 for (int c = 0; c < columns; c++)
                 {
                     TimeSlot slot = slots[c * (SelectedView == SchedulerViewType.WeekView ? 24 : 0) + r];
                     writer.AddAttribute(HtmlTextWriterAttribute.Class, "rsSlot " + slot.CssClass);
                     writer.AddStyleAttribute(HtmlTextWriterStyle.Height, RowHeight.ToString());
-                    if (!ReadOnly)
+                    if (!readOnly)
                     {
-                        writer.AddAttribute(HtmlTextWriterAttribute.Onclick, Page.ClientScript.GetPostBackEventReference(this, "insert|" + slot.Start.Ticks));
+                        // The page's client handler may refuse the click (returning false).
+                        writer.AddAttribute(HtmlTextWriterAttribute.Onclick, (string.IsNullOrEmpty(OnClientTimeSlotClick) ? "" : "if (" + OnClientTimeSlotClick + "(this, event) !== false) ")
+                            + Page.ClientScript.GetPostBackEventReference(this, "insert|" + slot.Start.Ticks));
                     }
                     writer.RenderBeginTag(HtmlTextWriterTag.Td);
+                    int shown = 0;
                     foreach (SchedulerAppointmentContainer container in Controls.OfType<SchedulerAppointmentContainer>())
                     {
                         Appointment a = container.Appointment;
-                        if (a.Start < slot.End && a.End > slot.Start && (a.Start >= slot.Start || slot.Start == VisibleRangeStart || slot.Start.TimeOfDay == TimeSpan.Zero))
+                        if (a.Start < slot.End && a.End > slot.Start && (a.Start >= slot.Start || slot.Start == VisibleRangeStart || slot.Start.TimeOfDay == TimeSpan.Zero)
+                            && (!month || shown++ < MonthView.VisibleAppointmentsPerDay))
                         {
                             container.CssClass = "rsApt";
                             container.ToolTip = a.ToolTip;

@@ -11,6 +11,9 @@ using System.Web;
 using System.Web.Hosting;
 using Xunit;
 
+// The site's own application domain is not started while other tests set up a request in this one.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 /// <summary>
 /// The site served as stubs/WebServer serves it, in the state that a licensed start leaves (the
 /// engine stand-in refuses the licence, so the test sets that state itself): its pages render.
@@ -61,13 +64,14 @@ public class MainPageTests
         return match.Success ? WebUtility.HtmlDecode(match.Groups[1].Value) : "";
     }
 
-    [Fact(Skip = "ShiftScheduling.ascx sets RadCalendar/RadScheduler inner properties (SpecialDays, ClientEvents, MonthView, WeekView, TimeView) that stubs/TelerikWeb lacks yet")]
+    [Fact]
     public void ListsTheDutiesOnTheMainPageAfterSigningIn()
     {
         string name = GsmDatabase.Unique("main");
         int user = GsmDatabase.AddUser(name, new eyeShare_Encr.eyeShare_Encr().ComputeHash("secret", "SHA512", null));
-        string duty = GsmDatabase.Unique("Duty ");
-        GsmDatabase.AddDuty(duty, user);
+        GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), user);
+        // The list shows its first page of duties by name.
+        string duty = (string)GsmDatabase.Scalar("SELECT TOP 1 Dname FROM dbo.Duty ORDER BY Dname");
         var client = new HttpClient(new HttpClientHandler { CookieContainer = new CookieContainer() }) { BaseAddress = new Uri(Prefix) };
 
         string login = client.GetStringAsync("Pages/Login.aspx").Result;

@@ -1,4 +1,5 @@
-<%@ Control Language="C#" AutoEventWireup="true" Inherits="GridViewDuty" %>
+<%@ Control Language="C#" AutoEventWireup="true" Inherits="GridViewDuty" ClassName="GridViewDutyControl" %>
+<%-- The built ASP/GridViewDuty.ascx.designer.cs holds the original compiled class under the default name. --%>
 <div style="padding-top:5px" align="center">
     <asp:Label ID="lblWelcomeMessage" runat="server" SkinID="Note" Text="Welcome to eyeShare shift management module. Below is the list of all available duties. 
         Click on a duty to view the shift assignment." />
