@@ -25,7 +25,7 @@ namespace EngineStandIn
     }
 
     [CallbackBehavior(ConcurrencyMode = ConcurrencyMode.Multiple, UseSynchronizationContext = false)]
-    public class ModuleLinks : EngineCallback, IEngineCallerContract
+    public partial class ModuleLinks : EngineCallback, IEngineCallerContract
     {
         const int CallerType = 3;
 
@@ -180,6 +180,7 @@ namespace EngineStandIn
             foreach (DataRow admin in Db.Query("SELECT email, Pnumber2, Pnumber1 FROM accounts WHERE role = 1 AND deleted = 0").Rows)
                 admins.Append("Email:" + admin[0] + "#$#Cell:" + admin[1] + "#$#Phone:" + admin[2] + "#$#");
             settings["AdminUsersList"] = admins.ToString();
+            TypeSettings(module, settings);
             return settings;
         }
 

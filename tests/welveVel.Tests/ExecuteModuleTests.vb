@@ -35,11 +35,12 @@ Public Class ExecuteModuleTests
         Throw New TimeoutException(body & " gave no result")
     End Function
 
-    <Fact>
-    Public Sub CSharpCodeRunsWithItsParameters()
-        Dim result = Run("SourceCode", New Dictionary(Of String, String) From {
-            {"Language", "CSharp"}, {"a", "2"}, {"b", "40"},
-            {"SourceCode", "namespace dValuate { public class EvalRunTime { public string Execute(int a, int b) { return ""sum "" + (a + b); } } }"}})
+    <Theory>
+    <InlineData("CSharp", "namespace dValuate { public class EvalRunTime { public string Execute(int a, int b) { return ""sum "" + (a + b); } } }")>
+    <InlineData("VBNET", "Namespace dValuate" & vbLf & "Public Class EvalRunTime" & vbLf & "Public Function Execute(ByVal a As Integer, ByVal b As Integer) As String" & vbLf &
+        "Return ""sum "" & (a + b)" & vbLf & "End Function" & vbLf & "End Class" & vbLf & "End Namespace")>
+    Public Sub UserCodeRunsWithItsParameters(ByVal language As String, ByVal source As String)
+        Dim result = Run("SourceCode", New Dictionary(Of String, String) From {{"Language", language}, {"a", "2"}, {"b", "40"}, {"SourceCode", source}})
         Assert.Equal("sum 42", result("ExecutionResult"))
         Assert.Contains(engine.Received, Function(m) m("LineNumber") = result("LineNumber") AndAlso m("ReplayMode") = "Executing")
     End Sub
@@ -102,6 +103,12 @@ End Class
 Partial Public Class EngineSide
 
     Public Sub New()
+        ' Mono's VB provider runs vbnc from the PATH: the stand-in of stubs/VBCompiler, as the module's start puts it there.
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not Directory.Exists(Path.Combine(root, "stubs", "VBCompiler"))
+            root = Path.GetDirectoryName(root)
+        End While
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(root, "stubs", "VBCompiler") & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
         welveVel.AsynchronousSocketListener.StartListening()
         Open("11106", New Dictionary(Of String, String) From {{"ModuleNumber", "6"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"}})
     End Sub
