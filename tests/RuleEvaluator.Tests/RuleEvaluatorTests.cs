@@ -80,7 +80,7 @@ public class RuleEvaluatorTests
             Exception error = Build();
             Assert.NotNull(error);
             Assert.Contains("Found cycle when tryin to add dependency from " + self + " to " + self, error.Message);
-            Assert.Contains("cycle", error.Message);
+            Assert.Matches("Found cycle when tryin to add dependency from (" + a + " to " + b + "|" + b + " to " + a + ")\\b", error.Message);
             var evaluator = RuleEvaluator.RuleEvaluator.Instance;
             Assert.Throws<Exception>(() => evaluator.EvaluateCondition(self, new Context()));
 
