@@ -97,7 +97,7 @@ namespace Infragistics.Win.UltraWinExplorerBar
         public UltraExplorerBarViewStyle ViewStyle { get; set; }
         public IUIElementCreationFilter CreationFilter { get; set; }
         public Appearance NavigationOverflowButtonAppearance { get; set; }
-        public Appearance NavigationSplitterAppearance { get; set; }
+        public Appearance NavigationSplitterAppearance { get; set; } = new Appearance();
         public Appearance NavigationOverflowButtonAreaAppearance { get; set; } = new Appearance();
         public Appearance Appearance { get; set; } = new Appearance();
         public DefaultableBoolean UseLargeGroupHeaderImages { get; set; }

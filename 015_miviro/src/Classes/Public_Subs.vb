@@ -80,7 +80,9 @@ Namespace eyeShare.Classes
         Public ManagementButtomColor As Color = Color.Black
         Public ManagementTextColor As Color = Color.White
         Public ScreenResolutionX As Integer = Screen.PrimaryScreen.Bounds.Width
-        Public WorkflowTree, ActiveLogsTree As Infragistics.Win.UltraWinTree.UltraTree
+        ' Off-screen trees that hold copies of the management's workflow and active-log branches for the dialogs.
+        Public WorkflowTree As New Infragistics.Win.UltraWinTree.UltraTree
+        Public ActiveLogsTree As New Infragistics.Win.UltraWinTree.UltraTree
 
         Public ServerDateTime As Date = Date.UtcNow
         Public DisplayServerDateTime As String
