@@ -1,9 +1,5 @@
 using System;
-using System.IO;
-using System.Net;
-using System.Text;
 using System.Text.RegularExpressions;
-using System.Threading;
 using ActivityLibrary.Classes;
 using Xunit;
 
@@ -28,29 +24,10 @@ public class WebServiceProxyTests
     public void InvokesMethodOfProxyBuiltFromServedWsdl()
     {
         string url = "http://127.0.0.1:18762/echo/";
-        using (var listener = new HttpListener())
+        using (WsdlServer.Serve(url, Wsdl, "application/soap+xml; charset=utf-8", request =>
+            "<soap:Envelope xmlns:soap=\"http://www.w3.org/2003/05/soap-envelope\"><soap:Body><EchoResponse xmlns=\"urn:echo\"><EchoResult>"
+            + Regex.Match(request, "<text>(.*)</text>").Groups[1].Value + "!</EchoResult></EchoResponse></soap:Body></soap:Envelope>"))
         {
-            listener.Prefixes.Add(url);
-            listener.Start();
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); } catch (Exception) { return; }
-                    string body = Wsdl.Replace("URL", url);
-                    if (context.Request.HttpMethod == "POST")
-                    {
-                        string text = Regex.Match(new StreamReader(context.Request.InputStream).ReadToEnd(), "<text>(.*)</text>").Groups[1].Value;
-                        body = "<soap:Envelope xmlns:soap=\"http://www.w3.org/2003/05/soap-envelope\"><soap:Body><EchoResponse xmlns=\"urn:echo\"><EchoResult>" + text + "!</EchoResult></EchoResponse></soap:Body></soap:Envelope>";
-                        context.Response.ContentType = "application/soap+xml; charset=utf-8";
-                    }
-                    byte[] bytes = Encoding.UTF8.GetBytes(body);
-                    context.Response.OutputStream.Write(bytes, 0, bytes.Length);
-                    context.Response.Close();
-                }
-            }) { IsBackground = true }.Start();
-
             var proxy = new WebServiceProxy(url, null, null);
             Assert.Equal("hi!", proxy.InvokeMethod("Echo", "hi"));
         }

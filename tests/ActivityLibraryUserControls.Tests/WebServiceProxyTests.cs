@@ -1,9 +1,5 @@
 using System;
-using System.IO;
-using System.Net;
-using System.Text;
 using System.Text.RegularExpressions;
-using System.Threading;
 using ActivityLibraryUserControls;
 using Xunit;
 
@@ -24,44 +20,15 @@ public class WebServiceProxyTests
   <wsdl:service name=""Calc""><wsdl:port name=""CalcSoap"" binding=""tns:CalcSoap""><soap:address location=""URL""/></wsdl:port></wsdl:service>
 </wsdl:definitions>";
 
-    // Serves the WSDL at ?WSDL and answers Add(a, b) with a + b.
-    static HttpListener Serve(string url)
-    {
-        var listener = new HttpListener();
-        listener.Prefixes.Add(url);
-        listener.Start();
-        new Thread(() =>
-        {
-            while (listener.IsListening)
-            {
-                HttpListenerContext context;
-                try { context = listener.GetContext(); } catch (Exception) { return; }
-                string body = Wsdl.Replace("URL", url);
-                if (context.Request.HttpMethod == "POST")
-                {
-                    string request = new StreamReader(context.Request.InputStream).ReadToEnd();
-                    int sum = int.Parse(Regex.Match(request, "<a>(\\d+)</a>").Groups[1].Value) + int.Parse(Regex.Match(request, "<b>(\\d+)</b>").Groups[1].Value);
-                    body = "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><AddResponse xmlns=\"urn:calc\"><AddResult>" + sum + "</AddResult></AddResponse></soap:Body></soap:Envelope>";
-                    context.Response.ContentType = "text/xml; charset=utf-8";
-                }
-                else if (context.Request.Url.Query.ToUpperInvariant() != "?WSDL")
-                {
-                    context.Response.StatusCode = 404;
-                    body = "";
-                }
-                byte[] bytes = Encoding.UTF8.GetBytes(body);
-                context.Response.OutputStream.Write(bytes, 0, bytes.Length);
-                context.Response.Close();
-            }
-        }) { IsBackground = true }.Start();
-        return listener;
-    }
-
     [Fact]
     public void BuildsProxyFromServedWsdlAndCallsIt()
     {
         string url = "http://127.0.0.1:18761/calc/";
-        using (var listener = Serve(url))
+        using (WsdlServer.Serve(url, Wsdl, "text/xml; charset=utf-8", request =>
+        {
+            int sum = int.Parse(Regex.Match(request, "<a>(\\d+)</a>").Groups[1].Value) + int.Parse(Regex.Match(request, "<b>(\\d+)</b>").Groups[1].Value);
+            return "<soap:Envelope xmlns:soap=\"http://schemas.xmlsoap.org/soap/envelope/\"><soap:Body><AddResponse xmlns=\"urn:calc\"><AddResult>" + sum + "</AddResult></AddResponse></soap:Body></soap:Envelope>";
+        }))
         {
             // The plain address fails, so the proxy retries with ?WSDL.
             var proxy = new WebServiceProxy(url, null, null);
