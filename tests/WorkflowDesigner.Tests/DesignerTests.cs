@@ -113,14 +113,16 @@ public class DesignerTests
         reopened.Hide();
     }
 
-    // A loaded workflow: a wait, then an IfElse with one branch that starts with a ReturnValue.
-    static string OneBranchIfElse(bool returnValueIsValid)
+    // A loaded workflow: C# code, a wait, then an IfElse with one branch that starts with a ReturnValue;
+    // when not valid, the code is not compiled and the ReturnValue's input is invalid.
+    static string LoadedWorkflow(bool valid)
     {
         var workflow = new SequentialWorkflowActivity { Name = "Workflow1" };
+        workflow.Activities.Add(new ActivityLibrary.CSharpCode { Name = "cSharpCode1", IsCompiled = valid, IsValid = true });
         workflow.Activities.Add(new ActivityLibrary.Wait { Name = "wait1" });
         var ifElse = new IfElseActivity { Name = "ifElseActivity1" };
         var branch = new IfElseBranchActivity { Name = "ifElseBranchActivity1" };
-        branch.Activities.Add(new ActivityLibrary.ReturnValue { Name = "returnValue1", Value = "Success", UseBranchWhenTimeout = true, IsValid = returnValueIsValid });
+        branch.Activities.Add(new ActivityLibrary.ReturnValue { Name = "returnValue1", Value = "Success", UseBranchWhenTimeout = true, IsValid = valid });
         ifElse.Activities.Add(branch);
         workflow.Activities.Add(ifElse);
         var xoml = new System.IO.StringWriter();
@@ -130,15 +132,17 @@ public class DesignerTests
     }
 
     [Fact]
-    public void VerifiesAOneBranchIfElseAndFlagsAnActivityWithInvalidInput()
+    public void VerifiesAOneBranchIfElseAndFlagsUncompiledCodeAndInvalidInput()
     {
-        DesignerShell shell = Open(new DesignerShell("one branch", "", OneBranchIfElse(true), Connection, Toolbox, WorkflowType.General));
+        ActivityLibrary.DAL.ConnectionString = Connection;
+        DesignerShell shell = Open(new DesignerShell("loaded", "", LoadedWorkflow(true), Connection, Toolbox, WorkflowType.General));
         Assert.StartsWith("Workflow status: OK", Verify(shell));
         shell.Hide();
 
-        shell = Open(new DesignerShell("one branch", "", OneBranchIfElse(false), Connection, Toolbox, WorkflowType.General));
+        shell = Open(new DesignerShell("loaded", "", LoadedWorkflow(false), Connection, Toolbox, WorkflowType.General));
         string verification = Verify(shell);
-        Assert.Contains("1 error(s)", verification);
+        Assert.Contains("2 error(s)", verification);
+        Assert.Contains("Code activity (cSharpCode1) must be compiled before saving the workflow.", verification);
         Assert.Contains("The input data in activity returnValue1 is invalid", verification);
         shell.Hide();
     }
