@@ -73,6 +73,7 @@ namespace Infragistics.Win.UltraWinEditors
         Appearance appearance;
         public UltraTextEditor()
         {
+            SetStyle(ControlStyles.SupportsTransparentBackColor, true);
             ButtonsRight = new EditorButtonsCollection(b => Controls.Add(b.CreateButton(Click_)));
             ButtonsLeft = new EditorButtonsCollection(b => { Controls.Add(b.CreateButton(Click_)); b.Button.Dock = DockStyle.Left; });
         }

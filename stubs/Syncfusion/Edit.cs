@@ -27,8 +27,10 @@ namespace Syncfusion.Windows.Forms.Edit
         public StatusPanel TextPanel { get; } = new StatusPanel();
     }
 
-    public partial class EditControl : TextBox
+    public partial class EditControl : TextBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public EditControl()
         {
             Multiline = true;

@@ -10,11 +10,13 @@ namespace Syncfusion.Windows.Forms.Tools
     public enum DockStyleEx { None, Top, Bottom, Left, Right, Fill }
     public enum ToolStripBorderStyle { None, Etched, StaticEdge }
 
-    public partial class ComboBoxAdv : ComboBox
+    public partial class ComboBoxAdv : ComboBox, System.ComponentModel.ISupportInitialize
     {
         public new ComboFlatStyle FlatStyle { get; set; }
         public bool IgnoreThemeBackground { get; set; }
         public VisualStyle Style { get; set; }
+        public void BeginInit() { }
+        public void EndInit() { }
 
         public System.Collections.Generic.List<ImageIndexItem> ItemsImageIndexes { get; } = new System.Collections.Generic.List<ImageIndexItem>();
 
