@@ -40,4 +40,21 @@ Public Class LoginTests
         Assert.StartsWith("Unable to", shown(0))
     End Sub
 
+    ' On the engine's own machine (its process seen through WMI) an engine without any licence ("NoLicense") gets the
+    ' console logged in as Admin without a password, to activate a licence first.
+    <Fact>
+    Public Sub WithNoLicenceTheEnginesMachineLogsInAsAdmin()
+        LoggedInUserNumber = 0
+        LicenseInstalled = False
+        connectionstring = Nothing
+        Dim shell As New Loader
+
+        Assert.True(shell.LoginFirstTime())
+
+        Assert.Equal(1, LoggedInUserNumber)
+        Assert.Equal("Admin", LoggedInUserName)
+        Assert.False(LicenseInstalled)
+        Assert.Contains("127.0.0.1", connectionstring)
+    End Sub
+
 End Class
