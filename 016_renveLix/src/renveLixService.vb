@@ -39,39 +39,13 @@ Public Class renveLixService
         RunTimer(tmrMain7, AddressOf timer7)
         AsynchronousSocketListener.StartListening()
     End Sub
-
-    ''' <summary>
-    ''' The timer is stopped while its job runs, so runs never overlap.
-    ''' </summary>
-    Private Shared Sub RunTimer(ByVal timer As System.Timers.Timer, ByVal job As Action)
-        AddHandler timer.Elapsed, Sub()
-                                      timer.Enabled = False
-                                      job()
-                                      timer.Enabled = True
-                                  End Sub
-        timer.Enabled = True
-    End Sub
 End Class
 
 Partial Public Class AsynchronousSocketListener
     ''' <summary>
-    ''' The administrators to alert come with the settings.
+    ''' The state the module reports to the engine: the mailbox's (0 read, 1 failed).
     ''' </summary>
-    Private Shared Sub ModuleInit()
-        getadministrator()
-    End Sub
-
-    ''' <summary>
-    ''' The engine answers again: the monitor starts over, and the administrators hear that it is back
-    ''' after a down alert. The state is the mailbox's (0 read, 1 failed); the counters are the messages
-    ''' waiting to go out, to reach the engine and to be acknowledged.
-    ''' </summary>
-    Private Shared Sub ModuleStatus(ByRef status As String)
-        monitorc = 0
-        If timealreted > 0 Then
-            timealreted = 0
-            monitor_up()
-        End If
-        status = "Status:" & ispopavailable & ":" & OutgoingMessageQueue.Count & ":" & IncomingMessageQueue.Count & ":" & SendServerAcknowledgeMessageQueue.Count
-    End Sub
+    Private Shared Function ModuleState() As Integer
+        Return ispopavailable
+    End Function
 End Class

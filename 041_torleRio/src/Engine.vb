@@ -171,6 +171,7 @@ Module Engine
           End Try
           If resp <> "ok" Then
             SendServerAcknowledgeMessageQueue.Enqueue(SavedMessage)
+            Exit While
           End If
         End If
       End While

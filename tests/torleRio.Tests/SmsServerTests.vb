@@ -20,6 +20,7 @@ Public Class SmsServerFixture
     Public Const ModemDir As String = "/tmp/brilavik-modem"
     Public ReadOnly Received As New ConcurrentQueue(Of Dictionary(Of String, String))
     Public Engine As ModuleProxy.ModuleServiceProxy
+    Public Answer As String = "ok"
     Private ReadOnly server As Process
 
     Public Sub New()
@@ -31,7 +32,11 @@ Public Class SmsServerFixture
             key.SetValue("SSPPInterval", "2")
         End Using
         File.Delete(Path.Combine(ModemDir, "torleRio.lock"))
-        Dim start As New ProcessStartInfo("mono-service", "--no-daemon -l:" & Path.Combine(ModemDir, "torleRio.lock") & " torleRio.exe") With {
+        ' The engine stand-in drives the module of the SMS row (db/041_torleRio.sql) on port 11041: the
+        ' tests' server, a copy beside it, listens on 11141.
+        File.Copy(Path.Combine(Root, "out", "torleRio.exe"), Path.Combine(Root, "out", "torleRio.Tests.exe"), True)
+        File.WriteAllText(Path.Combine(Root, "out", "torleRio.Tests.exe.config"), File.ReadAllText(Path.Combine(Root, "out", "torleRio.exe.config")).Replace("11041", "11141"))
+        Dim start As New ProcessStartInfo("mono-service", "--no-daemon -l:" & Path.Combine(ModemDir, "torleRio.lock") & " torleRio.Tests.exe") With {
             .WorkingDirectory = Path.Combine(Root, "out"), .UseShellExecute = False}
         start.EnvironmentVariables("MONO_PATH") = Helpers
         start.EnvironmentVariables("MONO_IOMAP") = "all"
@@ -51,7 +56,7 @@ Public Class SmsServerFixture
     ' A link of its own for each message: under Mono a duplex channel on which the module has called
     ' back does not carry the engine's next request.
     Public Function Connect() As ModuleProxy.ModuleServiceProxy
-        Dim link As ModuleProxy.ModuleServiceProxy = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11041", "", Me)
+        Dim link As ModuleProxy.ModuleServiceProxy = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11141", "", Me)
         link.Init(Settings())
         Engine = link
         Return link
@@ -59,7 +64,7 @@ Public Class SmsServerFixture
 
     Public Function DoActionCallback(ByVal message As SerializableDictionary) As String Implements ModuleComm.Commons.ServiceContracts.IActionCallbackContract.DoActionCallback
         Received.Enqueue(New Dictionary(Of String, String)(message))
-        Return "ok"
+        Return Answer
     End Function
 
     Private Shared Function Settings() As InitData
@@ -151,6 +156,24 @@ Public Class SmsServerTests
         Assert.NotNull(message)
         Assert.Equal("שלום, it's done", message("Body"))
         Assert.Equal("41", message("ModuleNumber"))
+    End Sub
+
+    <Fact>
+    Public Sub SmsTheEngineDoesNotTakeWaitsForTheNextTick()
+        Dim held As Func(Of Dictionary(Of String, String), Boolean) = Function(m) m.ContainsKey("From") AndAlso m("From") = "0549990000"
+        sms.Answer = "busy"
+        Try
+            File.WriteAllText(Path.Combine(SmsServerFixture.ModemDir, "inbox.jsonl"), "{""sender"": ""0549990000"", ""text"": ""held""}" & vbLf)
+            Assert.NotNull(WaitFor(held, 90))
+            Thread.Sleep(3000)
+            ' Once a tick (a second), not over and over.
+            Assert.InRange(sms.Received.Where(held).Count(), 1, 5)
+        Finally
+            sms.Answer = "ok"
+        End Try
+        Dim tries As Integer = sms.Received.Where(held).Count()
+        Thread.Sleep(3000)
+        Assert.Equal(tries + 1, sms.Received.Where(held).Count())
     End Sub
 
     <Fact>

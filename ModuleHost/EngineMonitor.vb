@@ -1,0 +1,35 @@
+''' <summary>
+''' The module host's part for the modules that watch the engine (016 e-mail, 041 SMS; each links this
+''' file as well): the administrators to alert come with the settings; when the engine asks for the
+''' status again the monitor starts over, and the administrators hear that it is back after a down
+''' alert. The status is the module's own state (its ModuleState: 0 working) and the counters of the
+''' messages waiting to go out, to reach the engine and to be acknowledged.
+''' </summary>
+Partial Public Class AsynchronousSocketListener
+    Private Shared Sub ModuleInit()
+        getadministrator()
+    End Sub
+
+    Private Shared Sub ModuleStatus(ByRef status As String)
+        monitorc = 0
+        If timealreted > 0 Then
+            timealreted = 0
+            monitor_up()
+        End If
+        status = "Status:" & ModuleState() & ":" & OutgoingMessageQueue.Count & ":" & IncomingMessageQueue.Count & ":" & SendServerAcknowledgeMessageQueue.Count
+    End Sub
+End Class
+
+''' <summary>
+''' The service's timers: each is stopped while its job runs, so runs never overlap.
+''' </summary>
+Module ServiceTimers
+    Public Sub RunTimer(ByVal timer As System.Timers.Timer, ByVal job As Action)
+        AddHandler timer.Elapsed, Sub()
+                                      timer.Enabled = False
+                                      job()
+                                      timer.Enabled = True
+                                  End Sub
+        timer.Enabled = True
+    End Sub
+End Module
