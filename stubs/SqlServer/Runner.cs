@@ -583,7 +583,7 @@ namespace SqlServerStandIn
                 var t2 = new List<Tok>(t); t2[0] = new Tok(TK.Word, "CREATE");
                 return Ddl(t2, c);
             }
-            if (t[0].Is("CREATE") && k.Is("TABLE")) { Plain(CreateTable(t)); return true; }
+            if (t[0].Is("CREATE") && k.Is("TABLE")) { Plain(CreateTable(t)); foreach (var trigger in DateTriggers(t)) Plain(trigger); return true; }
             if (t[0].Is("CREATE") && (k.Is("INDEX") || k.Is("UNIQUE") || k.Is("CLUSTERED") || k.Is("NONCLUSTERED")))
             {
                 var q = t.Where(x => !x.Is("CLUSTERED") && !x.Is("NONCLUSTERED")).ToList();
@@ -637,6 +637,24 @@ namespace SqlServerStandIn
             if (!identity && pk) mods.Insert(0, "PRIMARY KEY");
             if (Translator.SqliteType(type) == "TEXT" && !identity) mods.Add("COLLATE NOCASE");
             return name + " " + decl + (mods.Count > 0 ? " " + string.Join(" ", mods) : "");
+        }
+
+        // SQL Server keeps a datetime as a date whatever text wrote it: a datetime column keeps the one text form
+        // that date parameters get, so that it compares equal to them (LINQ to SQL's optimistic updates)
+        static IEnumerable<string> DateTriggers(List<Tok> t)
+        {
+            int open = t.FindIndex(x => x.Text == "(");
+            var table = Translator.Sql(t.GetRange(2, open - 2));
+            foreach (var d in Lexer.Split(t, open + 1, Lexer.Match(t, open)))
+            {
+                if (d.Count < 2 || !(d[1].Is("DATETIME") || d[1].Is("SMALLDATETIME") || d[1].Is("DATETIME2"))) continue;
+                string col = d[0].ToString(), form = "strftime('%Y-%m-%d %H:%M:%f', NEW." + col + ")";
+                string name = new string((table + "_" + col).Where(char.IsLetterOrDigit).ToArray());
+                foreach (var on in new[] { "INSERT", "UPDATE OF " + col })
+                    yield return "CREATE TRIGGER IF NOT EXISTS date_" + on.Split(' ')[0] + "_" + name + " AFTER " + on + " ON " + table +
+                        " WHEN typeof(NEW." + col + ") = 'text' AND " + form + " <> NEW." + col +
+                        " BEGIN UPDATE " + table + " SET " + col + " = " + form + " WHERE rowid = NEW.rowid; END";
+            }
         }
 
         static string CreateTable(List<Tok> t)
