@@ -11,6 +11,7 @@ Public Class MainManagement
         InitializeComponent()
 
         eyeShareDAL.DashboardDataProvider.ConnectionString = Public_Subs.connectionstring
+        RuleEvaluator.RuleEvaluator.connectionString = Public_Subs.connectionstring
 
 
         NameLabel.Text = userfirstname + " " + userlastname
