@@ -198,7 +198,6 @@ Public Class DeleteList
         If Not Delete = True Then
             DeleteCollection.Clear()
         End If
-        Close()
     End Sub
 
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click

@@ -47,8 +47,8 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance GroupByRowAppearance { get; set; }
         public Appearance TemplateAddRowAppearance { get; set; }
         public Appearance RowAlternateAppearance { get; set; }
-        public Appearance SelectedRowAppearance { get; set; }
-        public Appearance ActiveRowAppearance { get; set; }
+        public Appearance SelectedRowAppearance { get; set; } = new Appearance();
+        public Appearance ActiveRowAppearance { get; set; } = new Appearance();
         public Appearance ActiveCellAppearance { get; set; }
         public Appearance RowSelectorAppearance { get; set; }
         public UIElementBorderStyle BorderStyleCell { get; set; }
