@@ -15,3 +15,15 @@ GO
 -- A fresh install has no directory connected, and the console then sets sign-in to its own hash ("eyeShare",
 -- SettingsControl's disablebuttons), one of the methods the sites' Login pages check.
 UPDATE dbo.TBL_Settings SET [Value] = 'eyeShare' WHERE [Name] = 'ActiveDirectoryAuthentication';
+
+-- The profile page lists the signed-in user and, for a duty's supervisor, the members of the duties it
+-- supervises (the user's own row must be among them).
+ALTER PROCEDURE dbo.stp_GetSupervisorUsers @userId nvarchar(20) AS
+BEGIN
+    SELECT a.*, s.Name AS SiteName, s.Status AS SiteStatus, s.TimeZone AS ZoneName, s.TimeZone AS ZoneTime, a.FName + ' ' + a.LName AS FullName
+    FROM dbo.Accounts a LEFT OUTER JOIN dbo.Sites s ON s.Number = a.Site
+    WHERE a.Unumber = CAST(@userId AS int)
+       OR a.Unumber IN (SELECT m.UserId FROM dbo.Duty_Users m INNER JOIN dbo.Duty_Users sup ON sup.DutyId = m.DutyId
+                        WHERE sup.UserId = CAST(@userId AS int) AND sup.PermissionId = 1 AND sup.Deleted = 0 AND m.Deleted = 0)
+END
+GO

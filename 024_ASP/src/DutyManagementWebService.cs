@@ -19,9 +19,8 @@ using eyeShareUiInfrastructure.Managers;
 [WebService(Namespace = "http://tempuri.org/")]
 [WebServiceBinding(ConformsTo = WsiProfiles.BasicProfile1_1)]
 [System.Web.Script.Services.ScriptService]
-[GenerateScriptType(typeof(User))]
-[GenerateScriptType(typeof(TimeFrame))]
-[GenerateScriptType(typeof(DutyDetails))]
+// No GenerateScriptType for the duty's structs: Mono's script service refuses it for a value type and then
+// answers no call; the client script builds their JSON itself.
 public class DutyManagementWebService : System.Web.Services.WebService
 {
     public DutyManagementWebService()

@@ -18,7 +18,7 @@ using System.Web.Script.Services;
 [WebService(Namespace = "http://tempuri.org/")]
 [WebServiceBinding(ConformsTo = WsiProfiles.BasicProfile1_1)]
 [ScriptService]
-[GenerateScriptType(typeof(SiteDetails))]
+// No GenerateScriptType for the site struct: Mono refuses it for a value type (see DutyManagementWebService).
 public class SchedulerWebService : System.Web.Services.WebService
 {
     private const int MAX_SITE_NAME_LENGTH = 17;

@@ -22,7 +22,7 @@ using System.Drawing;
 [WebService(Namespace = "http://tempuri.org/")]
 [WebServiceBinding(ConformsTo = WsiProfiles.BasicProfile1_1)]
 [ScriptService]
-[GenerateScriptType(typeof(UserProfile))]
+// No GenerateScriptType for the profile struct: Mono refuses it for a value type (see DutyManagementWebService).
 public class UserWebService : System.Web.Services.WebService {
 
     public UserWebService () {

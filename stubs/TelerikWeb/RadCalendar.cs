@@ -155,7 +155,7 @@ namespace Telerik.Web.UI
     }
 
     /// <summary>A date picker: an HTML date input holding the date.</summary>
-    [ParseChildren(true), ValidationProperty("SelectedDate")]
+    [ParseChildren(true), ValidationProperty("ValidationDate")]
     public class RadDatePicker : WebControl, IPostBackDataHandler
     {
         private readonly RadDateInput dateInput = new RadDateInput();
@@ -181,6 +181,12 @@ namespace Telerik.Web.UI
         {
             get { return (DateTime?)ViewState["SelectedDate"]; }
             set { ViewState["SelectedDate"] = value; }
+        }
+
+        /// <summary>The date as validators read it (yyyy-MM-dd, which a Date compare takes), empty when none.</summary>
+        public string ValidationDate
+        {
+            get { return SelectedDate.HasValue ? SelectedDate.Value.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture) : ""; }
         }
 
         protected override void OnPreRender(EventArgs e)

@@ -225,11 +225,12 @@ namespace Telerik.Web.UI
                     container.Controls.Add(new LiteralControl(System.Web.HttpUtility.HtmlEncode(appointment.Subject)));
                 }
                 Controls.Add(container);
-                container.DataBind();
+                // Bound to its data item first, as the page's handler sees it, then its template.
                 if (AppointmentDataBound != null)
                 {
                     AppointmentDataBound(this, new SchedulerEventArgs(appointment));
                 }
+                container.DataBind();
             }
         }
 
@@ -239,16 +240,17 @@ namespace Telerik.Web.UI
             Page.RegisterRequiresControlState(this);
         }
 
+        /// <summary>The selected date and view, as ticks and number (plain values the page state keeps).</summary>
         protected override object SaveControlState()
         {
-            return new Pair(selectedDate, selectedView);
+            return new Pair(selectedDate.Ticks, (int)selectedView);
         }
 
         protected override void LoadControlState(object state)
         {
             Pair pair = (Pair)state;
-            selectedDate = (DateTime)pair.First;
-            selectedView = (SchedulerViewType)pair.Second;
+            selectedDate = new DateTime((long)pair.First);
+            selectedView = (SchedulerViewType)(int)pair.Second;
         }
 
         protected override void OnPreRender(EventArgs e)

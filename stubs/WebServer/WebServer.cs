@@ -92,9 +92,19 @@ public class ListenerWorkerRequest : HttpWorkerRequest
     public override string GetServerName() { return request.Url.Host; }
     public override string GetAppPath() { return HttpRuntime.AppDomainAppVirtualPath; }
     public override string GetAppPathTranslated() { return HttpRuntime.AppDomainAppPath; }
-    public override string GetFilePath() { return request.Url.AbsolutePath; }
+    public override string GetFilePath() { return request.Url.AbsolutePath.Substring(0, FileEnd()); }
     public override string GetFilePathTranslated() { return MapPath(GetFilePath()); }
-    public override string GetPathInfo() { return ""; }
+    public override string GetPathInfo() { return request.Url.AbsolutePath.Substring(FileEnd()); }
+
+    /// <summary>Where the file's part of the path ends: at the slash after its first dotted segment, as
+    /// in "/Services/Service.asmx/Method", whose path info "/Method" names the web method.</summary>
+    int FileEnd()
+    {
+        string path = request.Url.AbsolutePath;
+        int dot = path.IndexOf('.');
+        int slash = dot < 0 ? -1 : path.IndexOf('/', dot);
+        return slash < 0 ? path.Length : slash;
+    }
 
     public override string MapPath(string virtualPath)
     {
