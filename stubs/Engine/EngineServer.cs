@@ -163,8 +163,8 @@ namespace EngineStandIn
             if (parts.Length < 4)
                 return false;
             string sql = DestinationType == 7
-                ? "SELECT a.unumber, a.email, a.Pnumber2, a.Pnumber1 FROM accounts a, Users_Groups_Array g WHERE g.unumber = a.unumber AND g.ugnumber = @p0 AND a.deleted = 0"
-                : "SELECT unumber, email, Pnumber2, Pnumber1 FROM accounts WHERE unumber = @p0 AND deleted = 0";
+                ? "SELECT a.unumber, a.email, a.Pnumber2, a.Pnumber1, a.SMSLength FROM accounts a, Users_Groups_Array g WHERE g.unumber = a.unumber AND g.ugnumber = @p0 AND a.deleted = 0"
+                : "SELECT unumber, email, Pnumber2, Pnumber1, SMSLength FROM accounts WHERE unumber = @p0 AND deleted = 0";
             DataTable users = Db.Query(sql, Db.Int(parts[1]));
             foreach (DataRow user in users.Rows)
             {
@@ -179,6 +179,9 @@ namespace EngineStandIn
                 message["UserCellNumber"] = user[2].ToString();
                 message["UserPhoneNumber"] = user[3].ToString();
                 message["TemplateNumber"] = TemplateNumber.ToString();
+                // what the modules read: the user's SMS length, and until when the engine waits for the acknowledgement
+                message["SMSLength"] = Db.Int(user[4]) > 0 ? user[4].ToString() : "160";
+                message["TimeoutDate"] = DateTime.Now.AddHours(1).ToString();
                 modules.Send(CommType, message);
             }
             return users.Rows.Count > 0;
@@ -377,7 +380,10 @@ namespace EngineStandIn
             DataTable schedule = Db.Query("SELECT PNumber FROM SchedulePlans WHERE Number = @p0", SchedulerNumber);
             if (schedule.Rows.Count == 0)
                 return false;
-            RunWorkflow(0, Db.Int(schedule.Rows[0][0]), UserNumber, "");
+            // the run's event number goes on the schedule, where the console's Stop reads it
+            string eventNumber = Guid.NewGuid().ToString("N");
+            Db.Execute("UPDATE SchedulePlans SET Eventnumber = @p0 WHERE Number = @p1", eventNumber, SchedulerNumber);
+            RunWorkflow(0, Db.Int(schedule.Rows[0][0]), UserNumber, eventNumber);
             return true;
         }
 

@@ -55,7 +55,18 @@ namespace EngineStandIn
             {
                 LoadAll();
                 foreach (Link link in Current())
-                    Check(link);
+                {
+                    // one module's failure leaves the others checked
+                    try
+                    {
+                        Check(link);
+                    }
+                    catch (Exception e)
+                    {
+                        link.Status.Up = false;
+                        Console.WriteLine("module " + link.Number + ": " + e.Message);
+                    }
+                }
             }
             catch (Exception e)
             {
