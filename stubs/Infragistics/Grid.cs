@@ -50,7 +50,8 @@ namespace Infragistics.Win.UltraWinGrid
         public event EventHandler<BeforeRowFilterDropDownPopulateEventArgs> BeforeRowFilterDropDownPopulate;
         public event EventHandler<AfterRowFilterChangedEventArgs> AfterRowFilterChanged;
 
-        public object DataSource { get { return dataSource; } set { dataSource = value; DataBind(); } }
+        // a data set without a data member shows its first table
+        public object DataSource { get { return dataSource; } set { dataSource = value; if (value is System.Data.DataSet ds && dataMember == "" && ds.Tables.Count > 0) dataMember = ds.Tables[0].TableName; DataBind(); } }
         public string DataMember { get { return dataMember; } set { dataMember = value ?? ""; if (dataSource != null) DataBind(); } }
         public void SetDataBinding(object source, string member) { dataMember = member ?? ""; DataSource = source; }
 

@@ -39,6 +39,16 @@ Public Module StudioScreens
         Throw New InvalidOperationException("no row " & key)
     End Sub
 
+    ''' <summary>Reloads the grid (as the management window does) and selects the rows of the given keys.</summary>
+    Public Sub ReloadAndSelect(ByVal screen As Grid, ParamArray keys As Integer())
+        screen.ReloadData("")
+        Dim grid = Rows(screen)
+        grid.Selected.Rows.Clear()
+        For Each row As UltraGridRow In grid.Rows
+            If keys.Contains(CInt(row.Cells(screen.PrimaryColumnName).Value)) Then row.Selected = True
+        Next
+    End Sub
+
     ''' <summary>Clicks a top-panel button (Newbtn, EditBtn, DeleteBtn, CopyBtn, UPBtn, DownBtn, RunBtn ...).</summary>
     Public Sub Click(ByVal screen As Control, ByVal button As String)
         CType(screen.Controls.Find(button, True)(0), Infragistics.Win.Misc.UltraButton).PerformClick()
