@@ -27,9 +27,10 @@ namespace SqlServerStandIn
 
         static SqliteConnection Open()
         {
-            var c = new SqliteConnection("Data Source=" + dataFile + ";Version=3;Journal Mode=WAL;Default Timeout=30;");
+            // a write waits up to 20 s for another's lock, then fails: within SqlClient's 30 s command time-out
+            var c = new SqliteConnection("Data Source=" + dataFile + ";Version=3;Journal Mode=WAL;Default Timeout=20;");
             c.Open();
-            using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout = 30000; PRAGMA journal_mode = WAL;"; cmd.ExecuteNonQuery(); }
+            using (var cmd = c.CreateCommand()) { cmd.CommandText = "PRAGMA busy_timeout = 20000; PRAGMA journal_mode = WAL;"; cmd.ExecuteNonQuery(); }
             return c;
         }
 

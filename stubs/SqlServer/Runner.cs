@@ -292,9 +292,14 @@ namespace SqlServerStandIn
             Sqlite(Translator.Sql(t), c, cmd, null);
         }
 
-        public void Begin() { if (TranDepth++ == 0) Plain("BEGIN IMMEDIATE"); } // takes the write lock at once, as SQLite cannot upgrade a read later
-        public void Commit() { if (TranDepth > 0 && --TranDepth == 0) Plain("COMMIT"); }
-        public void Rollback() { if (TranDepth > 0) { TranDepth = 0; Plain("ROLLBACK"); } }
+        // A transaction takes SQLite's write lock at its first write (SQLite cannot upgrade a read later), so one
+        // that only reads locks nothing, as under READ COMMITTED; its reads before then see what others committed.
+        bool writing;
+        public void Begin() { TranDepth++; }
+        void Write() { if (TranDepth > 0 && !writing) { Plain("BEGIN IMMEDIATE"); writing = true; } }
+        public void Commit() { if (TranDepth > 0 && --TranDepth == 0) End("COMMIT"); }
+        public void Rollback() { if (TranDepth > 0) { TranDepth = 0; End("ROLLBACK"); } }
+        void End(string sql) { if (writing) { writing = false; Plain(sql); } }
         public void Plain(string sql) { using (var cmd = Db.CreateCommand()) { cmd.CommandText = sql; cmd.ExecuteNonQuery(); } }
 
         // SELECT @a = x, @b = y FROM ...
@@ -374,6 +379,7 @@ namespace SqlServerStandIn
         // Runs one SQLite statement and hands its result to the sink.
         public void Sqlite(string sql, Ctx c, byte curCmd, List<(Col hint, bool unnamed)> hints)
         {
+            if (curCmd != 0xC1) Write();
             using (var cmd = Cmd(sql, c))
             {
                 SqliteDataReader r;

@@ -71,7 +71,7 @@ namespace SqlServerStandIn
             while (true)
             {
                 if (!ReadFull(h, 8)) return null;
-                type = h[0]; status = h[1];
+                type = h[0]; status |= h[1]; // a reset flag comes in the first packet, the end of the message in the last
                 int len = (h[2] << 8) | h[3];
                 var body = new byte[len - 8];
                 if (!ReadFull(body, body.Length)) return null;
@@ -214,8 +214,8 @@ namespace SqlServerStandIn
                         w.Write((byte)0xE3); w.Write((ushort)11); w.Write((byte)8); w.Write((byte)8); w.Write(tranId); w.Write((byte)0);
                         break;
                     case 7: case 8:
+                        runner.TranDepth = Math.Min(runner.TranDepth, 1); // the request ends the whole transaction
                         if (req == 7) runner.Commit(); else runner.Rollback();
-                        runner.TranDepth = 0;
                         w.Write((byte)0xE3); w.Write((ushort)11); w.Write((byte)(req == 7 ? 9 : 10)); w.Write((byte)0); w.Write((byte)8); w.Write(tranId);
                         break;
                 }

@@ -116,6 +116,33 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
+    Public Sub ATransactionThatOnlyReadsDoesNotHoldUpAnotherWrite()
+        Using cn As New SqlConnection(Connection), other As New SqlConnection(Connection)
+            cn.Open()
+            other.Open()
+            Dim tx = cn.BeginTransaction()
+            Assert.Equal(1, CInt(New SqlCommand("SELECT COUNT(*) FROM Accounts WHERE Unumber = 1", cn, tx).ExecuteScalar()))
+            Dim write As New SqlCommand("INSERT INTO Speller (Source, Target) VALUES ('while read', 'x')", other) With {.CommandTimeout = 5}
+            Assert.Equal(1, write.ExecuteNonQuery())
+            tx.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APooledConnectionComesBackWithoutItsOpenTransaction()
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Call New SqlCommand("BEGIN TRAN; INSERT INTO Speller (Source, Target) VALUES ('left open', 'x')", cn).ExecuteNonQuery()
+        End Using
+        ' the same connection again, reset by its first request: one longer than a network packet
+        Using cn As New SqlConnection(Connection)
+            cn.Open()
+            Dim count As New SqlCommand("SELECT COUNT(*) FROM Speller WHERE Source = 'left open' AND Target <> '" & New String("y"c, 5000) & "'", cn)
+            Assert.Equal(0, CInt(count.ExecuteScalar()))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ProcedureFillsADataSetWithSeveralResultSets()
         Using cn As New SqlConnection(Connection)
             cn.Open()
