@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Collections.Specialized;
 using System.Configuration;
 using System.IO;
+using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Reflection;
@@ -16,7 +17,8 @@ using Xunit;
 
 /// <summary>
 /// The site served as stubs/WebServer serves it, in the state that a licensed start leaves (the
-/// engine stand-in refuses the licence, so the test sets that state itself): its pages render.
+/// engine stand-in refuses the licence, so the test sets that state itself): its jobs as a browser
+/// does them, through its pages' forms and postbacks.
 /// </summary>
 public class MainPageTests
 {
@@ -58,31 +60,255 @@ public class MainPageTests
         return site;
     }
 
-    static string Field(string page, string name)
+    /// <summary>A browser's session: the page it shows and the form fields it would post.</summary>
+    class Browser
     {
-        Match match = Regex.Match(page, "id=\"" + name + "\" value=\"([^\"]*)\"");
-        return match.Success ? WebUtility.HtmlDecode(match.Groups[1].Value) : "";
+        readonly HttpClient client = new HttpClient(new HttpClientHandler { CookieContainer = new CookieContainer() }) { BaseAddress = new Uri(Prefix) };
+
+        public string Page { get; private set; }
+        public string Url { get; private set; }
+
+        public Browser Get(string path)
+        {
+            return Show(client.GetAsync(path).Result);
+        }
+
+        /// <summary>Posts the page's form with these fields changed (a null value leaves the field out).</summary>
+        public Browser Post(Dictionary<string, string> changes)
+        {
+            var fields = Fields();
+            foreach (var change in changes)
+            {
+                fields[change.Key] = change.Value;
+            }
+            var form = fields.Where(f => f.Value != null).ToList();
+            return Show(client.PostAsync(new Uri(Url).AbsolutePath, new FormUrlEncodedContent(form)).Result);
+        }
+
+        public Browser PostBack(string target, string argument = "", params string[] fieldsAndValues)
+        {
+            var changes = new Dictionary<string, string> { { "__EVENTTARGET", target }, { "__EVENTARGUMENT", argument } };
+            for (int i = 0; i < fieldsAndValues.Length; i += 2)
+            {
+                changes[fieldsAndValues[i]] = fieldsAndValues[i + 1];
+            }
+            return Post(changes);
+        }
+
+        public Browser SignIn(string name, string password)
+        {
+            return Get("Pages/Login.aspx").Post(new Dictionary<string, string> { { "txtUsername", name }, { "txtPassword", password }, { "btnLogin", "Sign in" } });
+        }
+
+        public Browser OpenDuty(int duty)
+        {
+            return PostBack("ucDutyGrid$gvDuty", duty.ToString());
+        }
+
+        /// <summary>The shifts the schedule shows: their start and end.</summary>
+        public List<Tuple<DateTime, DateTime>> Shifts()
+        {
+            return Regex.Matches(Page, "class=\"rsApt\" data-id=\"-?\\d+\" data-start=\"(\\d+)\" data-end=\"(\\d+)\"").Cast<Match>()
+                .Select(m => Tuple.Create(new DateTime(long.Parse(m.Groups[1].Value)), new DateTime(long.Parse(m.Groups[2].Value)))).Distinct().ToList();
+        }
+
+        /// <summary>Inputs (checked boxes only) and each list's selected or first option, as the browser posts them.</summary>
+        public Dictionary<string, string> Fields()
+        {
+            var fields = new Dictionary<string, string>();
+            foreach (Match input in Regex.Matches(Page, "<input[^>]*>"))
+            {
+                string name = Attribute(input.Value, "name"), type = Attribute(input.Value, "type") ?? "text";
+                if (name != null && type != "submit" && type != "button" && ((type != "checkbox" && type != "radio") || input.Value.Contains("checked")))
+                {
+                    fields[name] = Attribute(input.Value, "value") ?? (type == "checkbox" ? "on" : "");
+                }
+            }
+            foreach (Match select in Regex.Matches(Page, "<select[^>]*name=\"([^\"]+)\"[^>]*>(.*?)</select>", RegexOptions.Singleline))
+            {
+                var options = Regex.Matches(select.Groups[2].Value, "<option[^>]*>").Cast<Match>().Select(o => o.Value).ToList();
+                string chosen = options.FirstOrDefault(o => o.Contains("selected")) ?? options.FirstOrDefault();
+                if (chosen != null) fields[WebUtility.HtmlDecode(select.Groups[1].Value)] = Attribute(chosen, "value");
+            }
+            return fields;
+        }
+
+        static string Attribute(string tag, string name)
+        {
+            Match match = Regex.Match(tag, "\\s" + name + "=\"([^\"]*)\"");
+            return match.Success ? WebUtility.HtmlDecode(match.Groups[1].Value) : null;
+        }
+
+        Browser Show(HttpResponseMessage response)
+        {
+            Url = response.RequestMessage.RequestUri.ToString();
+            Page = response.Content.ReadAsStringAsync().Result;
+            return this;
+        }
+    }
+
+    static readonly string Hash = new eyeShare_Encr.eyeShare_Encr().ComputeHash("secret", "SHA512", null);
+
+    static string Name(int user)
+    {
+        return GsmDatabase.Scalar("SELECT Uname FROM dbo.Accounts WHERE Unumber = @p0", user).ToString();
+    }
+
+    static int Saved(int duty, int user)
+    {
+        return Convert.ToInt32(GsmDatabase.Scalar("SELECT COUNT(*) FROM dbo.DutyDetails WHERE DutyId = @p0 AND UserId = @p1", duty, user));
     }
 
     [Fact]
     public void ListsTheDutiesOnTheMainPageAfterSigningIn()
     {
-        string name = GsmDatabase.Unique("main");
-        int user = GsmDatabase.AddUser(name, new eyeShare_Encr.eyeShare_Encr().ComputeHash("secret", "SHA512", null));
+        int user = GsmDatabase.AddUser(GsmDatabase.Unique("main"), Hash);
         GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), user);
-        // The list shows its first page of duties by name.
-        string duty = (string)GsmDatabase.Scalar("SELECT TOP 1 Dname FROM dbo.Duty ORDER BY Dname");
-        var client = new HttpClient(new HttpClientHandler { CookieContainer = new CookieContainer() }) { BaseAddress = new Uri(Prefix) };
 
-        string login = client.GetStringAsync("Pages/Login.aspx").Result;
-        var form = new Dictionary<string, string> {
-            { "__VIEWSTATE", Field(login, "__VIEWSTATE") }, { "__EVENTVALIDATION", Field(login, "__EVENTVALIDATION") },
-            { "txtUsername", name }, { "txtPassword", "secret" }, { "btnLogin", "Sign in" } };
-        HttpResponseMessage signedIn = client.PostAsync("Pages/Login.aspx", new FormUrlEncodedContent(form)).Result;
-        string main = signedIn.Content.ReadAsStringAsync().Result;
+        Browser browser = new Browser().SignIn(Name(user), "secret");
 
-        Assert.Contains("Main.aspx", signedIn.RequestMessage.RequestUri.AbsolutePath);
-        Assert.Contains(duty, main);
-        Assert.Contains("Welcome, " + name, main);
+        // Each row opens its duty (the list is cached for ten minutes, so other tests' newer duties may be missing).
+        Assert.Contains("Main.aspx", browser.Url);
+        string first = Regex.Match(browser.Page, "OnGridViewRowSelected\\(&#39;ucDutyGrid_gvDuty&#39;,&#39;(\\d+)&#39;\\);\">\\s*<td>([^<]*)</td>").Groups[1].Value;
+        Assert.Contains(">" + GsmDatabase.Scalar("SELECT Dname FROM dbo.Duty WHERE Dnumber = @p0", int.Parse(first)) + "</td>", browser.Page);
+        Assert.Contains("Welcome, " + Name(user), browser.Page);
+    }
+
+    [Fact]
+    public void AssignsAShiftByItsSlotMovesItSavesAndDeletesIt()
+    {
+        int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int member = GsmDatabase.AddUser(GsmDatabase.Unique("mem"));
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor, member);
+        DateTime day = DateTime.UtcNow.Date.AddDays(1);
+        Browser browser = new Browser().SignIn(Name(supervisor), "secret").OpenDuty(duty);
+        string scheduler = "ucRadScheduler$RadScheduler1";
+
+        // A click on 10:00 gives the member the duty's time frame around it (the whole day).
+        browser.PostBack(scheduler, "insert|" + day.AddHours(10).Ticks, "ucRadScheduler$ddlUsers", member.ToString());
+        Assert.Equal(new[] { Tuple.Create(day, day.AddDays(1)) }, browser.Shifts());
+        browser.PostBack(scheduler, "insert|" + day.AddHours(12).Ticks, "ucRadScheduler$ddlUsers", member.ToString());
+        Assert.Contains("This user is already assigned", browser.Page);
+        Assert.Equal(0, Saved(duty, member));
+
+        string id = Regex.Match(browser.Page, "class=\"rsApt\" data-id=\"(-?\\d+)\"").Groups[1].Value;
+        browser.PostBack(scheduler, "update|" + id + "|" + day.AddHours(6).Ticks + "|" + day.AddDays(1).Ticks);
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "0");
+        Assert.Equal(day.AddHours(6), Convert.ToDateTime(GsmDatabase.Scalar("SELECT StartTime FROM dbo.DutyDetails WHERE DutyId = @p0 AND UserId = @p1", duty, member)));
+
+        // The shift clicked in the browser is the selected one in the schedule's state bag.
+        string state = browser.Fields()["ucRadScheduler$sbSched"];
+        string selected = Regex.Match(state, "\"CurrApps\":\\[(\\{.*?\\})\\]").Groups[1].Value;
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "1", "ucRadScheduler$sbSched", state.Replace("\"SelectedApp\":null", "\"SelectedApp\":" + selected));
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "0");
+        Assert.Empty(browser.Shifts());
+        Assert.Equal(0, Saved(duty, member));
+    }
+
+    [Fact]
+    public void ShowsTheScheduleByDayWeekAndMonth()
+    {
+        int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
+        DateTime today = DateTime.UtcNow.Date;
+        GsmDatabase.AddShift(duty, supervisor, today.AddHours(1), today.AddHours(2));
+        Browser browser = new Browser().SignIn(Name(supervisor), "secret").OpenDuty(duty);
+        string views = "ucRadScheduler$tbSchedulerType$tbSchedulerType";
+
+        Assert.Equal(7, Regex.Matches(browser.Page, "<th class=\"rsHeader\">[A-Z][a-z][a-z],").Count);
+        browser.PostBack(views, "0");
+        Assert.Single(browser.Shifts());
+        browser.PostBack("ucRadScheduler$lnkNextPeriod");
+        Assert.Empty(browser.Shifts());
+        Assert.Contains(today.AddDays(1).ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "</span>", browser.Page);
+        browser.PostBack(views, "2");
+        Assert.Single(browser.Shifts());
+        Assert.DoesNotContain("insert|", browser.Page);
+    }
+
+    [Fact]
+    public void AddsAndRemovesShiftsOverARangeByTimeFramesAndWeekdays()
+    {
+        int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int member = GsmDatabase.AddUser(GsmDatabase.Unique("mem"));
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor, member);
+        GsmDatabase.Scalar("UPDATE dbo.DutyTimeFrames SET EndTime = '2000-01-01 08:00:00' WHERE DutyId = @p0", duty);
+        GsmDatabase.Scalar("INSERT INTO dbo.DutyTimeFrames (DutyId, TimeFrameIndex, StartTime, EndTime) VALUES (@p0, 1, '2000-01-01 08:00:00', '2000-01-02 00:00:00')", duty);
+        DateTime monday = DateTime.UtcNow.Date.AddDays(8 - (int)DateTime.UtcNow.DayOfWeek);
+        Browser browser = new Browser().SignIn(Name(supervisor), "secret").OpenDuty(duty);
+        string[] range = { "ucShiftAssignment$ddlUsers", member.ToString(), "ucShiftAssignment$txtStartDate", monday.ToString("yyyy-MM-dd"),
+            "ucShiftAssignment$txtEndDate", monday.AddDays(6).ToString("yyyy-MM-dd"), "ucShiftAssignment$repShifts$ctl00$chkShiftInclude", null };
+        Func<string, string[], string[]> days = (action, weekdays) => range.Concat(new[] { "ucShiftAssignment$rblActionType", action })
+            .Concat(Enumerable.Range(0, 7).SelectMany(i => new[] { "ucShiftAssignment$cblDaysOfWeek$" + i, weekdays.Contains(i.ToString()) ? ((i + 1) % 7).ToString() : null })).ToArray();
+
+        // The second time frame (08:00-24:00) on Monday to Friday.
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "2");
+        browser.PostBack("ucShiftAssignment$btnOk", "", days("add", new[] { "0", "1", "2", "3", "4" }));
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "0");
+        Assert.Equal(5, Saved(duty, member));
+        Assert.Equal(0, Convert.ToInt32(GsmDatabase.Scalar("SELECT COUNT(*) FROM dbo.DutyDetails WHERE DutyId = @p0 AND StartTime = @p1", duty, monday)));
+
+        // Tuesday and Wednesday removed.
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "2");
+        browser.PostBack("ucShiftAssignment$btnOk", "", days("del", new[] { "1", "2" }));
+        browser.PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "0");
+        Assert.Equal(3, Saved(duty, member));
+    }
+
+    [Fact]
+    public void SearchesWhoIsOnDutyInATimeWindow()
+    {
+        int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash, GsmDatabase.Unique("05"));
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
+        DateTime start = DateTime.UtcNow.Date.AddDays(3).AddHours(9);
+        GsmDatabase.AddShift(duty, supervisor, start, start.AddHours(8));
+        Browser browser = new Browser().SignIn(Name(supervisor), "secret").PostBack("tbNavigation$tbNavigation", "0");
+
+        browser.PostBack("ucDutySummaryView$btnSearch", "", "ucDutySummaryView$txtStartDateTime", start.AddHours(1).ToString("yyyy-MM-ddTHH:mm"),
+            "ucDutySummaryView$txtEndDateTime", start.AddHours(2).ToString("yyyy-MM-ddTHH:mm"));
+
+        Assert.Contains(Name(supervisor), browser.Page);
+        Assert.Contains(GsmDatabase.Scalar("SELECT Pnumber2 FROM dbo.Accounts WHERE Unumber = @p0", supervisor).ToString(), browser.Page);
+    }
+
+    [Fact]
+    public void LetsAGuestViewADutyWithoutEditing()
+    {
+        int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
+
+        Browser guest = new Browser().Get("Pages/Login.aspx").PostBack("lbAnnonLogin").OpenDuty(duty);
+
+        Assert.Contains("Welcome Anonymous", guest.Page);
+        Assert.Contains("ucRadScheduler_RadScheduler1", guest.Page);
+        Assert.DoesNotContain("insert|", guest.Page);
+        Assert.DoesNotContain("Edit Duty", guest.Page);
+    }
+
+    [Fact]
+    public void SigningOutReleasesTheDutyToAnotherSupervisor()
+    {
+        int first = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int second = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), first);
+        GsmDatabase.Scalar("INSERT INTO dbo.Duty_Users (DutyId, UserId, PermissionId, Deleted) VALUES (@p0, @p1, 1, 0)", duty, second);
+        Browser firstBrowser = new Browser().SignIn(Name(first), "secret").OpenDuty(duty);
+        Browser secondBrowser = new Browser().SignIn(Name(second), "secret").OpenDuty(duty);
+        Assert.Contains("is already logged in to this duty", secondBrowser.Page);
+        Assert.DoesNotContain("insert|", secondBrowser.Page);
+
+        firstBrowser.Get("Pages/Logout.aspx");
+
+        Assert.Contains("Login.aspx", firstBrowser.Url);
+        Assert.Contains("insert|", secondBrowser.Get("Pages/Main.aspx").OpenDuty(duty).Page);
+    }
+
+    [Fact]
+    public void ShowsTheErrorPageForAFailedRequest()
+    {
+        Browser browser = new Browser().Get("Pages/Missing.aspx");
+
+        Assert.Contains("eyeShare GSM Error", browser.Page);
+        Assert.Contains("does not exist", browser.Page);
     }
 }
