@@ -131,6 +131,9 @@ Public Class SmsServerTests
         Dim ack As Dictionary(Of String, String) = Send("0541234567", "Disk full on host7")
         Assert.Equal("AlertSent", ack("ReplayMode"))
         Assert.Contains("""mode"": ""pdu"", ""number"": ""0541234567"", ""text"": ""Disk full on host7 """, LastSent())
+        ' Hebrew goes as UCS-2.
+        Assert.Equal("AlertSent", Send("0541234567", "הדיסק מלא")("ReplayMode"))
+        Assert.Contains("""text"": ""הדיסק מלא """, LastSent())
 
         SmsServerFixture.SetMode(1)
         Try
