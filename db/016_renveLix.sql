@@ -1,5 +1,5 @@
 -- 016 renveLix: the e-mail module on this machine (port 11001), reading and sending through the mail
--- server of stubs/MailServer (POP3 user brilavik; the password is kept as the console keeps it).
+-- server of stubs/MailServer (POP3 user brilavik, its password in plain text: the engine stand-in hands it on as it is when it does not decode).
 INSERT INTO dbo.Hosts (Hname, Hdescription, Deleted, DeviceType, IPAddress) VALUES ('localhost', 'This machine', 0, 0, '127.0.0.1');
 GO
 INSERT INTO dbo.Modules (Mtype, Mname, Mdescp, Mip, Mport, Enabled, Monitored, Popserver, Popuser, Poppass, Smtpserver, Smtpout, Notactive, Deleted)
