@@ -60,93 +60,6 @@ public class MainPageTests
         return site;
     }
 
-    /// <summary>A browser's session: the page it shows and the form fields it would post.</summary>
-    class Browser
-    {
-        readonly HttpClient client = new HttpClient(new HttpClientHandler { CookieContainer = new CookieContainer() }) { BaseAddress = new Uri(Prefix) };
-
-        public string Page { get; private set; }
-        public string Url { get; private set; }
-
-        public Browser Get(string path)
-        {
-            return Show(client.GetAsync(path).Result);
-        }
-
-        /// <summary>Posts the page's form with these fields changed (a null value leaves the field out).</summary>
-        public Browser Post(Dictionary<string, string> changes)
-        {
-            var fields = Fields();
-            foreach (var change in changes)
-            {
-                fields[change.Key] = change.Value;
-            }
-            var form = fields.Where(f => f.Value != null).ToList();
-            return Show(client.PostAsync(new Uri(Url).AbsolutePath, new FormUrlEncodedContent(form)).Result);
-        }
-
-        public Browser PostBack(string target, string argument = "", params string[] fieldsAndValues)
-        {
-            var changes = new Dictionary<string, string> { { "__EVENTTARGET", target }, { "__EVENTARGUMENT", argument } };
-            for (int i = 0; i < fieldsAndValues.Length; i += 2)
-            {
-                changes[fieldsAndValues[i]] = fieldsAndValues[i + 1];
-            }
-            return Post(changes);
-        }
-
-        public Browser SignIn(string name, string password)
-        {
-            return Get("Pages/Login.aspx").Post(new Dictionary<string, string> { { "txtUsername", name }, { "txtPassword", password }, { "btnLogin", "Sign in" } });
-        }
-
-        public Browser OpenDuty(int duty)
-        {
-            return PostBack("ucDutyGrid$gvDuty", duty.ToString());
-        }
-
-        /// <summary>The shifts the schedule shows: their start and end.</summary>
-        public List<Tuple<DateTime, DateTime>> Shifts()
-        {
-            return Regex.Matches(Page, "class=\"rsApt\" data-id=\"-?\\d+\" data-start=\"(\\d+)\" data-end=\"(\\d+)\"").Cast<Match>()
-                .Select(m => Tuple.Create(new DateTime(long.Parse(m.Groups[1].Value)), new DateTime(long.Parse(m.Groups[2].Value)))).Distinct().ToList();
-        }
-
-        /// <summary>Inputs (checked boxes only) and each list's selected or first option, as the browser posts them.</summary>
-        public Dictionary<string, string> Fields()
-        {
-            var fields = new Dictionary<string, string>();
-            foreach (Match input in Regex.Matches(Page, "<input[^>]*>"))
-            {
-                string name = Attribute(input.Value, "name"), type = Attribute(input.Value, "type") ?? "text";
-                if (name != null && type != "submit" && type != "button" && ((type != "checkbox" && type != "radio") || input.Value.Contains("checked")))
-                {
-                    fields[name] = Attribute(input.Value, "value") ?? (type == "checkbox" ? "on" : "");
-                }
-            }
-            foreach (Match select in Regex.Matches(Page, "<select[^>]*name=\"([^\"]+)\"[^>]*>(.*?)</select>", RegexOptions.Singleline))
-            {
-                var options = Regex.Matches(select.Groups[2].Value, "<option[^>]*>").Cast<Match>().Select(o => o.Value).ToList();
-                string chosen = options.FirstOrDefault(o => o.Contains("selected")) ?? options.FirstOrDefault();
-                if (chosen != null) fields[WebUtility.HtmlDecode(select.Groups[1].Value)] = Attribute(chosen, "value");
-            }
-            return fields;
-        }
-
-        static string Attribute(string tag, string name)
-        {
-            Match match = Regex.Match(tag, "\\s" + name + "=\"([^\"]*)\"");
-            return match.Success ? WebUtility.HtmlDecode(match.Groups[1].Value) : null;
-        }
-
-        Browser Show(HttpResponseMessage response)
-        {
-            Url = response.RequestMessage.RequestUri.ToString();
-            Page = response.Content.ReadAsStringAsync().Result;
-            return this;
-        }
-    }
-
     static readonly string Hash = new eyeShare_Encr.eyeShare_Encr().ComputeHash("secret", "SHA512", null);
 
     static string Name(int user)
@@ -165,7 +78,7 @@ public class MainPageTests
         int user = GsmDatabase.AddUser(GsmDatabase.Unique("main"), Hash);
         GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), user);
 
-        Browser browser = new Browser().SignIn(Name(user), "secret");
+        Browser browser = new Browser(Prefix).SignIn(Name(user), "secret");
 
         // Each row opens its duty (the list is cached for ten minutes, so other tests' newer duties may be missing).
         Assert.Contains("Main.aspx", browser.Url);
@@ -181,7 +94,7 @@ public class MainPageTests
         int member = GsmDatabase.AddUser(GsmDatabase.Unique("mem"));
         int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor, member);
         DateTime day = DateTime.UtcNow.Date.AddDays(1);
-        Browser browser = new Browser().SignIn(Name(supervisor), "secret").OpenDuty(duty);
+        Browser browser = new Browser(Prefix).SignIn(Name(supervisor), "secret").OpenDuty(duty);
         string scheduler = "ucRadScheduler$RadScheduler1";
 
         // A click on 10:00 gives the member the duty's time frame around it (the whole day).
@@ -212,7 +125,7 @@ public class MainPageTests
         int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
         DateTime today = DateTime.UtcNow.Date;
         GsmDatabase.AddShift(duty, supervisor, today.AddHours(1), today.AddHours(2));
-        Browser browser = new Browser().SignIn(Name(supervisor), "secret").OpenDuty(duty);
+        Browser browser = new Browser(Prefix).SignIn(Name(supervisor), "secret").OpenDuty(duty);
         string views = "ucRadScheduler$tbSchedulerType$tbSchedulerType";
 
         Assert.Equal(7, Regex.Matches(browser.Page, "<th class=\"rsHeader\">[A-Z][a-z][a-z],").Count);
@@ -235,7 +148,7 @@ public class MainPageTests
         GsmDatabase.Scalar("UPDATE dbo.DutyTimeFrames SET EndTime = '2000-01-01 08:00:00' WHERE DutyId = @p0", duty);
         GsmDatabase.Scalar("INSERT INTO dbo.DutyTimeFrames (DutyId, TimeFrameIndex, StartTime, EndTime) VALUES (@p0, 1, '2000-01-01 08:00:00', '2000-01-02 00:00:00')", duty);
         DateTime monday = DateTime.UtcNow.Date.AddDays(8 - (int)DateTime.UtcNow.DayOfWeek);
-        Browser browser = new Browser().SignIn(Name(supervisor), "secret").OpenDuty(duty);
+        Browser browser = new Browser(Prefix).SignIn(Name(supervisor), "secret").OpenDuty(duty);
         string[] range = { "ucShiftAssignment$ddlUsers", member.ToString(), "ucShiftAssignment$txtStartDate", monday.ToString("yyyy-MM-dd"),
             "ucShiftAssignment$txtEndDate", monday.AddDays(6).ToString("yyyy-MM-dd"), "ucShiftAssignment$repShifts$ctl00$chkShiftInclude", null };
         Func<string, string[], string[]> days = (action, weekdays) => range.Concat(new[] { "ucShiftAssignment$rblActionType", action })
@@ -262,7 +175,7 @@ public class MainPageTests
         int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
         DateTime start = DateTime.UtcNow.Date.AddDays(3).AddHours(9);
         GsmDatabase.AddShift(duty, supervisor, start, start.AddHours(8));
-        Browser browser = new Browser().SignIn(Name(supervisor), "secret").PostBack("tbNavigation$tbNavigation", "0");
+        Browser browser = new Browser(Prefix).SignIn(Name(supervisor), "secret").PostBack("tbNavigation$tbNavigation", "0");
 
         browser.PostBack("ucDutySummaryView$btnSearch", "", "ucDutySummaryView$txtStartDateTime", start.AddHours(1).ToString("yyyy-MM-ddTHH:mm"),
             "ucDutySummaryView$txtEndDateTime", start.AddHours(2).ToString("yyyy-MM-ddTHH:mm"));
@@ -277,7 +190,7 @@ public class MainPageTests
         int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
         int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
 
-        Browser guest = new Browser().Get("Pages/Login.aspx").PostBack("lbAnnonLogin").OpenDuty(duty);
+        Browser guest = new Browser(Prefix).Get("Pages/Login.aspx").PostBack("lbAnnonLogin").OpenDuty(duty);
 
         Assert.Contains("Welcome Anonymous", guest.Page);
         Assert.Contains("ucRadScheduler_RadScheduler1", guest.Page);
@@ -292,8 +205,8 @@ public class MainPageTests
         int second = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
         int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), first);
         GsmDatabase.Scalar("INSERT INTO dbo.Duty_Users (DutyId, UserId, PermissionId, Deleted) VALUES (@p0, @p1, 1, 0)", duty, second);
-        Browser firstBrowser = new Browser().SignIn(Name(first), "secret").OpenDuty(duty);
-        Browser secondBrowser = new Browser().SignIn(Name(second), "secret").OpenDuty(duty);
+        Browser firstBrowser = new Browser(Prefix).SignIn(Name(first), "secret").OpenDuty(duty);
+        Browser secondBrowser = new Browser(Prefix).SignIn(Name(second), "secret").OpenDuty(duty);
         Assert.Contains("is already logged in to this duty", secondBrowser.Page);
         Assert.DoesNotContain("insert|", secondBrowser.Page);
 
@@ -306,7 +219,7 @@ public class MainPageTests
     [Fact]
     public void ShowsTheErrorPageForAFailedRequest()
     {
-        Browser browser = new Browser().Get("Pages/Missing.aspx");
+        Browser browser = new Browser(Prefix).Get("Pages/Missing.aspx");
 
         Assert.Contains("eyeShare GSM Error", browser.Page);
         Assert.Contains("does not exist", browser.Page);
