@@ -45,6 +45,12 @@ public class Browser
         return Post(changes);
     }
 
+    /// <summary>Calls a script service's method as the page's script does: JSON in, JSON out.</summary>
+    public string CallService(string path, string json)
+    {
+        return client.PostAsync(path, new StringContent(json, System.Text.Encoding.UTF8, "application/json")).Result.Content.ReadAsStringAsync().Result;
+    }
+
     public Browser SignIn(string name, string password)
     {
         return Get("Pages/Login.aspx").Post(new Dictionary<string, string> { { "txtUsername", name }, { "txtPassword", password }, { "btnLogin", "Sign in" } });

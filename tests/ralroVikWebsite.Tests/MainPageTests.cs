@@ -43,6 +43,11 @@ public class MainPageTests
             typeof(ConfigModule).GetField("_hasApplicationStarted", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, true);
             Listen(prefix);
         }
+
+        public void RemoveCached(string key)
+        {
+            HttpRuntime.Cache.Remove(key);
+        }
     }
 
     static readonly string Prefix = "http://127.0.0.1:" + (18000 + new Random().Next(1000)) + "/";
@@ -77,10 +82,12 @@ public class MainPageTests
     {
         int user = GsmDatabase.AddUser(GsmDatabase.Unique("main"), Hash);
         GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), user);
+        // The list is cached for ten minutes: an earlier test's list may lack this duty.
+        ((LicensedSite)Started).RemoveCached("AllDutyDataSet");
 
         Browser browser = new Browser(Prefix).SignIn(Name(user), "secret");
 
-        // Each row opens its duty (the list is cached for ten minutes, so other tests' newer duties may be missing).
+        // The first page of duties by name, each row opening its duty.
         Assert.Contains("Main.aspx", browser.Url);
         string first = Regex.Match(browser.Page, "OnGridViewRowSelected\\(&#39;ucDutyGrid_gvDuty&#39;,&#39;(\\d+)&#39;\\);\">\\s*<td>([^<]*)</td>").Groups[1].Value;
         Assert.Contains(">" + GsmDatabase.Scalar("SELECT Dname FROM dbo.Duty WHERE Dnumber = @p0", int.Parse(first)) + "</td>", browser.Page);
@@ -182,6 +189,50 @@ public class MainPageTests
 
         Assert.Contains(Name(supervisor), browser.Page);
         Assert.Contains(GsmDatabase.Scalar("SELECT Pnumber2 FROM dbo.Accounts WHERE Unumber = @p0", supervisor).ToString(), browser.Page);
+    }
+
+    [Fact]
+    public void EditsADutysTimeFramesAndMembersThroughItsScriptService()
+    {
+        int supervisor = GsmDatabase.AddUser(GsmDatabase.Unique("sup"), Hash);
+        int member = GsmDatabase.AddUser(GsmDatabase.Unique("mem"));
+        int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), supervisor);
+        Browser browser = new Browser(Prefix).SignIn(Name(supervisor), "secret").OpenDuty(duty).PostBack("ucRadScheduler$tbSchedulerAction$tbSchedulerActions", "3");
+        Assert.Contains("BuildTimeFrameRow(", browser.Page);
+
+        string answer = browser.CallService("Services/DutyManagementWebService.asmx/UpdateDutyData", "{\"dutyData\":{\"Site\":1,\"FollowTheSun\":0,\"TimeFrames\":["
+            + "{\"StartTimeHour\":\"0\",\"StartTimeMinute\":\"0\",\"EndTimeHour\":\"12\",\"EndTimeMinute\":\"0\"},"
+            + "{\"StartTimeHour\":\"12\",\"StartTimeMinute\":\"0\",\"EndTimeHour\":\"0\",\"EndTimeMinute\":\"0\"}],"
+            + "\"Users\":[{\"Id\":" + supervisor + "},{\"Id\":" + member + "}]}}");
+
+        Assert.Contains("\"Text\":\"ok\"", answer);
+        Assert.Equal(2, Convert.ToInt32(GsmDatabase.Scalar("SELECT COUNT(*) FROM dbo.DutyTimeFrames WHERE DutyId = @p0", duty)));
+        Assert.Equal(1, Convert.ToInt32(GsmDatabase.Scalar("SELECT COUNT(*) FROM dbo.Duty_Users WHERE DutyId = @p0 AND UserId = @p1 AND Deleted = 0", duty, member)));
+    }
+
+    [Fact]
+    public void ShowsTheProfileAndSavesItsPhoneNumbers()
+    {
+        int user = GsmDatabase.AddUser(GsmDatabase.Unique("prof"), Hash, GsmDatabase.Unique("052"));
+        // A profile as the console keeps it: every detail filled in.
+        GsmDatabase.Scalar("UPDATE dbo.Accounts SET Descp = '', Email = '', EmployeeNumber = '', HomePhoneNumber = '', Office = '', Pnumber1 = '', SMSLength = 70, Skypeuser = '', UserColor = '1,2,3', WorkPhoneNumber = '' WHERE Unumber = @p0", user);
+        Browser browser = new Browser(Prefix).SignIn(Name(user), "secret").PostBack("tbNavigation$tbNavigation", "1");
+        Assert.Equal(Name(user), browser.Fields()["ucUserDetails$txtUserName"]);
+
+        string mobile = GsmDatabase.Unique("054");
+        string answer = browser.CallService("Services/UserWebService.asmx/UpdateUserAccount",
+            "{\"sUserNumber\":\"" + user + "\",\"phoneNumber\":\"031\",\"mobileNumber\":\"" + mobile + "\",\"homeNumber\":\"032\"}");
+
+        Assert.Contains("\"Text\":\"ok\"", answer);
+        Assert.Equal(mobile, GsmDatabase.Scalar("SELECT Pnumber2 FROM dbo.Accounts WHERE Unumber = @p0", user));
+
+        // Another user's mobile number is refused.
+        string taken = GsmDatabase.Unique("054");
+        GsmDatabase.AddUser(GsmDatabase.Unique("other"), null, taken);
+        answer = browser.CallService("Services/UserWebService.asmx/UpdateUserAccount",
+            "{\"sUserNumber\":\"" + user + "\",\"phoneNumber\":\"031\",\"mobileNumber\":\"" + taken + "\",\"homeNumber\":\"032\"}");
+        Assert.Contains("\"Text\":\"err\"", answer);
+        Assert.Equal(mobile, GsmDatabase.Scalar("SELECT Pnumber2 FROM dbo.Accounts WHERE Unumber = @p0", user));
     }
 
     [Fact]

@@ -155,27 +155,4 @@ public class SiteTests
 
         Assert.ThrowsAny<Exception>(() => new DutyManagementWebService().UpdateDutyData(new DutyDetails()));
     }
-
-    [Fact]
-    public void ShowsAndUpdatesTheProfilesPhoneNumbers()
-    {
-        string name = GsmDatabase.Unique("prof");
-        int user = GsmDatabase.AddUser(name, null, "0521111111");
-        // A profile as the console keeps it: every detail filled in.
-        GsmDatabase.Scalar("UPDATE dbo.Accounts SET Descp = '', Email = 'a@b.c', EmployeeNumber = '7', HomePhoneNumber = '', Office = '', Pnumber1 = '', SMSLength = 70, Skypeuser = '', UserColor = '10,20,30', WorkPhoneNumber = '' WHERE Unumber = @p0", user);
-        LogIn(user);
-        HttpContext.Current.Session["SupervisorUsersAccountDataSet"] = eyeShareServiceGateway.GetUserForLogin(name);
-        var service = new UserWebService();
-
-        Assert.Equal("0521111111", service.GetSelectedUserProfile(user.ToString()).MobileNumber);
-        string mobile = GsmDatabase.Unique("052"), phone = GsmDatabase.Unique("03");
-        Assert.Equal("ok", service.UpdateUserAccount(user.ToString(), phone, mobile, "039999999").Text);
-        string taken = GsmDatabase.Unique("054");
-        GsmDatabase.AddUser(GsmDatabase.Unique("other"), null, taken);
-        Assert.Equal("err", service.UpdateUserAccount(user.ToString(), phone, taken, "039999999").Text);
-
-        var account = eyeShareServiceGateway.GetUserForLogin(name).Accounts[0];
-        Assert.Equal(mobile, account.Pnumber2);
-        Assert.Equal(phone, account.Pnumber1);
-    }
 }
