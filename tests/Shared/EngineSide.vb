@@ -10,6 +10,8 @@ Partial Public Class EngineSide
 
     Public ReadOnly Received As New List(Of SerializableDictionary)
     Public [Module] As ModuleProxy.ModuleServiceProxy
+    ''' <summary>What the engine answers the module's calls.</summary>
+    Public Answer As String = "ok"
 
     Private Sub Open(ByVal port As String, ByVal settings As Dictionary(Of String, String))
         Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
@@ -18,7 +20,7 @@ Partial Public Class EngineSide
                 SyncLock Received
                     Received.Add(message)
                 End SyncLock
-                Return "ok"
+                Return Answer
             End Function)
         Dim init As New InitData
         init.SetDictionary(settings)

@@ -30,14 +30,22 @@ Public Class ImClientTests
             Dim grid As GridControl = form.Controls.Find("GridControl1", True)(0)
             Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV3"))
             Assert.Equal("Waiting For Response", grid(1, 3).CellValue)
-            Assert.True(Until(Function() engine.Sent("AlertSent") IsNot Nothing))
+            Assert.True(Until(Function() engine.Sent("AlertSent", "31").Length > 0))
 
             grid.Selections.Add(GridRangeInfo.Row(1))
             DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton").PerformClick()
             Assert.Equal("Response", grid(1, 3).CellValue)
-            Assert.True(Until(Function() engine.Sent("SendingToServer") IsNot Nothing))
-            Assert.Equal("31", engine.Sent("SendingToServer")("LineNumber"))
-            Assert.Equal("(#31#)", engine.Sent("SendingToServer")("Tag"))
+            Assert.True(Until(Function() engine.Sent("SendingToServer", "31").Length > 0))
+            Assert.Equal("(#31#)", engine.Sent("SendingToServer", "31").Single()("Tag"))
+
+            ' While the engine refuses, the acknowledgement is tried again at each tick and the window goes on.
+            engine.Answer = "busy"
+            engine.Module.DoAction(New SerializableDictionary From {
+                {"Body", "Service down on SRV4"}, {"RespondRequired", "0"}, {"Tag", "(#32#)"}, {"EventNumber", "E-32"},
+                {"LineNumber", "32"}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
+                {"ResponseKeys", ""}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+            Assert.True(Until(Function() engine.Sent("AlertSent", "32").Length >= 2))
+            Assert.Equal("Service down on SRV4", grid(1, 2).CellValue)
         Finally
             form.Close()
             If installed IsNot Nothing Then product.SetValue("InstallationPath", installed)
@@ -78,11 +86,11 @@ Partial Public Class EngineSide
     End Sub
 
     ''' <summary>
-    ''' The first message of that ReplayMode that the module sent, or Nothing.
+    ''' The messages of that ReplayMode and line that the module sent.
     ''' </summary>
-    Public Function Sent(ByVal replayMode As String) As SerializableDictionary
+    Public Function Sent(ByVal replayMode As String, ByVal lineNumber As String) As SerializableDictionary()
         SyncLock Received
-            Return Received.FirstOrDefault(Function(m) m("ReplayMode") = replayMode)
+            Return Received.Where(Function(m) m("ReplayMode") = replayMode AndAlso m("LineNumber") = lineNumber).ToArray()
         End SyncLock
     End Function
 End Class
