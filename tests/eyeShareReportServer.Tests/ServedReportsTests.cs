@@ -16,40 +16,17 @@ using Xunit;
 /// </summary>
 public class ServedReportsTests
 {
-    /// <summary>Lives in the site's domain: sets up what ConfigModule's licensed start sets, then serves.</summary>
-    public class LicensedSite : ApplicationServer
+    /// <summary>Synchronises the report definitions, as ConfigModule's licensed start does.</summary>
+    public class ReportsSite : LicensedSite
     {
-        public void Start(string prefix, string connectionString)
+        protected override void SetUp(HttpApplicationState application)
         {
-            ConfigManager.ConfigCollection.Instance["License"] = "true";
-            ConfigManager.ConfigCollection.Instance["ConnectionString"] = connectionString;
-            CommonUiInfrastructure.Helpers.NavigationHelper.InitUrlPrefix(prefix);
-            var settings = new NameValueCollection();
-            foreach (eyeShareService.DataEntities.dsSettings.SettingsRow row in ServicesGateway.eyeShareServiceGateway.FillSettingsData().Settings)
-            {
-                settings.Add(row.Name, row.Value);
-            }
-            new HttpContext(new SimpleWorkerRequest("", "", new StringWriter())).Application["ApplicationSettings"] = settings;
             new ReportSynchronizer(new ReportManager(), new DbSyncInfoPersistor()).SynchronizeReports();
-            typeof(ConfigModule).GetField("_hasApplicationStarted", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, true);
-            Listen(prefix);
         }
     }
 
     static readonly string Prefix = "http://127.0.0.1:" + (19000 + new Random().Next(1000)) + "/";
-    static readonly object Started = StartSite();
-
-    static object StartSite()
-    {
-        string root = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../025_ASP/src"));
-        foreach (Assembly assembly in new[] { typeof(ServedReportsTests).Assembly, typeof(ApplicationServer).Assembly, typeof(Xunit.Assert).Assembly })
-        {
-            File.Copy(assembly.Location, Path.Combine(root, "bin", Path.GetFileName(assembly.Location)), true);
-        }
-        var site = (LicensedSite)ApplicationHost.CreateApplicationHost(typeof(LicensedSite), "/", root);
-        site.Start(Prefix, GsmDatabase.Connection);
-        return site;
-    }
+    static readonly ReportsSite Site = LicensedSite.Serve<ReportsSite>("025_ASP/src", Prefix);
 
     [Fact]
     public void PicksAReportOfTheTreeAfterItsFirstLoad()

@@ -22,26 +22,14 @@ using Xunit;
 /// </summary>
 public class MainPageTests
 {
-    /// <summary>Lives in the site's domain: sets up what ConfigModule's licensed start sets, then serves.</summary>
-    public class LicensedSite : ApplicationServer
+    /// <summary>Sets up what ConfigModule's licensed start sets.</summary>
+    public class GsmSite : LicensedSite
     {
-        public void Start(string prefix, string connectionString)
+        protected override void SetUp(HttpApplicationState application)
         {
-            ConfigManager.ConfigCollection.Instance["License"] = "true";
-            ConfigManager.ConfigCollection.Instance["ConnectionString"] = connectionString;
-            CommonUiInfrastructure.Helpers.NavigationHelper.InitUrlPrefix(prefix);
-            var settings = new NameValueCollection();
-            foreach (eyeShareService.DataEntities.dsSettings.SettingsRow row in ServicesGateway.eyeShareServiceGateway.FillSettingsData().Settings)
-            {
-                settings.Add(row.Name, row.Value);
-            }
-            HttpApplicationState application = new HttpContext(new SimpleWorkerRequest("", "", new StringWriter())).Application;
-            application["ApplicationSettings"] = settings;
             application["GeneralSettings"] = ConfigurationManager.GetSection("General/GeneralSettings");
             application["SessionTimeOutWarning"] = ConfigurationManager.GetSection("General/SessionTimeOutWarning");
             application["Init"] = "1";
-            typeof(ConfigModule).GetField("_hasApplicationStarted", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, true);
-            Listen(prefix);
         }
 
         public void RemoveCached(string key)
@@ -51,19 +39,7 @@ public class MainPageTests
     }
 
     static readonly string Prefix = "http://127.0.0.1:" + (18000 + new Random().Next(1000)) + "/";
-    static readonly object Started = StartSite();
-
-    static object StartSite()
-    {
-        string root = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../024_ASP/src"));
-        foreach (Assembly assembly in new[] { typeof(MainPageTests).Assembly, typeof(ApplicationServer).Assembly, typeof(Xunit.Assert).Assembly })
-        {
-            File.Copy(assembly.Location, Path.Combine(root, "bin", Path.GetFileName(assembly.Location)), true);
-        }
-        var site = (LicensedSite)ApplicationHost.CreateApplicationHost(typeof(LicensedSite), "/", root);
-        site.Start(Prefix, GsmDatabase.Connection);
-        return site;
-    }
+    static readonly GsmSite Site = LicensedSite.Serve<GsmSite>("024_ASP/src", Prefix);
 
     static readonly string Hash = new eyeShare_Encr.eyeShare_Encr().ComputeHash("secret", "SHA512", null);
 
@@ -83,7 +59,7 @@ public class MainPageTests
         int user = GsmDatabase.AddUser(GsmDatabase.Unique("main"), Hash);
         GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), user);
         // The list is cached for ten minutes: an earlier test's list may lack this duty.
-        ((LicensedSite)Started).RemoveCached("AllDutyDataSet");
+        Site.RemoveCached("AllDutyDataSet");
 
         Browser browser = new Browser(Prefix).SignIn(Name(user), "secret");
 
