@@ -434,7 +434,7 @@ namespace Syncfusion.Grouping
         bool CanSaveRecord(object item);
         void SaveRecord(object item, Table table);
         void AddRecord(object item, Table table);
-        void DeleteRecord(object item, Table table);
+        bool DeleteRecord(object item, Table table);
     }
 
     /// <summary>Keeps the table's current record and runs the edits on it.</summary>
