@@ -45,6 +45,8 @@ Public Class DashboardPage
 
     Private Sub Dashboard_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         DashboardGridControl.LoadSettings()
+        DashboardGridControl.ReloadData("")
+        DashboardGridControl.DoAutomaticRefresh = True
         show_dashboard()
         UpdateCharts()
         Timer2.Enabled = True

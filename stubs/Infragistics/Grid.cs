@@ -543,7 +543,7 @@ namespace Infragistics.Win.UltraWinGrid
             if (i < 0 || i >= View.RowCount || IsUpdating) return;
             int h = r.Height;
             if (h > 0 && View.Rows[i].Height != h) View.Rows[i].Height = h;
-            View.InvalidateRow(i);
+            if (!View.Painting) View.InvalidateRow(i); // a row refreshed while its cells are painted is already being drawn
         }
 
         protected override void OnSelectionShown() { bool was = syncing; syncing = true; try { ShowSelection(); } finally { syncing = was; } }
@@ -602,6 +602,8 @@ namespace Infragistics.Win.UltraWinGrid
         {
             public ScrollBar HorizontalBar { get { return HorizontalScrollBar; } }
             public ScrollBar VerticalBar { get { return VerticalScrollBar; } }
+            internal bool Painting;
+            protected override void OnPaint(PaintEventArgs e) { Painting = true; try { base.OnPaint(e); } finally { Painting = false; } }
         }
     }
 

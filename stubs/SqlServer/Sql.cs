@@ -219,6 +219,20 @@ namespace SqlServerStandIn
                     t = new List<Tok>(t.Take(i).Concat(rest));
                     i--; continue;
                 }
+                if (x.IsIdent && next != null && next.Kind == TK.Op && next.Text == "=" && InSelectList(o))
+                {
+                    // SELECT alias = expression -> SELECT expression AS alias
+                    int end = i + 2, d = 0;
+                    for (; end < t.Count; end++)
+                    {
+                        var y = t[end];
+                        if (y.Kind == TK.Op && y.Text == "(") d++;
+                        else if (y.Kind == TK.Op && y.Text == ")") { if (d == 0) break; d--; }
+                        else if (d == 0 && (y.Text == "," || y.Text == ";" || y.Is("FROM") || y.Is("WHERE") || y.Is("ORDER") || y.Is("GROUP") || y.Is("UNION"))) break;
+                    }
+                    t = new List<Tok>(t.Take(i).Concat(t.GetRange(i + 2, end - i - 2)).Concat(new[] { new Tok(TK.Word, "AS"), x }).Concat(t.Skip(end)));
+                    i--; continue;
+                }
                 if (x.Is("COLLATE") && next != null && next.Kind == TK.Word) { i++; continue; }
                 if ((x.Is("INSERT") || x.Is("DELETE")) && o.Count == 0 && next != null && next.IsIdent && !next.Is("INTO") && !next.Is("FROM"))
                 { o.Add(x); o.Add(new Tok(TK.Word, x.Is("INSERT") ? "INTO" : "FROM")); continue; }
@@ -241,6 +255,20 @@ namespace SqlServerStandIn
             for (int i = 0; i < o.Count; i++)
                 if (o[i].Kind == TK.Op && o[i].Text == "||") { if (i > 0) o[i - 1].IsText = true; if (i + 1 < o.Count) o[i + 1].IsText = true; }
             return o;
+        }
+
+        // Whether the next item starts an item of a SELECT list: after SELECT, DISTINCT or a comma of that list.
+        static bool InSelectList(List<Tok> o)
+        {
+            if (o.Count == 0 || !(o[o.Count - 1].Is("SELECT") || o[o.Count - 1].Is("DISTINCT") || o[o.Count - 1].Text == ",")) return false;
+            for (int j = o.Count - 1, d = 0; j >= 0; j--)
+            {
+                if (o[j].Kind == TK.Op && o[j].Text == ")") d++;
+                else if (o[j].Kind == TK.Op && o[j].Text == "(") { if (d == 0) return false; d--; }
+                else if (d == 0 && o[j].Kind == TK.Word && (o[j].Is("SET") || o[j].Is("WHERE") || o[j].Is("ON") || o[j].Is("VALUES") || o[j].Is("HAVING") || o[j].Is("BY") || o[j].Is("INTO"))) return false;
+                else if (d == 0 && o[j].Is("SELECT")) return true;
+            }
+            return false;
         }
 
         static Tok DateStr(Tok x)
