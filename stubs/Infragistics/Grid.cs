@@ -76,7 +76,11 @@ namespace Infragistics.Win.UltraWinGrid
             }
             else if (dataSource != null)
             {
-                foreach (PropertyDescriptor pd in ListBindingHelper.GetListItemProperties(dataSource, dataMember, null))
+                // (Mono's GetListItemProperties with a data member is not implemented: the member's list is taken first.)
+                var list = ListBindingHelper.GetList(dataSource, dataMember);
+                var itemType = ListBindingHelper.GetListItemType(list);
+                if (itemType == typeof(string) || itemType.IsPrimitive) take("Value", itemType).Descriptor = new ListItemDescriptor(itemType);
+                else foreach (PropertyDescriptor pd in ListBindingHelper.GetListItemProperties(list))
                     if (!typeof(IList).IsAssignableFrom(pd.PropertyType)) take(pd.Name, pd.PropertyType).Descriptor = pd;
                 hookedList = ListBindingHelper.GetList(dataSource, dataMember) as IBindingList;
                 if (hookedList != null) hookedList.ListChanged += List_ListChanged;
