@@ -1,0 +1,62 @@
+Imports Xunit
+
+' The incident actions of the dashboard's context menu (DashboardGrid) and of the incident window (IncidentManagemenet),
+' each through the dialog it opens; what they write is read back from the database.
+Public Class IncidentActionsTests
+
+    Private Shared Sub Menu(ByVal text As String)
+        DashboardForm.DashboardGridControl.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().Single(Function(m) m.Text = text).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub DashboardTakesOwnershipSetsTheStatusMessageAndCloses()
+        LoggedIn.AsUser()
+        Dim number = NewIncident("service down " & Guid.NewGuid().ToString("N"))
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            WithDialog(Of TakeOwnership)(Sub(d) d.UltraButton1.PerformClick(), Sub() Menu("Take ownership"))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0 AND UserNumber = 1", number)))
+
+            WithDialog(Of StatusMessage)(Sub(d)
+                                             d.UltraTextEditor1.Text = "on it"
+                                             d.OKBtn.PerformClick()
+                                         End Sub, Sub() Menu("Status message"))
+            Assert.Equal("on it", Scalar("SELECT StatusMessage FROM Incidents WHERE Number = @p0", number))
+
+            WithDialog(Of CloseIncidents)(Sub(d)
+                                              d.UltraTextEditor1.Text = "fixed"
+                                              d.OKBtn.PerformClick()
+                                          End Sub, Sub() Menu("Close"))
+            Assert.Equal(3, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", number)))
+        Finally
+            DashboardForm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheIncidentWindowAddsARemarkToTheCurrentHistory()
+        LoggedIn.AsUser()
+        Dim number = NewIncident("queue full " & Guid.NewGuid().ToString("N"))
+        Dim history = CInt(Scalar("INSERT INTO TBL_Incidents_History (IncidentNumber, DateOpen) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", number, Now))
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            Menu("Manage")
+            Dim window = Application.OpenForms.OfType(Of IncidentManagemenet)().Single()
+            Dim messages = WithDialog(Of Remark)(Sub(d)
+                                                     d.OKBtn.PerformClick()
+                                                     d.RemarkTxt.Text = "called the vendor"
+                                                     d.OKBtn.PerformClick()
+                                                 End Sub, Sub() window.RemarkBtn.PerformClick())
+            Assert.Equal({"Remark message is empty"}, messages)
+            Assert.Equal("called the vendor", Scalar("SELECT Message FROM TBL_Remarks WHERE HistoryID = @p0", history))
+            window.Close()
+        Finally
+            DashboardForm.Dispose()
+        End Try
+    End Sub
+
+End Class
