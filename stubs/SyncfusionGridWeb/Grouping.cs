@@ -9,7 +9,7 @@ using System.Data;
 
 namespace Syncfusion.Grouping
 {
-    public enum DisplayElementKind { None, Caption, Record, Summary, ColumnHeader, NestedTable }
+    public enum DisplayElementKind { None, Caption, CaptionRow, Record, AddNewRecord, RecordPreview, CurrentCell, Summary, ColumnHeader, Header, FilterBar, NestedTable, GroupHeader, GroupFooter, GroupPreview, Empty }
 
     public enum CurrentRecordAction { NavigateCalled, NavigateComplete, RequestPageMove, PageMoved, EditCalled, EndEditCalled, DeleteCalled }
 
@@ -17,16 +17,28 @@ namespace Syncfusion.Grouping
 
     public enum FilterLogicalOperator { And, Or }
 
-    /// <summary>Something the table shows: a record, or a group's caption.</summary>
+    /// <summary>A node of a table's tree (a group, a record, a section, a row); the rows are what a grid shows.</summary>
     public abstract class Element
     {
         internal Table table;
         internal Group parentGroup;
+        internal Element parentElement;
 
         public Table ParentTable { get { return table; } }
         public Group ParentGroup { get { return parentGroup; } }
-        public ChildTable ParentChildTable { get { return table == null ? null : table.TopLevelGroup; } }
+        public Element ParentElement { get { return parentElement; } }
+        public Section ParentSection { get { return parentElement as Section; } }
+        public TableDescriptor ParentTableDescriptor { get { return table.TableDescriptor; } }
         public abstract DisplayElementKind Kind { get; }
+        public virtual string Info { get { return GetType().Name + " " + Kind; } }
+
+        /// <summary>The record this element belongs to, if any.</summary>
+        public virtual Record ParentRecord { get { return parentElement == null ? null : parentElement.ParentRecord; } }
+
+        public ChildTable ParentChildTable
+        {
+            get { for (Group g = parentGroup; g != null; g = g.ParentGroup) if (g is ChildTable) return (ChildTable)g; return this as ChildTable; }
+        }
 
         /// <summary>The number of groups above this element, the table's own group not counted.</summary>
         public int GroupLevel
@@ -34,7 +46,75 @@ namespace Syncfusion.Grouping
             get { int n = 0; for (Group g = parentGroup; g != null && g.ParentGroup != null; g = g.ParentGroup) n++; return n; }
         }
 
-        public virtual Record GetRecord() { return null; }
+        public virtual Record GetRecord() { return ParentRecord; }
+        public bool IsRecord() { return this is Record || this is RecordRow; }
+        public bool IsCaption() { return this is CaptionRow; }
+    }
+
+    /// <summary>A part of a group: its caption, column headers, records, subgroups or summaries.</summary>
+    public class Section : Element
+    {
+        public Section(Group parent) { table = parent.table; parentGroup = parent; parentElement = parent; }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.None; } }
+    }
+
+    public class CaptionSection : Section { public CaptionSection(Group parent) : base(parent) { } }
+    public class ColumnHeaderSection : Section { public ColumnHeaderSection(Group parent) : base(parent) { } }
+    public class FilterBarSection : Section { public FilterBarSection(Group parent) : base(parent) { } }
+    public class DetailsSection : Section { public DetailsSection(Group parent) : base(parent) { } }
+    public class SummarySection : Section { public SummarySection(Group parent) : base(parent) { } }
+
+    /// <summary>A row a grid shows for a group or a record.</summary>
+    public abstract class Row : Element
+    {
+        protected Row(Element parent) { table = parent.table; parentGroup = parent as Group ?? parent.ParentGroup; parentElement = parent; }
+    }
+
+    public class CaptionRow : Row
+    {
+        public CaptionRow(CaptionSection parent) : base(parent) { }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.Caption; } }
+        public CaptionSection GetCaptionSection() { return (CaptionSection)parentElement; }
+    }
+
+    public class ColumnHeaderRow : Row
+    {
+        public ColumnHeaderRow(ColumnHeaderSection parent) : base(parent) { }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.ColumnHeader; } }
+    }
+
+    public class SummaryRow : Row
+    {
+        public SummaryRow(SummarySection parent, object summaryRowDescriptor) : base(parent) { SummaryRowDescriptorObject = summaryRowDescriptor; }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.Summary; } }
+        protected object SummaryRowDescriptorObject { get; private set; }
+    }
+
+    /// <summary>One of the rows a record is shown in (a record may take several).</summary>
+    public class RecordRow : Row
+    {
+        public RecordRow(Record parent) : base(parent) { }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.Record; } }
+        public new Record ParentElement { get { return (Record)parentElement; } }
+    }
+
+    /// <summary>A record's list of a related table, shown below the record.</summary>
+    public class NestedTable : Element
+    {
+        public NestedTable(Record parent) { table = parent.table; parentGroup = parent.ParentGroup; parentElement = parent; }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.NestedTable; } }
+        public ChildTable ChildTable { get; set; }
+    }
+
+    /// <summary>The elements a grid shows, in order. A record stands for its first row.</summary>
+    public class RuntimeElementsInTableCollection : List<Element>
+    {
+        public new int IndexOf(Element element)
+        {
+            Record r = element as Record;
+            if (r != null && r.RecordRows.Count > 0) element = r.RecordRows[0];
+            return base.IndexOf(element);
+        }
     }
 
     /// <summary>One item of the source list.</summary>
@@ -42,6 +122,8 @@ namespace Syncfusion.Grouping
     {
         private readonly object data;
         private readonly int sourceIndex;
+        private readonly List<RecordRow> recordRows = new List<RecordRow>();
+        private readonly List<NestedTable> nestedTables = new List<NestedTable>();
 
         public Record(Table table, object data, int sourceIndex)
         {
@@ -51,7 +133,12 @@ namespace Syncfusion.Grouping
         }
 
         public override DisplayElementKind Kind { get { return DisplayElementKind.Record; } }
+        public override Record ParentRecord { get { return this; } }
         public override Record GetRecord() { return this; }
+        public IList<RecordRow> RecordRows { get { return recordRows; } }
+        public IList<NestedTable> NestedTables { get { return nestedTables; } }
+        public bool HasNestedTables { get { return nestedTables.Count > 0; } }
+        public bool IsExpanded { get; set; }
         public object GetData() { return data; }
         public int GetSourceIndex() { return sourceIndex; }
         public bool IsSelected() { return table.SelectedRecords.Contains(this); }
@@ -78,6 +165,14 @@ namespace Syncfusion.Grouping
             pd.SetValue(data, value == null ? DBNull.Value : value);
             table.RaiseEvent(t => t.OnRecordValueChanged(new RecordValueChangedEventArgs(this, fieldName, old)));
         }
+
+        internal void Place(Group parent, DetailsSection section)
+        {
+            parentGroup = parent;
+            parentElement = section;
+            recordRows.Clear();
+            for (int i = 0; i < Math.Max(1, table.RowsPerRecord); i++) recordRows.Add(table.CreateRecordRow(this));
+        }
     }
 
     /// <summary>The records that share the values of the grouped columns down to this level.</summary>
@@ -85,31 +180,37 @@ namespace Syncfusion.Grouping
     {
         private readonly List<Group> groups = new List<Group>();
         private readonly List<Record> records = new List<Record>();
+        private readonly List<Section> sections = new List<Section>();
         private bool isExpanded;
 
         public Group(Table table, Group parent, object category)
         {
             this.table = table;
             this.parentGroup = parent;
+            this.parentElement = parent;
             Category = category;
+            IsCollapsible = parent != null;
         }
 
         public object Category { get; private set; }
         public string Name { get { return Category == null ? "" : Convert.ToString(Category); } }
-        public override DisplayElementKind Kind { get { return DisplayElementKind.Caption; } }
+        public override DisplayElementKind Kind { get { return DisplayElementKind.None; } }
         public IList<Group> Groups { get { return groups; } }
         public IList<Record> Records { get { return records; } }
         public IList<Record> FilteredRecords { get { return records; } }
+        public IList<Section> Sections { get { return sections; } }
+        public bool IsCollapsible { get; private set; }
 
         public bool IsExpanded
         {
-            get { return isExpanded; }
+            get { return isExpanded || !IsCollapsible; }
             set
             {
-                if (isExpanded == value) return;
+                if (IsExpanded == value || !IsCollapsible) return;
                 GroupEventArgs e = new GroupEventArgs(this);
                 table.RaiseEvent(t => { if (value) t.OnGroupExpanding(e); else t.OnGroupCollapsing(e); });
                 isExpanded = value;
+                table.InvalidateDisplay();
                 table.RaiseEvent(t => { if (value) t.OnGroupExpanded(e); else t.OnGroupCollapsed(e); });
             }
         }
@@ -123,12 +224,15 @@ namespace Syncfusion.Grouping
             return all;
         }
 
-        public int GetRecordCount()
+        public int GetFilteredRecordCount()
         {
             int n = 0;
             foreach (Record r in GetAllRecords()) n++;
             return n;
         }
+
+        /// <summary>The number of subgroups, or of records when there are none.</summary>
+        public int GetChildCount() { return groups.Count > 0 ? groups.Count : records.Count; }
 
         public Record GetFirstRecord()
         {
@@ -136,10 +240,24 @@ namespace Syncfusion.Grouping
             return null;
         }
 
+        /// <summary>The record being added in this group; none is added in place.</summary>
+        public Record FindAddNewRecord() { return null; }
+
+        /// <summary>Whether a section of this group is shown.</summary>
+        public bool IsChildVisible(Element child)
+        {
+            if (!(child is Section) || !sections.Contains((Section)child)) return false;
+            if (child is CaptionSection) return table.ShowCaption(this);
+            if (child is ColumnHeaderSection) return IsExpanded && table.ShowColumnHeaders(this);
+            if (child is SummarySection) return IsExpanded && table.GetSummaryDescriptors().Count > 0 && table.ShowSummaries(this);
+            if (child is FilterBarSection) return false;
+            return IsExpanded;
+        }
+
         public void ExpandAllGroups() { SetAllGroups(true); }
         public void CollapseAllGroups() { SetAllGroups(false); }
-        public void ExpandAllRecords() { }
-        public void CollapseAllRecords() { }
+        public void ExpandAllRecords() { foreach (Record r in GetAllRecords()) r.IsExpanded = true; table.InvalidateDisplay(); }
+        public void CollapseAllRecords() { foreach (Record r in GetAllRecords()) r.IsExpanded = false; table.InvalidateDisplay(); }
 
         private void SetAllGroups(bool expanded)
         {
@@ -147,14 +265,47 @@ namespace Syncfusion.Grouping
             table.InvalidateDisplay();
         }
 
-        /// <summary>The elements a grid shows for this group: the captions of its groups, and the records of an
-        /// expanded group.</summary>
+        /// <summary>Builds the sections of this group once its records or subgroups are in place.</summary>
+        internal void BuildSections()
+        {
+            sections.Clear();
+            CaptionSection caption = new CaptionSection(this);
+            ColumnHeaderSection headers = new ColumnHeaderSection(this);
+            DetailsSection details = new DetailsSection(this);
+            SummarySection summaries = new SummarySection(this);
+            sections.Add(caption);
+            sections.Add(headers);
+            sections.Add(new FilterBarSection(this));
+            sections.Add(details);
+            sections.Add(summaries);
+            Caption = table.CreateCaptionRow(caption);
+            ColumnHeader = table.CreateColumnHeaderRow(headers);
+            foreach (Record r in records) r.Place(this, details);
+            summaryRows.Clear();
+            foreach (object d in table.GetSummaryDescriptors()) summaryRows.Add(table.CreateSummaryRow(summaries, d));
+        }
+
+        private readonly List<SummaryRow> summaryRows = new List<SummaryRow>();
+        public CaptionRow Caption { get; private set; }
+        public ColumnHeaderRow ColumnHeader { get; private set; }
+        public IList<SummaryRow> SummaryRows { get { return summaryRows; } }
+
+        /// <summary>The rows a grid shows for this group: its caption, then, when expanded, its column headers, its
+        /// subgroups or records, and its summaries.</summary>
         internal void AddDisplayElements(List<Element> list)
         {
-            if (parentGroup != null) list.Add(this);
-            if (parentGroup != null && !isExpanded) return;
-            if (groups.Count == 0) list.AddRange(records);
+            if (sections.Count == 0) return;
+            if (IsChildVisible(sections[0])) list.Add(Caption);
+            if (!IsExpanded) return;
+            if (IsChildVisible(sections[1])) list.Add(ColumnHeader);
+            if (groups.Count == 0)
+                foreach (Record r in records)
+                {
+                    list.AddRange(r.RecordRows);
+                    if (r.IsExpanded) list.AddRange(r.NestedTables);
+                }
             foreach (Group g in groups) g.AddDisplayElements(list);
+            if (IsChildVisible(sections[4])) list.AddRange(summaryRows);
         }
     }
 
@@ -163,8 +314,12 @@ namespace Syncfusion.Grouping
     {
         public ChildTable(Table table) : base(table, null, null) { }
 
-        /// <summary>The elements a grid shows, in order.</summary>
-        public IList<Element> DisplayElements { get { return table.DisplayElements; } }
+        /// <summary>The rows a grid shows, in order.</summary>
+        public RuntimeElementsInTableCollection DisplayElements { get { return table.DisplayElements; } }
+        /// <summary>All rows, collapsed groups opened.</summary>
+        public IList<Element> Elements { get { return table.GetAllElements(); } }
+        public NestedTable ParentNestedTable { get; internal set; }
+        public TableDescriptor TableDescriptor { get { return table.TableDescriptor; } }
     }
 
     /// <summary>A column to sort or group by.</summary>
@@ -500,7 +655,7 @@ namespace Syncfusion.Grouping
         private readonly List<Record> records = new List<Record>();
         private readonly List<Record> filteredRecords = new List<Record>();
         private readonly List<Record> selectedRecords = new List<Record>();
-        private readonly List<Element> displayElements = new List<Element>();
+        private readonly RuntimeElementsInTableCollection displayElements = new RuntimeElementsInTableCollection();
         private readonly List<Table> relatedTables = new List<Table>();
         private ChildTable topLevelGroup;
         private bool displayValid;
@@ -525,10 +680,40 @@ namespace Syncfusion.Grouping
         public IList<Table> RelatedTables { get { return relatedTables; } }
         public ChildTable TopLevelGroup { get { return topLevelGroup; } }
         public Element CurrentElement { get { return currentElement; } }
+        /// <summary>The child table whose records the table shows now.</summary>
+        public ChildTable FilteredChildTable { get; set; }
 
-        /// <summary>The elements a grid shows, in order: the captions of the groups and the records of the expanded
-        /// ones (all records when nothing is grouped).</summary>
-        public IList<Element> DisplayElements
+        /// <summary>The rows each record takes.</summary>
+        public virtual int RowsPerRecord { get { return 1; } }
+        public virtual bool ShowCaption(Group group) { return group.ParentGroup != null; }
+        public virtual bool ShowColumnHeaders(Group group) { return group.ParentGroup == null; }
+        public virtual bool ShowSummaries(Group group) { return true; }
+        /// <summary>The descriptors of the summary rows each group shows.</summary>
+        public virtual IList GetSummaryDescriptors() { return new object[0]; }
+        protected internal virtual RecordRow CreateRecordRow(Record record) { return new RecordRow(record); }
+        protected internal virtual CaptionRow CreateCaptionRow(CaptionSection section) { return new CaptionRow(section); }
+        protected internal virtual ColumnHeaderRow CreateColumnHeaderRow(ColumnHeaderSection section) { return new ColumnHeaderRow(section); }
+        protected internal virtual SummaryRow CreateSummaryRow(SummarySection section, object descriptor) { return new SummaryRow(section, descriptor); }
+
+        /// <summary>All rows of the table, as shown when every group is expanded.</summary>
+        public IList<Element> GetAllElements()
+        {
+            Dictionary<Group, bool> saved = new Dictionary<Group, bool>();
+            SaveAll(topLevelGroup, saved);
+            foreach (Group g in saved.Keys) g.IsExpanded = true;
+            List<Element> all = new List<Element>(DisplayElements);
+            foreach (KeyValuePair<Group, bool> kv in saved) kv.Key.IsExpanded = kv.Value;
+            return all;
+        }
+
+        private static void SaveAll(Group g, Dictionary<Group, bool> saved)
+        {
+            foreach (Group c in g.Groups) { saved[c] = c.IsExpanded; SaveAll(c, saved); }
+        }
+
+        /// <summary>The rows a grid shows, in order: the captions of the groups, and the column headers, records
+        /// and summaries of the expanded ones.</summary>
+        public RuntimeElementsInTableCollection DisplayElements
         {
             get
             {
@@ -595,6 +780,7 @@ namespace Syncfusion.Grouping
             };
             filteredRecords.Sort(compare);
             topLevelGroup = new ChildTable(this);
+            FilteredChildTable = topLevelGroup;
             BuildGroups(topLevelGroup, filteredRecords, 0, "", expanded);
             displayValid = false;
             RaiseEvent(t => t.OnCategorizedRecords(new TableEventArgs(this)));
@@ -604,7 +790,8 @@ namespace Syncfusion.Grouping
         {
             if (level >= TableDescriptor.GroupedColumns.Count)
             {
-                foreach (Record r in sorted) { r.parentGroup = parent; parent.Records.Add(r); }
+                foreach (Record r in sorted) parent.Records.Add(r);
+                parent.BuildSections();
                 return;
             }
             string name = TableDescriptor.GroupedColumns[level].Name;
@@ -623,6 +810,7 @@ namespace Syncfusion.Grouping
                 members.Add(r);
             }
             if (current != null) Close(current, members, level, path, expanded);
+            parent.BuildSections();
         }
 
         private void Close(Group g, List<Record> members, int level, string path, Dictionary<string, bool> expanded)

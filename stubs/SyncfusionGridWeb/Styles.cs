@@ -97,6 +97,8 @@ namespace Syncfusion.Styles
 
         public bool IsEmpty { get { return values.Count == 0; } }
 
+        public IList<StyleInfoProperty> Properties { get { return StaticDataStore.Properties; } }
+
         protected void CopyTo(StyleInfoStore target)
         {
             foreach (KeyValuePair<int, object> pair in values)
@@ -135,8 +137,36 @@ namespace Syncfusion.Styles
             OnChanged(new StyleChangedEventArgs(sip));
         }
 
-        protected virtual void OnChanged(StyleChangedEventArgs e) { Changed?.Invoke(this, e); }
+        protected virtual void OnChanged(StyleChangedEventArgs e) { if (updating == 0) Changed?.Invoke(this, e); }
+
+        int updating;
+
+        /// <summary>Holds back Changed until EndUpdate, which raises it once.</summary>
+        public void BeginUpdate() { updating++; }
+
+        public void EndUpdate()
+        {
+            if (updating > 0 && --updating == 0) OnChanged(new StyleChangedEventArgs(null));
+        }
+
+        /// <summary>The value of a property, or the default when it has none.</summary>
+        protected T GetValue<T>(StyleInfoProperty sip, T defaultValue)
+        {
+            return Store.HasValue(sip) ? (T)Store.GetValue(sip) : defaultValue;
+        }
+
+        /// <summary>Takes the values the other style has.</summary>
+        public void CopyFrom(StyleInfoBase other)
+        {
+            BeginUpdate();
+            foreach (StyleInfoProperty sip in other.Store.Properties)
+                if (other.HasValue(sip)) SetValue(sip, other.GetValue(sip));
+            EndUpdate();
+        }
     }
+
+    /// <summary>How one style takes another's values: all of them, or only those it lacks.</summary>
+    public enum StyleModifyType { Override, ApplyNew, TakeUnsetProperties }
 
     public delegate void StyleChangedEventHandler(object sender, StyleChangedEventArgs e);
 

@@ -118,6 +118,10 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common
 
         public CallbackEnabler CallbackEnabler { get; } = new CallbackEnabler();
 
+        /// <summary>The control's own script for a callback answer; its child controls give theirs.</summary>
+        public virtual bool RefreshNeedsScript { get { return false; } }
+        public virtual string GetCallbackResultScript() { return ""; }
+
         protected bool DesignTime { get { return Context == null || DesignMode; } }
 
         public string ClientObjectId { get { return clientObjectIdPrefix + ClientID; } }
@@ -183,4 +187,13 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common.Designers
                 autoFormat.SetValue(control, Name);
         }
     }
+}
+
+namespace Syncfusion.Web.UI.WebControls.Shared
+{
+    /// <summary>How many rows the user can select.</summary>
+    public enum SelectionMode { None, One, MultiSimple, MultiExtended }
+
+    /// <summary>How an image fills its cell.</summary>
+    public enum ImageSizeMode { Normal, StretchImage, AutoSize, CenterImage, Zoom }
 }
