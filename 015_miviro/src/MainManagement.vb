@@ -102,6 +102,7 @@ Public Class MainManagement
         ' LogsCategories and WorkflowFolders.
         GetInfo.Load_LogsCategories()
         GetInfo.Load_WorkflowFolders()
+        SiteDictionary = GetInfo.Load_Sites()
 
         LoadActiveLogsTree()
 
