@@ -105,7 +105,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         }
 
         /// <summary>Takes the fields of the list; the columns are the fields unless columns were set.</summary>
-        protected internal override void InitFields(IList list)
+        protected override void InitFields(IList list)
         {
             base.InitFields(list);
             if (columns.Count == 0)
