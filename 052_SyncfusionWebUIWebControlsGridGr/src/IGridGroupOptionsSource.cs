@@ -1,5 +1,6 @@
 using System;
 using System.Web.UI;
+using Syncfusion.Web.UI.WebControls.Grid.Grouping.Design;
 using Syncfusion.Windows.Forms.Grid.Grouping;
 using System.Security.Cryptography.X509Certificates;
 

@@ -1069,6 +1069,7 @@ namespace Syncfusion.Grouping
     public delegate void DisplayElementChangedEventHandler(object sender, DisplayElementChangedEventArgs e);
     public delegate void CurrentRecordContextChangeEventHandler(object sender, CurrentRecordContextChangeEventArgs e);
     public delegate void FieldValueEventHandler(object sender, FieldValueEventArgs e);
+    public delegate void DescriptorPropertyChangedEventHandler(object sender, DescriptorPropertyChangedEventArgs e);
 
     /// <summary>Receives the events of a table: grouping, sorting, record and list changes.</summary>
     public interface ITableEventsTarget
