@@ -583,6 +583,12 @@ namespace Syncfusion.Grouping
         }
     }
 
+    /// <summary>Gives the table a control shows.</summary>
+    public interface ITableProvider
+    {
+        Table GetTable();
+    }
+
     /// <summary>Writes a record that the user edited, added or deleted back to its data source.</summary>
     public interface IRecordUpdateHelper
     {

@@ -53,7 +53,10 @@ namespace Syncfusion.Web.UI.WebControls.Shared
                     "var r = document.getElementById('" + scrollToRow + "'); if (r) r.scrollIntoView();", true);
         }
     }
+}
 
+namespace Syncfusion.Web.UI.WebControls.Shared.Common
+{
     /// <summary>Collects, by element id, the attributes, events and styles a control's client script sets.</summary>
     public class JScriptSerializer
     {
@@ -97,10 +100,6 @@ namespace Syncfusion.Web.UI.WebControls.Shared
             styleAttributes.Clear();
         }
     }
-}
-
-namespace Syncfusion.Web.UI.WebControls.Shared.Common
-{
     public enum EResourceScope { ScriptSetCommon, DesignTime, Control }
     public enum EResourceFileType { Script, StyleSheet, Image, Html }
     public enum EResourceHtml { HttpErrorPage, GridPrintDialog }
@@ -183,6 +182,41 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common
 
 namespace Syncfusion.Windows.Forms.Grid
 {
+    /// <summary>A list control that shows its data source in a grid; its model and the grid child that holds it.</summary>
+    public class GridListControl : System.Windows.Forms.Control
+    {
+        public object DataSource { get; set; }
+    }
+
+    public class GridListControlModel
+    {
+        public GridListControl ListControl { get; set; }
+    }
+
+    public class GridListControlChild
+    {
+        public GridListControlChild(GridListControl listControl, GridListControlModel model)
+        {
+            model.ListControl = listControl;
+            Model = model;
+        }
+
+        public GridListControlModel Model { get; private set; }
+    }
+
+    /// <summary>The records of a grouping table as a list of their items.</summary>
+    public class GridGroupTypedListRecordsCollection : List<object>
+    {
+        public GridGroupTypedListRecordsCollection(Syncfusion.Grouping.Table table)
+        {
+            Table = table;
+            foreach (Syncfusion.Grouping.Record r in table.FilteredRecords) Add(r.GetData());
+        }
+
+        public Syncfusion.Grouping.Table Table { get; private set; }
+        public Syncfusion.Grouping.TableDescriptor TableDescriptor { get { return Table.TableDescriptor; } }
+    }
+
     public enum GridCellFlags { None }
     public enum GridGestures { None }
     public class GridCurrentCell { }
