@@ -1113,7 +1113,7 @@ Public Class MainManagement
             End If
 
         ElseIf Me.UltraExplorerBar1.Groups("Workflow Designer").Selected = True Then
-            If Not WorkflowDesignerTree.SelectedNodes(0).Text = "Worflows" Then
+            If Not WorkflowDesignerTree.SelectedNodes(0).Text = "Workflows" Then
                 WorkflowDesignerTree.SelectedNodes(0).BeginEdit()
             End If
         End If
