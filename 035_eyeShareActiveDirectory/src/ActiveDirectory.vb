@@ -38,9 +38,9 @@ Public Class ActiveDirectory
 
             Dim entry As New System.DirectoryServices.DirectoryEntry("LDAP://" & server & DomainPath, username, pwd, AuthenticationTypes.Secure)
 
-            ' Reading NativeObject forces a bind with the given credentials, so a wrong password
-            ' throws here, before any search runs.
-            Dim nativeObject As [Object] = entry.NativeObject
+            ' Loading the entry's properties forces a bind with the given credentials, so a wrong
+            ' password throws here, before any search runs (Mono's DirectoryEntry has no NativeObject).
+            entry.RefreshCache()
 
             Dim DirectSearcher As New DirectorySearcher(entry)
 
