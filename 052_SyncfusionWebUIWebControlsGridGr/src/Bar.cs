@@ -9,7 +9,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 	/// A bar of the grid (buttons, pager, navigator) that holds its <see cref="BarItem"/>s; it belongs to the
 	/// grid's <see cref="BarCollection"/> and keeps its settings in view state, like a BarItem.
 	/// </summary>
-	public class Bar : IStateManager
+	public partial class Bar : IStateManager
 	{
 		private BarCollection owner;
 		private BarItemCollection barItems;

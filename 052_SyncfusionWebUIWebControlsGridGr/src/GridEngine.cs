@@ -71,6 +71,9 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             nestedTableGroupOptions.CopyFrom(g.nestedTableGroupOptions);
         }
 
+        /// <summary>The caption of a group: the grouped column's header, the category and the record count.</summary>
+        public static string GetGroupCaptionText(Group group) { return ((GridTable)group.ParentTable).GetCaptionText(group); }
+
         /// <summary>Reads an engine written by XmlSerializer.</summary>
         public static GridEngine CreateFromXml(System.Xml.XmlReader reader)
         {
@@ -127,6 +130,9 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             return group.ParentGroup == null ? Engine.TopLevelGroupOptions : Engine.ChildGroupOptions;
         }
 
+        protected override Record CreateRecord(object data, int sourceIndex) { return new GridRecord(this, data, sourceIndex); }
+        protected override Group CreateGroup(Group parent, object category) { return new GridGroup(this, parent, category); }
+        protected override ChildTable CreateChildTable() { return new GridChildTable(this); }
         protected override RecordRow CreateRecordRow(Record record) { return new GridRecordRow(record); }
         protected override CaptionRow CreateCaptionRow(CaptionSection section) { return new GridCaptionRow(section); }
         protected override ColumnHeaderRow CreateColumnHeaderRow(ColumnHeaderSection section) { return new GridColumnHeaderRow(section); }
@@ -135,7 +141,6 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public int GetFilteredRecordCount() { return TopLevelGroup.GetFilteredRecordCount(); }
         public int GetChildCount() { return TopLevelGroup.GetChildCount(); }
         public void ClearCollectionCaches() { Reinit(); }
-        public bool PassThroughGroupingResult { get { return false; } }
 
         public void BeginEdit() { CurrentRecordManager.BeginEdit(); }
         public void EndEdit() { CurrentRecordManager.EndEdit(); }
@@ -150,11 +155,36 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             return last != null && CurrentRecordManager.Navigate(last);
         }
 
-        /// <summary>Expands the groups above a record so that it is shown.</summary>
-        public void ShowRecord(Record record)
+        /// <summary>Expands the groups above an element so that it is shown.</summary>
+        public void ShowRecord(Element element, bool expandRecord)
         {
-            for (Group g = record.ParentGroup; g != null; g = g.ParentGroup) g.IsExpanded = true;
+            if (element == null) return;
+            for (Group g = element is Group ? (Group)element : element.ParentGroup; g != null; g = g.ParentGroup) g.IsExpanded = true;
+            if (expandRecord && element is Record) ((Record)element).IsExpanded = true;
         }
+
+        /// <summary>The grid's model of this table: its columns.</summary>
+        public GridTableModel TableModel { get { return new GridTableModel(this); } }
+
+        /// <summary>The style of a record's cell in a column.</summary>
+        public GridTableCellStyleInfo GetTableCellStyle(Record record, string columnName)
+        {
+            int row = DisplayElements.IndexOf(record);
+            int col = IndentColumnCount + 1 + TableDescriptor.VisibleColumns.IndexOf(columnName);
+            if (row < 0 || col <= IndentColumnCount)
+            {
+                GridTableCellStyleInfo style = new GridTableCellStyleInfo();
+                GridColumnDescriptor column = TableDescriptor.Columns[columnName];
+                style.CellValue = record.GetValue(column == null ? columnName : column.MappingName);
+                style.Text = column == null ? Convert.ToString(style.CellValue) : column.FormatValue(style.CellValue);
+                return style;
+            }
+            return GetTableCellStyle(row, col);
+        }
+
+        public GridTableCellStyleInfo GetTableCellStyle(Record record, GridColumnDescriptor column) { return GetTableCellStyle(record, column.Name); }
+        public GridTableCellStyleInfo GetTableCellStyle(Record record, FieldDescriptor field) { return GetTableCellStyle(record, field.Name); }
+        public GridTableCellStyleInfo GetTableCellStyle(Record record, GridVisibleColumnDescriptor column) { return GetTableCellStyle(record, column.Name); }
 
         /// <summary>The number of indent columns: one a grouped column.</summary>
         public int IndentColumnCount { get { return TableDescriptor.GroupedColumns.Count; } }
@@ -253,10 +283,65 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         }
     }
 
+    /// <summary>A record of the grid.</summary>
+    public class GridRecord : Record
+    {
+        public GridRecord(GridTable table, object data, int sourceIndex) : base(table, data, sourceIndex) { }
+    }
+
+    /// <summary>A group of the grid's records.</summary>
+    public class GridGroup : Group
+    {
+        public GridGroup(GridTable table, Group parent, object category) : base(table, parent, category) { }
+    }
+
+    /// <summary>The grid table's own top group.</summary>
+    public class GridChildTable : ChildTable
+    {
+        public GridChildTable(GridTable table) : base(table) { }
+        public new GridTable ParentTable { get { return (GridTable)base.ParentTable; } }
+        public new GridTableDescriptor ParentTableDescriptor { get { return (GridTableDescriptor)base.ParentTableDescriptor; } }
+        /// <summary>Whether no record passes the filters.</summary>
+        public bool IsEmpty { get { return GetFilteredRecordCount() == 0; } }
+        public string Name { get { return TableDescriptor.Name; } }
+        public int Id { get { return 0; } }
+        public Element ParentDisplayElement { get { return ParentNestedTable; } }
+    }
+
+    /// <summary>The grid's model of a table: its column count, the group indents and row header included.</summary>
+    public class GridTableModel
+    {
+        private readonly GridTable table;
+        public GridTableModel(GridTable table) { this.table = table; }
+        public int ColCount { get { return table.TableDescriptor.GetColCount(); } }
+        public int GetColumnIndentCount() { return table.TableDescriptor.GetColumnIndentCount(); }
+    }
+
+    /// <summary>A record's nested table in the grid.</summary>
+    public class GridNestedTable : NestedTable
+    {
+        public GridNestedTable(Record parent) : base(parent) { }
+        public new GridChildTable ChildTable { get { return (GridChildTable)base.ChildTable; } }
+    }
+
+    /// <summary>A row the grid keeps empty.</summary>
+    public class GridEmptySection : Section
+    {
+        public GridEmptySection(Group parent) : base(parent) { }
+        public GridTableCellAppearance Appearance { get { return ((GridTable)ParentTable).Appearance; } }
+    }
+
+    /// <summary>A section the grid does not show.</summary>
+    public class GridHiddenSection : Section
+    {
+        public GridHiddenSection(Group parent) : base(parent) { }
+    }
+
     /// <summary>A group caption row of the grid.</summary>
     public class GridCaptionRow : CaptionRow
     {
         public GridCaptionRow(CaptionSection parent) : base(parent) { }
+        public new CaptionSection ParentElement { get { return GetCaptionSection(); } }
         public new GridTableDescriptor ParentTableDescriptor { get { return (GridTableDescriptor)base.ParentTableDescriptor; } }
         public new GridTable ParentTable { get { return (GridTable)base.ParentTable; } }
         public GridTableCellAppearance Appearance { get { return ParentTable.Appearance; } }

@@ -148,7 +148,7 @@ using Syncfusion.Web.UI.WebControls.Shared.Common;
         /// </summary>
         public virtual void Export()
         {
-            Table table = _gridGroupingControl.Table;
+            Syncfusion.Grouping.Table table = _gridGroupingControl.Table;
             ChildTable tempChildTable = _gridGroupingControl.Table.TopLevelGroup;
             int index = 0;
             // Group depth starts at 1, which is also the first column used for captions and

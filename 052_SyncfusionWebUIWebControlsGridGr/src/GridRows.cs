@@ -48,7 +48,14 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             ControlId = controlId;
         }
 
-        public GridGroupingControl Grid { get; private set; }
+        internal GridGroupingControl grid;
+        public GridGroupingControl Grid { get { return grid; } private set { grid = value; } }
+        public GridGroupingControl GridControl { get { return grid; } }
+        public string ClientObjectId { get { return grid.ClientObjectId; } }
+        public GridColumnDescriptor ColumnDescriptor { get { return Column; } }
+        /// <summary>Whether the cell is in the grid's current row.</summary>
+        public bool CurrentRow { get { return grid.CurrentTable.CurrentRecord != null && Record == grid.CurrentTable.CurrentRecord; } }
+        public bool IsAddNewRecordRow { get { return RowElement.Kind == DisplayElementKind.AddNewRecord; } }
         public new GridTableCellStyleInfo Style { get; private set; }
         public Element RowElement { get; private set; }
         public GridColumnDescriptor Column { get; private set; }

@@ -7,8 +7,6 @@ using Syncfusion.Grouping;
 
 namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 {
-    public enum RelationKind { RelatedMasterDetails, UniformChildList, ForeignKeyKeyWords, ListItemReference, Child, Corresponding }
-
     /// <summary>
     /// The grid's schema of a table: its columns (one a field unless set), which are shown and in what order,
     /// the rows a record takes, its summary rows and relations.
@@ -61,7 +59,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public bool AllowNew { get; set; }
         public bool AllowFilter { get; set; }
         public bool AllowColumnResize { get; set; }
-        public bool EnableOneTimePopulate { get; set; }
+        public GridEditFormSettings EditFormSettings { get; } = new GridEditFormSettings();
         public TableEditMode FormEditMode { get; set; }
         public string SortUpImage { get; set; }
         public string SortDownImage { get; set; }
@@ -82,12 +80,29 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         /// <summary>The number of grid columns: the group indents, the row header and the visible columns.</summary>
         public int GetColCount() { return GroupedColumns.Count + 1 + visibleColumns.Count; }
-        public int GetColumnIndentCount() { return GroupedColumns.Count; }
+        /// <summary>The columns before the record's fields: the group indents and the row header.</summary>
+        public int GetColumnIndentCount() { return GroupedColumns.Count + 1; }
 
-        /// <summary>The visible columns of a record row.</summary>
-        public GridVisibleColumnDescriptorCollection RecordRowColumns { get { return visibleColumns; } }
+        /// <summary>The layout of a record's rows: the column in each row and place, the visible columns in one row
+        /// when there are no column sets.</summary>
+        public GridColumnDescriptor[,] RecordRowColumns
+        {
+            get
+            {
+                GridColumnDescriptor[,] layout = new GridColumnDescriptor[1, visibleColumns.Count];
+                for (int i = 0; i < visibleColumns.Count; i++) layout[0, i] = columns[visibleColumns[i].Name];
+                return layout;
+            }
+        }
 
-        public bool GetModified() { return modified || columns.Modified; }
+        public override bool GetModified() { return modified || columns.Modified || base.GetModified(); }
+
+        /// <summary>Makes the columns from the fields now, once, instead of when the table is bound.</summary>
+        public void EnableOneTimePopulate()
+        {
+            if (columns.Count == 0)
+                foreach (FieldDescriptor f in Fields) columns.AddInternal(new GridColumnDescriptor(f.Name, f.Name, f.Name));
+        }
 
         public bool AreTemplatesAvailable()
         {
@@ -136,6 +151,11 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         private string name;
 
         public GridColumnDescriptor() { AllowSort = true; AllowFilter = true; AllowGroupByColumn = true; }
+
+        /// <summary>The column's place among the table's columns.</summary>
+        internal int index { get { return TableDescriptor.Columns.IndexOf(this); } }
+        /// <summary>The column of the edit form the field is placed in.</summary>
+        public int EditFormColumnIndex { get; set; }
         public GridColumnDescriptor(string name) : this(name, name, name) { }
 
         public GridColumnDescriptor(string name, string mappingName, string headerText) : this()
@@ -189,7 +209,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         internal bool Modified { get; set; }
         public GridColumnDescriptor this[int index] { get { return (GridColumnDescriptor)List[index]; } }
-        public GridColumnDescriptor this[string name] { get { return Find(name); } }
+        public GridColumnDescriptor this[string name] { get { return GetColumnDescriptor(name); } }
 
         public int Add(GridColumnDescriptor column) { Modified = true; return AddInternal(column); }
         public int Add(string name) { return Add(new GridColumnDescriptor(name)); }
@@ -200,15 +220,16 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             return List.Add(column);
         }
 
-        public bool Contains(string name) { return Find(name) != null; }
+        public bool Contains(string name) { return Find(name) >= 0; }
         public int IndexOf(GridColumnDescriptor column) { return List.IndexOf(column); }
-        public int IndexOf(string name) { GridColumnDescriptor c = Find(name); return c == null ? -1 : List.IndexOf(c); }
-        public GridColumnDescriptor GetColumnDescriptor(string name) { return Find(name); }
+        public int IndexOf(string name) { return Find(name); }
+        public GridColumnDescriptor GetColumnDescriptor(string name) { int i = Find(name); return i < 0 ? null : this[i]; }
 
-        public GridColumnDescriptor Find(string name)
+        /// <summary>The index of the column of this name, -1 when there is none.</summary>
+        public int Find(string name)
         {
-            foreach (GridColumnDescriptor c in List) if (string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase)) return c;
-            return null;
+            for (int i = 0; i < Count; i++) if (string.Equals(this[i].Name, name, StringComparison.OrdinalIgnoreCase)) return i;
+            return -1;
         }
 
         public GridColumnDescriptor FindByMappingName(string mappingName)
@@ -238,18 +259,19 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
     public class GridVisibleColumnDescriptorCollection : CollectionBase
     {
         public GridVisibleColumnDescriptor this[int index] { get { return (GridVisibleColumnDescriptor)List[index]; } }
-        public GridVisibleColumnDescriptor this[string name] { get { return Find(name); } }
+        public GridVisibleColumnDescriptor this[string name] { get { int i = Find(name); return i < 0 ? null : this[i]; } }
         public int Add(GridVisibleColumnDescriptor column) { return List.Add(column); }
         public int Add(string name) { return Add(new GridVisibleColumnDescriptor(name)); }
         public void Insert(int index, GridVisibleColumnDescriptor column) { List.Insert(index, column); }
-        public bool Contains(string name) { return Find(name) != null; }
-        public int IndexOf(string name) { GridVisibleColumnDescriptor c = Find(name); return c == null ? -1 : List.IndexOf(c); }
-        public void Remove(string name) { GridVisibleColumnDescriptor c = Find(name); if (c != null) List.Remove(c); }
+        public bool Contains(string name) { return Find(name) >= 0; }
+        public int IndexOf(string name) { return Find(name); }
+        public void Remove(string name) { int i = Find(name); if (i >= 0) List.RemoveAt(i); }
 
-        public GridVisibleColumnDescriptor Find(string name)
+        /// <summary>The index of the column of this name, -1 when there is none.</summary>
+        public int Find(string name)
         {
-            foreach (GridVisibleColumnDescriptor c in List) if (string.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase)) return c;
-            return null;
+            for (int i = 0; i < Count; i++) if (string.Equals(this[i].Name, name, StringComparison.OrdinalIgnoreCase)) return i;
+            return -1;
         }
 
         public void Move(int from, int to)
@@ -283,12 +305,21 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
     {
         public GridColumnSetDescriptor GetColumnSetDescriptor(string columnName) { return Find(s => s.ContainsColumn(columnName)); }
         public bool ContainsColumn(string columnName) { return GetColumnSetDescriptor(columnName) != null; }
+        public bool Contains(string columnName) { return ContainsColumn(columnName); }
+    }
+
+    /// <summary>How the edit form lays out its fields: in ColumnNumber columns, under a caption made from a field.</summary>
+    public class GridEditFormSettings
+    {
+        public GridEditFormSettings() { ColumnNumber = 1; CaptionDataField = ""; CaptionFormatString = "{0}"; }
+        public int ColumnNumber { get; set; }
+        public string CaptionDataField { get; set; }
+        public string CaptionFormatString { get; set; }
     }
 
     /// <summary>A relation of the grid to a nested table.</summary>
     public class GridRelationDescriptor : RelationDescriptor
     {
-        public RelationKind RelationKind { get; set; }
         public new GridTableDescriptor ChildTableDescriptor { get { return (GridTableDescriptor)base.ChildTableDescriptor; } }
     }
 
@@ -300,6 +331,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public GridSummaryRowDescriptor(string name, string title) { Name = name; Title = title; }
         public string Name { get; set; }
         public string Title { get; set; }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public ITemplate TitleTemplate { get; set; }
         public GridTableCellAppearance Appearance { get; } = new GridTableCellAppearance();
         public IList<GridSummaryColumnDescriptor> SummaryColumns { get { return summaryColumns; } }
 
@@ -324,6 +357,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public string DataMember { get; set; }
         public SummaryType SummaryType { get; set; }
         public string Format { get; set; }
+        [PersistenceMode(PersistenceMode.InnerProperty)]
+        public ITemplate DisplayTemplate { get; set; }
 
         public string GetDisplayText(Group group)
         {

@@ -34,6 +34,10 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         public GridTableOptionsStyleInfo() : base(new GridTableOptionsStyleInfoStore()) { }
 
+        /// <summary>The options a new grid starts from.</summary>
+        public static GridTableOptionsStyleInfo Default { get; private set; } = new GridTableOptionsStyleInfo();
+        public static void Reset() { Default = new GridTableOptionsStyleInfo(); }
+
         public int RecordRowHeight { get { return GetValue(RecordRowHeightProperty, 21); } set { SetValue(RecordRowHeightProperty, value); } }
         public int ColumnHeaderRowHeight { get { return GetValue(ColumnHeaderRowHeightProperty, 21); } set { SetValue(ColumnHeaderRowHeightProperty, value); } }
         public int CaptionRowHeight { get { return GetValue(CaptionRowHeightProperty, 21); } set { SetValue(CaptionRowHeightProperty, value); } }
@@ -107,10 +111,17 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         private readonly GridTableCellStyleInfoStore store;
 
         public GridTableCellStyleInfo() : this(new GridTableCellStyleInfoStore()) { }
-        public GridTableCellStyleInfo(GridTableCellStyleInfoStore store) { this.store = store; }
+        public GridTableCellStyleInfo(GridStyleInfoStore store) { this.store = store as GridTableCellStyleInfoStore ?? new GridTableCellStyleInfoStore(); }
+
+        /// <summary>A style that shows another cell's style, with that cell's identity.</summary>
+        public GridTableCellStyleInfo(GridTableCellViewStyleInfoIdentity view) : this()
+        {
+            CopyFrom(view.Style);
+            CellValue = view.Style.CellValue;
+            Identity = view.Identity;
+        }
 
         public GridTableCellStyleInfoStore Store { get { return store; } }
-        public object Identity { get; set; }
         public GridTableCellStyleInfoIdentity TableCellIdentity { get { return Identity as GridTableCellStyleInfoIdentity; } }
         public string CssClass { get { return (string)store.GetValue(GridTableCellStyleInfoStore.CssClassProperty); } set { store.SetValue(GridTableCellStyleInfoStore.CssClassProperty, value); } }
         public string ImageUrl { get { return (string)store.GetValue(GridTableCellStyleInfoStore.ImageUrlProperty); } set { store.SetValue(GridTableCellStyleInfoStore.ImageUrlProperty, value); } }
@@ -120,8 +131,17 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public int MaxLength { get; set; }
         public string Format { get; set; }
         public bool ReadOnly { get; set; }
+        /// <summary>The values a list cell offers.</summary>
+        public System.Collections.Specialized.StringCollection ChoiceList { get; set; }
+
+        public GridMaskEditInfo MaskEdit { get; } = new GridMaskEditInfo();
+        public GridCellValidateValueInfo ReadOnlyValidateValue { get; private set; } = new GridCellValidateValueInfo();
+        /// <summary>The model of the cell's type, which fills a filter bar's choices.</summary>
+        public object CellModel { get; set; }
+        public bool HasBorders { get { return Borders.Top != null || Borders.Bottom != null || Borders.Left != null || Borders.Right != null; } }
 
         public CultureInfo GetCulture() { return CultureInfo.CurrentCulture; }
+        public CultureInfo GetCulture(bool useCurrentCulture) { return useCurrentCulture ? CultureInfo.CurrentCulture : CultureInfo.InvariantCulture; }
 
         /// <summary>Sets the value from its text, read as the value's type.</summary>
         public void ApplyFormattedText(string text)
@@ -139,7 +159,33 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             if (other.TextColor != Color.Empty) TextColor = other.TextColor;
             if (other.CellType != null) CellType = other.CellType;
             if (other.Format != null) Format = other.Format;
+            ReadOnlyValidateValue = other.ReadOnlyValidateValue;
+            if (other.MaskEdit.Mask != null) MaskEdit.Mask = other.MaskEdit.Mask;
         }
+    }
+
+    /// <summary>The identity of a style that shows another cell's style.</summary>
+    public class GridTableCellViewStyleInfoIdentity
+    {
+        public GridTableCellViewStyleInfoIdentity(GridTableCellStyleInfo style, GridTableCellStyleInfoIdentity identity) { Style = style; Identity = identity; }
+        public GridTableCellStyleInfo Style { get; private set; }
+        public GridTableCellStyleInfoIdentity Identity { get; private set; }
+    }
+
+    /// <summary>The mask a masked edit cell takes.</summary>
+    public class GridMaskEditInfo
+    {
+        public string Mask { get; set; }
+    }
+
+    /// <summary>The range and kind of value a cell accepts.</summary>
+    public class GridCellValidateValueInfo
+    {
+        public GridCellValidateValueInfo() { Minimum = double.NaN; Maximum = double.NaN; }
+        public bool NumberRequired { get; set; }
+        public double Minimum { get; set; }
+        public double Maximum { get; set; }
+        public string ErrorMessage { get; set; }
     }
 
     /// <summary>Which cell a style is for: its kind, its row's element and its column.</summary>
@@ -231,7 +277,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public GridTableBaseStyle() { }
         public GridTableBaseStyle(string name) { Name = name; }
         public string Name { get; set; }
-        public GridTableCellStyleInfo StyleInfo { get; } = new GridTableCellStyleInfo();
+        public GridTableCellStyleInfo StyleInfo { get; set; } = new GridTableCellStyleInfo();
     }
 
     public class GridTableBaseStyleCollection : List<GridTableBaseStyle> { }

@@ -47,5 +47,7 @@ public enum TableOptions
 	/// <summary/>
 	RecordRowHeight,
 	/// <summary/>
-	CaptionRowHeight
+	CaptionRowHeight,
+	/// <summary/>
+	RowHeaderColumnWidth
 };

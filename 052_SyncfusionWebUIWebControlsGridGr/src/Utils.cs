@@ -16,8 +16,9 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         public static GridTable GetTableFromKey(string key, GridTable table) { return key == GetTableKey(table) ? table : null; }
 
-        public static string GetTableElementKey(Element element)
+        public static string GetTableElementKey(object item)
         {
+            Element element = (Element)item;
             Record r = element as Record ?? (element is RecordRow ? element.ParentRecord : null);
             if (r != null) return r.ParentTable.Records.IndexOf(r).ToString(CultureInfo.InvariantCulture);
             Group g = element as Group ?? (element is CaptionRow ? element.ParentGroup : null);
@@ -55,6 +56,9 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         public static string GetColumnHeaderKey(Element row, GridColumnDescriptor column) { return "CH_" + GetTableKey((GridTable)row.ParentTable) + "_" + column.Name; }
         public static string GetGroupHeaderKey(GridTable table, GridColumnDescriptor column) { return "GH_" + GetTableKey(table) + "_" + column.Name; }
+        public static string GetDragHeaderKey(GridTable table, GridColumnDescriptor column) { return "DH_" + GetTableKey(table) + "_" + column.Name; }
+        /// <summary>The name the top-level table goes by in a table's relation path.</summary>
+        public const string TopGroupTag = "TopGroup";
         public static string GetGroupButtonKey(GridTable table, GridColumnDescriptor column) { return "GB_" + GetTableKey(table) + "_" + column.Name; }
 
         /// <summary>The column a header or group button key names; isHeader tells a column header from a group header.</summary>

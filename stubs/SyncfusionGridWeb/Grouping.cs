@@ -11,7 +11,9 @@ namespace Syncfusion.Grouping
 {
     public enum DisplayElementKind { None, Caption, CaptionRow, Record, AddNewRecord, RecordPreview, CurrentCell, Summary, ColumnHeader, Header, FilterBar, NestedTable, GroupHeader, GroupFooter, GroupPreview, Empty }
 
-    public enum CurrentRecordAction { NavigateCalled, NavigateComplete, RequestPageMove, PageMoved, EditCalled, EndEditCalled, DeleteCalled }
+    public enum CurrentRecordAction { NavigateCalled, NavigateComplete, RequestPageMove, PageMoved, EditCalled, EndEditCalled, DeleteCalled, ValuePushed }
+
+    public enum RelationKind { RelatedMasterDetails, UniformChildList, ForeignKeyKeyWords, ForeignKeyReference, ListItemReference, Child, Corresponding }
 
     public enum FilterCompareOperator { Equals, NotEquals, GreaterThan, GreaterThanOrEqualTo, LessThan, LessThanOrEqualTo, Like, Match }
 
@@ -47,6 +49,7 @@ namespace Syncfusion.Grouping
         }
 
         public virtual Record GetRecord() { return ParentRecord; }
+        public static Record GetRecord(Element element) { return element == null ? null : element.GetRecord(); }
         public bool IsRecord() { return this is Record || this is RecordRow; }
         public bool IsCaption() { return this is CaptionRow; }
     }
@@ -58,7 +61,12 @@ namespace Syncfusion.Grouping
         public override DisplayElementKind Kind { get { return DisplayElementKind.None; } }
     }
 
-    public class CaptionSection : Section { public CaptionSection(Group parent) : base(parent) { } }
+    public class CaptionSection : Section
+    {
+        public CaptionSection(Group parent) : base(parent) { }
+        /// <summary>The rows of the caption: the group's one caption row.</summary>
+        public IList<CaptionRow> CaptionRows { get; } = new List<CaptionRow>();
+    }
     public class ColumnHeaderSection : Section { public ColumnHeaderSection(Group parent) : base(parent) { } }
     public class FilterBarSection : Section { public FilterBarSection(Group parent) : base(parent) { } }
     public class DetailsSection : Section { public DetailsSection(Group parent) : base(parent) { } }
@@ -104,6 +112,8 @@ namespace Syncfusion.Grouping
         public NestedTable(Record parent) { table = parent.table; parentGroup = parent.ParentGroup; parentElement = parent; }
         public override DisplayElementKind Kind { get { return DisplayElementKind.NestedTable; } }
         public ChildTable ChildTable { get; set; }
+        public IList<Record> Records { get { return ChildTable.Records; } }
+        public bool IsExpanded { get { return ParentRecord.IsExpanded; } set { ParentRecord.IsExpanded = value; } }
     }
 
     /// <summary>The elements a grid shows, in order. A record stands for its first row.</summary>
@@ -115,6 +125,22 @@ namespace Syncfusion.Grouping
             if (r != null && r.RecordRows.Count > 0) element = r.RecordRows[0];
             return base.IndexOf(element);
         }
+    }
+
+    /// <summary>The records of a table, in source order.</summary>
+    public class RecordsInTableCollectionBase : List<Record> { }
+
+    /// <summary>A selected record.</summary>
+    public class SelectedRecord
+    {
+        public SelectedRecord(Record record) { Record = record; }
+        public Record Record { get; private set; }
+    }
+
+    public class SelectedRecordsCollection : List<SelectedRecord>
+    {
+        public bool Contains(Record record) { return Exists(s => s.Record == record); }
+        public void Remove(Record record) { RemoveAll(s => s.Record == record); }
     }
 
     /// <summary>One item of the source list.</summary>
@@ -145,7 +171,7 @@ namespace Syncfusion.Grouping
 
         public void SetSelected(bool selected)
         {
-            if (selected && !table.SelectedRecords.Contains(this)) table.SelectedRecords.Add(this);
+            if (selected && !table.SelectedRecords.Contains(this)) table.SelectedRecords.Add(new SelectedRecord(this));
             else if (!selected) table.SelectedRecords.Remove(this);
         }
 
@@ -153,6 +179,18 @@ namespace Syncfusion.Grouping
         {
             PropertyDescriptor pd = table.TableDescriptor.Fields.GetProperty(fieldName);
             return pd == null ? null : pd.GetValue(data);
+        }
+
+        public object GetValue(FieldDescriptor field) { return GetValue(field.Name); }
+
+        /// <summary>Makes this record the table's current record.</summary>
+        public bool SetCurrent() { return table.CurrentRecordManager.Navigate(this); }
+
+        /// <summary>Deletes this record from the source list.</summary>
+        public void Delete()
+        {
+            table.CurrentRecordManager.Navigate(this);
+            table.CurrentRecordManager.DeleteCurrentRecord();
         }
 
         public void SetValue(string fieldName, object value)
@@ -254,6 +292,10 @@ namespace Syncfusion.Grouping
             return IsExpanded;
         }
 
+        public void ExpandAllGroups(bool includeNestedTables) { ExpandAllGroups(); }
+        public void CollapseAllGroups(bool includeNestedTables) { CollapseAllGroups(); }
+        public void ExpandAllRecords(bool includeNestedTables) { ExpandAllRecords(); }
+        public void CollapseAllRecords(bool includeNestedTables) { CollapseAllRecords(); }
         public void ExpandAllGroups() { SetAllGroups(true); }
         public void CollapseAllGroups() { SetAllGroups(false); }
         public void ExpandAllRecords() { foreach (Record r in GetAllRecords()) r.IsExpanded = true; table.InvalidateDisplay(); }
@@ -279,6 +321,7 @@ namespace Syncfusion.Grouping
             sections.Add(details);
             sections.Add(summaries);
             Caption = table.CreateCaptionRow(caption);
+            caption.CaptionRows.Add(Caption);
             ColumnHeader = table.CreateColumnHeaderRow(headers);
             foreach (Record r in records) r.Place(this, details);
             summaryRows.Clear();
@@ -363,6 +406,10 @@ namespace Syncfusion.Grouping
             return c;
         }
 
+        public static SortColumnDescriptorCollection Empty { get { return new SortColumnDescriptorCollection(); } }
+
+        public void InitializeFrom(SortColumnDescriptorCollection other, bool raiseChanged) { InitializeFrom(other); }
+
         public void InitializeFrom(SortColumnDescriptorCollection other)
         {
             Clear();
@@ -430,25 +477,28 @@ namespace Syncfusion.Grouping
     }
 
     /// <summary>A filter on one field: its conditions joined by And or Or.</summary>
-    public class RecordFilterDescriptor
+    public class RecordFilter
     {
         private readonly FilterConditionCollection conditions = new FilterConditionCollection();
-
-        public RecordFilterDescriptor() { }
-        public RecordFilterDescriptor(string name) { Name = name; }
-        public RecordFilterDescriptor(string name, FilterCondition condition) : this(name) { conditions.Add(condition); }
-        public RecordFilterDescriptor(string name, FilterLogicalOperator logicalOperator, FilterCondition[] conditions) : this(name)
-        {
-            LogicalOperator = logicalOperator;
-            this.conditions.AddRange(conditions);
-        }
+        private DataView expressionView;
 
         public string Name { get; set; }
+        /// <summary>A filter in the DataColumn expression language, such as "[Name] LIKE 'A*'"; it applies to
+        /// records of a DataView.</summary>
+        public string Expression { get; set; }
         public FilterLogicalOperator LogicalOperator { get; set; }
         public FilterConditionCollection Conditions { get { return conditions; } }
 
         public bool CompareRecord(Record record)
         {
+            DataRowView row = record.GetData() as DataRowView;
+            if (!string.IsNullOrEmpty(Expression) && row != null)
+            {
+                if (expressionView == null || expressionView.Table != row.Row.Table || expressionView.RowFilter != Expression)
+                    expressionView = new DataView(row.Row.Table, Expression, null, DataViewRowState.CurrentRows);
+                foreach (DataRowView r in expressionView) if (r.Row == row.Row) return true;
+                return false;
+            }
             if (conditions.Count == 0) return true;
             object value = record.GetValue(Name);
             foreach (FilterCondition c in conditions)
@@ -458,6 +508,27 @@ namespace Syncfusion.Grouping
                 if (LogicalOperator == FilterLogicalOperator.And && !m) return false;
             }
             return LogicalOperator == FilterLogicalOperator.And;
+        }
+    }
+
+    /// <summary>A filter of a table's records on one field.</summary>
+    public class RecordFilterDescriptor : RecordFilter
+    {
+        public RecordFilterDescriptor() { }
+        public RecordFilterDescriptor(string name) { Name = name; }
+        public RecordFilterDescriptor(string name, FilterCondition condition) : this(name) { Conditions.Add(condition); }
+        public RecordFilterDescriptor(string name, FilterLogicalOperator logicalOperator, FilterCondition[] conditions) : this(name)
+        {
+            LogicalOperator = logicalOperator;
+            Conditions.AddRange(conditions);
+        }
+
+        public void InitializeFrom(RecordFilterDescriptor other)
+        {
+            Name = other.Name;
+            LogicalOperator = other.LogicalOperator;
+            Conditions.Clear();
+            Conditions.AddRange(other.Conditions);
         }
     }
 
@@ -514,6 +585,7 @@ namespace Syncfusion.Grouping
     /// <summary>A relation from the table's records to a nested list.</summary>
     public class RelationDescriptor
     {
+        public RelationKind RelationKind { get; set; }
         public string Name { get; set; }
         public string MappingName { get; set; }
         public TableDescriptor ChildTableDescriptor { get; set; }
@@ -532,7 +604,7 @@ namespace Syncfusion.Grouping
         private readonly SortColumnDescriptorCollection groupedColumns = new SortColumnDescriptorCollection();
         private readonly RecordFilterDescriptorCollection recordFilters = new RecordFilterDescriptorCollection();
         private readonly RelationDescriptorCollection relations = new RelationDescriptorCollection();
-        private readonly List<string> primaryKeyColumns = new List<string>();
+        private readonly SortColumnDescriptorCollection primaryKeyColumns = new SortColumnDescriptorCollection();
 
         public TableDescriptor()
         {
@@ -550,7 +622,8 @@ namespace Syncfusion.Grouping
         public SortColumnDescriptorCollection GroupedColumns { get { return groupedColumns; } }
         public RecordFilterDescriptorCollection RecordFilters { get { return recordFilters; } }
         public RelationDescriptorCollection Relations { get { return relations; } }
-        public IList<string> PrimaryKeyColumns { get { return primaryKeyColumns; } }
+        public SortColumnDescriptorCollection PrimaryKeyColumns { get { return primaryKeyColumns; } }
+        public virtual bool GetModified() { return sortedColumns.Count > 0 || groupedColumns.Count > 0 || recordFilters.Count > 0; }
 
         /// <summary>Reads the fields of the list's items (the columns of a DataView, the properties of an
         /// object list).</summary>
@@ -570,7 +643,7 @@ namespace Syncfusion.Grouping
             if (view != null)
             {
                 if (string.IsNullOrEmpty(Name)) Name = view.Table.TableName;
-                foreach (DataColumn c in view.Table.PrimaryKey) primaryKeyColumns.Add(c.ColumnName);
+                foreach (DataColumn c in view.Table.PrimaryKey) primaryKeyColumns.Add(new SortColumnDescriptor(c.ColumnName));
             }
         }
 
@@ -618,6 +691,14 @@ namespace Syncfusion.Grouping
             return true;
         }
 
+        /// <summary>Moves the current record by an offset among the filtered records.</summary>
+        public bool Navigate(int offset)
+        {
+            int i = CurrentRecord == null ? -1 : table.FilteredRecords.IndexOf(CurrentRecord);
+            int j = Math.Max(0, Math.Min(table.FilteredRecords.Count - 1, i + offset));
+            return j >= 0 && j < table.FilteredRecords.Count && Navigate(table.FilteredRecords[j]);
+        }
+
         public void BeginEdit() { IsEditing = CurrentRecord != null; }
 
         public void EndEdit()
@@ -658,11 +739,11 @@ namespace Syncfusion.Grouping
     /// <summary>The records of a source list, filtered, sorted and grouped as its descriptor says.</summary>
     public class Table
     {
-        private readonly List<Record> records = new List<Record>();
+        private readonly RecordsInTableCollectionBase records = new RecordsInTableCollectionBase();
         private readonly List<Record> filteredRecords = new List<Record>();
-        private readonly List<Record> selectedRecords = new List<Record>();
+        private readonly SelectedRecordsCollection selectedRecords = new SelectedRecordsCollection();
         private readonly RuntimeElementsInTableCollection displayElements = new RuntimeElementsInTableCollection();
-        private readonly List<Table> relatedTables = new List<Table>();
+        private readonly RelatedTablesCollection relatedTables = new RelatedTablesCollection();
         private ChildTable topLevelGroup;
         private bool displayValid;
         internal Element currentElement;
@@ -672,7 +753,7 @@ namespace Syncfusion.Grouping
             Engine = engine;
             TableDescriptor = tableDescriptor;
             CurrentRecordManager = new CurrentRecordManager(this);
-            topLevelGroup = new ChildTable(this);
+            topLevelGroup = CreateChildTable();
         }
 
         public Engine Engine { get; private set; }
@@ -680,12 +761,17 @@ namespace Syncfusion.Grouping
         public CurrentRecordManager CurrentRecordManager { get; private set; }
         public ITableEventsTarget EventsTarget { get; set; }
         public IList SourceList { get; private set; }
-        public IList<Record> Records { get { return records; } }
+        public RecordsInTableCollectionBase Records { get { return records; } }
         public IList<Record> FilteredRecords { get { return filteredRecords; } }
-        public IList<Record> SelectedRecords { get { return selectedRecords; } }
-        public IList<Table> RelatedTables { get { return relatedTables; } }
+        public SelectedRecordsCollection SelectedRecords { get { return selectedRecords; } }
+        public RelatedTablesCollection RelatedTables { get { return relatedTables; } }
         public ChildTable TopLevelGroup { get { return topLevelGroup; } }
-        public Element CurrentElement { get { return currentElement; } }
+        public Element CurrentElement { get { return currentElement; } set { currentElement = value; } }
+        /// <summary>A grouping result handed in from outside; none, the table groups its own records.</summary>
+        public object PassThroughGroupingResult { get { return null; } }
+
+        /// <summary>A table stands for its top group where an element is asked for.</summary>
+        public static explicit operator Element(Table table) { return table.TopLevelGroup; }
         /// <summary>The child table whose records the table shows now.</summary>
         public ChildTable FilteredChildTable { get; set; }
 
@@ -696,6 +782,9 @@ namespace Syncfusion.Grouping
         public virtual bool ShowSummaries(Group group) { return true; }
         /// <summary>The descriptors of the summary rows each group shows.</summary>
         public virtual IList GetSummaryDescriptors() { return new object[0]; }
+        protected internal virtual Record CreateRecord(object data, int sourceIndex) { return new Record(this, data, sourceIndex); }
+        protected internal virtual Group CreateGroup(Group parent, object category) { return new Group(this, parent, category); }
+        protected internal virtual ChildTable CreateChildTable() { return new ChildTable(this); }
         protected internal virtual RecordRow CreateRecordRow(Record record) { return new RecordRow(record); }
         protected internal virtual CaptionRow CreateCaptionRow(CaptionSection section) { return new CaptionRow(section); }
         protected internal virtual ColumnHeaderRow CreateColumnHeaderRow(ColumnHeaderSection section) { return new ColumnHeaderRow(section); }
@@ -763,7 +852,7 @@ namespace Syncfusion.Grouping
             filteredRecords.Clear();
             selectedRecords.Clear();
             if (SourceList != null)
-                for (int i = 0; i < SourceList.Count; i++) records.Add(new Record(this, SourceList[i], i));
+                for (int i = 0; i < SourceList.Count; i++) records.Add(CreateRecord(SourceList[i], i));
             foreach (Record r in records)
             {
                 bool pass = true;
@@ -785,7 +874,7 @@ namespace Syncfusion.Grouping
                 return a.GetSourceIndex().CompareTo(b.GetSourceIndex());
             };
             filteredRecords.Sort(compare);
-            topLevelGroup = new ChildTable(this);
+            topLevelGroup = CreateChildTable();
             FilteredChildTable = topLevelGroup;
             BuildGroups(topLevelGroup, filteredRecords, 0, "", expanded);
             displayValid = false;
@@ -809,7 +898,7 @@ namespace Syncfusion.Grouping
                 if (current == null || FilterCondition.Compare(current.Category, v) != 0)
                 {
                     if (current != null) Close(current, members, level, path, expanded);
-                    current = new Group(this, parent, v);
+                    current = CreateGroup(parent, v);
                     members = new List<Record>();
                     parent.Groups.Add(current);
                 }
@@ -836,6 +925,12 @@ namespace Syncfusion.Grouping
                 SaveExpanded(c, key, expanded);
             }
         }
+    }
+
+    /// <summary>The tables of a table's relations, by relation name.</summary>
+    public class RelatedTablesCollection : List<Table>
+    {
+        public Table this[string name] { get { return Find(t => t.TableDescriptor.Name == name); } }
     }
 
     /// <summary>The lists an engine can bind nested tables to, by name.</summary>

@@ -42,7 +42,7 @@ namespace Syncfusion.Collections.Web
     /// (AddHandlers) and gives it up as it goes (ReleaseHandler); GetItemType and CreateItem name and make an
     /// item from its type name when the list is rebuilt.
     /// </summary>
-    public abstract class Collection : CollectionBase
+    public abstract class Collection : ArrayList
     {
         protected virtual void AddHandlers(object item) { }
 
@@ -52,36 +52,47 @@ namespace Syncfusion.Collections.Web
 
         protected abstract object CreateItem(string itemType);
 
-        public object this[int index]
+        public override object this[int index]
         {
-            get { return List[index]; }
-            set { List[index] = value; }
+            get { return base[index]; }
+            set
+            {
+                ReleaseHandler(base[index]);
+                AddHandlers(value);
+                base[index] = value;
+            }
         }
 
-        public int Add(object item) { return List.Add(item); }
-
-        public void Insert(int index, object item) { List.Insert(index, item); }
-
-        public void Remove(object item) { List.Remove(item); }
-
-        public bool Contains(object item) { return List.Contains(item); }
-
-        public int IndexOf(object item) { return List.IndexOf(item); }
-
-        protected override void OnInsert(int index, object value) { AddHandlers(value); }
-
-        protected override void OnSet(int index, object oldValue, object newValue)
+        public override int Add(object item)
         {
-            ReleaseHandler(oldValue);
-            AddHandlers(newValue);
+            AddHandlers(item);
+            return base.Add(item);
         }
 
-        protected override void OnRemoveComplete(int index, object value) { ReleaseHandler(value); }
-
-        protected override void OnClear()
+        public override void Insert(int index, object item)
         {
-            foreach (object item in InnerList)
+            AddHandlers(item);
+            base.Insert(index, item);
+        }
+
+        public override void Remove(object item)
+        {
+            int index = IndexOf(item);
+            if (index >= 0) RemoveAt(index);
+        }
+
+        public override void RemoveAt(int index)
+        {
+            object item = base[index];
+            base.RemoveAt(index);
+            ReleaseHandler(item);
+        }
+
+        public override void Clear()
+        {
+            foreach (object item in this)
                 ReleaseHandler(item);
+            base.Clear();
         }
 
         /// <summary>The type names of the items, in order, to rebuild the list with <see cref="Rebuild"/>.</summary>
@@ -89,7 +100,7 @@ namespace Syncfusion.Collections.Web
         {
             string[] types = new string[Count];
             for (int i = 0; i < Count; i++)
-                types[i] = GetItemType(InnerList[i]);
+                types[i] = GetItemType(this[i]);
             return types;
         }
 

@@ -126,6 +126,37 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common
 
         public string ClientObjectId { get { return clientObjectIdPrefix + ClientID; } }
 
+        protected string GetActualClientObjectId() { return ClientObjectId; }
+
+        public bool EnableCallbacks { get { return CallbackEnabler.EnableCallbacks; } set { CallbackEnabler.EnableCallbacks = value; } }
+
+        /// <summary>Set while the control saves or loads its full state, which it keeps in its control state so
+        /// that it survives a page with view state off.</summary>
+        protected bool SavingViewState { get; private set; }
+        protected bool LoadingViewState { get; private set; }
+
+        protected override void OnInit(EventArgs e)
+        {
+            base.OnInit(e);
+            if (Page != null) Page.RegisterRequiresControlState(this);
+        }
+
+        protected override object SaveControlState()
+        {
+            SavingViewState = true;
+            try { return new Pair(base.SaveControlState(), SaveViewState()); }
+            finally { SavingViewState = false; }
+        }
+
+        protected override void LoadControlState(object savedState)
+        {
+            Pair state = (Pair)savedState;
+            base.LoadControlState(state.First);
+            LoadingViewState = true;
+            try { LoadViewState(state.Second); }
+            finally { LoadingViewState = false; }
+        }
+
         protected virtual void RaiseCallbackEvent(string eventArgument) { }
 
         /// <summary>The control rendered again, then the script of every control in it that provides one.</summary>

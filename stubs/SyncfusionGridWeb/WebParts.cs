@@ -9,7 +9,12 @@ using System.Web.UI.WebControls;
 
 namespace Syncfusion.Web.UI.WebControls.Shared
 {
-    public class NumericTextBox : TextBox { }
+    public class NumericTextBox : TextBox
+    {
+        public string ClientObjectId { get; set; }
+        public int DecimalDigits { get; set; }
+        public double Value { get { double d; return double.TryParse(Text, out d) ? d : 0; } set { Text = value.ToString("F" + DecimalDigits); } }
+    }
     public class CurrencyTextBox : TextBox { }
 
     public class MaskedEditTextBox : TextBox
@@ -20,9 +25,16 @@ namespace Syncfusion.Web.UI.WebControls.Shared
     public class DropDownCalendarControl : TextBox
     {
         public DateTime? SelectedDate { get; set; }
+        public DateTimeFormatType Format { get; set; }
     }
 
-    public class MultiColumnDropDownCombo : DropDownList { }
+    public class MultiColumnDropDownCombo : DropDownList
+    {
+        private readonly PopupControlContainer popup = new PopupControlContainer();
+
+        /// <summary>The combo's parts by type: its popup.</summary>
+        public object GetService(Type serviceType) { return serviceType == typeof(PopupControlContainer) ? popup : null; }
+    }
 
     /// <summary>A box that scrolls the table in it, keeping FrozenRows rows and FrozenCols columns in view.</summary>
     public class TableScroller : Panel
@@ -83,6 +95,8 @@ namespace Syncfusion.Web.UI.WebControls.Shared.Common
 
         public void AddElementAttribute(string id, string name, string value) { attributes[AddElementID(id)][name] = value; }
         public void AddStyleAttribute(string id, string name, string value) { styleAttributes[AddElementID(id)][name] = value; }
+
+        public void AddElementEvent(string id, string eventName, string script) { AddElementEvent(id, eventName, script, false); }
 
         /// <summary>Sets the script an event runs; append adds it after the script already set.</summary>
         public void AddElementEvent(string id, string eventName, string script, bool append)
