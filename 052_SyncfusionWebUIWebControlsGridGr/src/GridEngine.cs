@@ -33,6 +33,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public event GridTableCellStyleInfoEventHandler QueryCellStyleInfo;
 
         /// <summary>The control that shows this engine.</summary>
+        [System.Xml.Serialization.XmlIgnore]
         public Control ParentControl { get; private set; }
         public void SetParentControl(Control control)
         {
@@ -40,13 +41,21 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             Table.EventsTarget = control as ITableEventsTarget;
         }
 
-        public new GridTableDescriptor TableDescriptor { get { return (GridTableDescriptor)base.TableDescriptor; } }
+        /// <summary>The schema; setting it takes the given one's grouping, sorting and filters.</summary>
+        public new GridTableDescriptor TableDescriptor { get { return (GridTableDescriptor)base.TableDescriptor; } set { TableDescriptor.InitializeFrom(value); } }
+        [System.Xml.Serialization.XmlIgnore]
         public new GridTable Table { get { return (GridTable)base.Table; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableCellAppearance Appearance { get { return appearance; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableOptionsStyleInfo TableOptions { get { return tableOptions; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridGroupOptionsStyleInfo TopLevelGroupOptions { get { return topLevelGroupOptions; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridGroupOptionsStyleInfo ChildGroupOptions { get { return childGroupOptions; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridGroupOptionsStyleInfo NestedTableGroupOptions { get { return nestedTableGroupOptions; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableBaseStyleCollection BaseStyles { get { return baseStyles; } }
         public bool ShouldSerializeBaseStyles() { return baseStyles.Count > 0; }
         public void ResetBaseStyles() { baseStyles = new GridTableBaseStyleCollection(); }
@@ -65,6 +74,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             base.InitializeFrom(other);
             GridEngine g = other as GridEngine;
             if (g == null) return;
+            TableDescriptor.InitializeFrom(g.TableDescriptor);
             tableOptions.CopyFrom(g.tableOptions);
             topLevelGroupOptions.CopyFrom(g.topLevelGroupOptions);
             childGroupOptions.CopyFrom(g.childGroupOptions);
@@ -275,11 +285,10 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         /// <summary>The caption of a group: the grouped column's header, the category and the record count.</summary>
         public string GetCaptionText(Group group)
         {
-            string format = Engine.ChildGroupOptions.CaptionText;
-            if (string.IsNullOrEmpty(format)) format = "{0}: {1} - {2} Items";
             SortColumnDescriptor s = TableDescriptor.GroupedColumns[group.GroupLevel];
             GridColumnDescriptor column = TableDescriptor.Columns[s.Name];
-            return string.Format(format, column == null ? s.Name : column.HeaderText, group.Category, group.GetFilteredRecordCount());
+            return Engine.ChildGroupOptions.CaptionText.Replace("{CategoryName}", column == null ? s.Name : column.HeaderText)
+                .Replace("{Category}", Convert.ToString(group.Category)).Replace("{RecordCount}", group.GetFilteredRecordCount().ToString());
         }
     }
 

@@ -44,14 +44,23 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public GridColumnDescriptorCollection Columns { get { return columns; } }
         public GridVisibleColumnDescriptorCollection VisibleColumns { get { return visibleColumns; } }
         public GridColumnSetDescriptorCollection ColumnSets { get { return columnSets; } }
+        [System.Xml.Serialization.XmlIgnore]
         public IList SummaryRows { get { return summaryRows; } }
+        [System.Xml.Serialization.XmlIgnore]
         public new IList<GridRelationDescriptor> Relations { get { return gridRelations; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableOptionsStyleInfo TableOptions { get { return engine.TableOptions; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridGroupOptionsStyleInfo TopLevelGroupOptions { get { return engine.TopLevelGroupOptions; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableDescriptor ParentTableDescriptor { get { return this; } }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTable ParentTable { get { return engine.Table; } }
+        [System.Xml.Serialization.XmlIgnore]
         public Record CurrentRecord { get { return engine.Table.CurrentRecord; } }
+        [System.Xml.Serialization.XmlIgnore]
         public Record ParentRecord { get { return null; } }
+        [System.Xml.Serialization.XmlIgnore]
         public DisplayElementKind Kind { get { return DisplayElementKind.None; } }
 
         public bool AllowEdit { get; set; }
@@ -59,23 +68,30 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public bool AllowNew { get; set; }
         public bool AllowFilter { get; set; }
         public bool AllowColumnResize { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public GridEditFormSettings EditFormSettings { get; } = new GridEditFormSettings();
         public TableEditMode FormEditMode { get; set; }
         public string SortUpImage { get; set; }
         public string SortDownImage { get; set; }
         public string GroupDropAreaCssClass { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridFormEditCell))]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate FormModeTemplate { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridFormEditCell))]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate InlineFormModeTemplate { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty)]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate RowBtnTemplate { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty)]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate GroupCaptionTemplate { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty)]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate ExpandBtnTemplate { get; set; }
 
         /// <summary>The rows a record takes: the number of rows of its column sets, one without any.</summary>
+        [System.Xml.Serialization.XmlIgnore]
         public int RowsPerRecord { get { return Math.Max(1, columnSets.Count); } }
 
         /// <summary>The number of grid columns: the group indents, the row header and the visible columns.</summary>
@@ -85,6 +101,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         /// <summary>The layout of a record's rows: the column in each row and place, the visible columns in one row
         /// when there are no column sets.</summary>
+        [System.Xml.Serialization.XmlIgnore]
         public GridColumnDescriptor[,] RecordRowColumns
         {
             get
@@ -93,6 +110,20 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                 for (int i = 0; i < visibleColumns.Count; i++) layout[0, i] = columns[visibleColumns[i].Name];
                 return layout;
             }
+        }
+
+        /// <summary>Takes the other schema's columns, grouping, sorting and filters.</summary>
+        public void InitializeFrom(GridTableDescriptor other)
+        {
+            if (other == null || other == this) return;
+            columns.Clear();
+            foreach (GridColumnDescriptor c in other.Columns) columns.AddInternal(c);
+            visibleColumns.Clear();
+            foreach (GridVisibleColumnDescriptor v in other.VisibleColumns) visibleColumns.Add(v);
+            GroupedColumns.InitializeFrom(other.GroupedColumns);
+            SortedColumns.InitializeFrom(other.SortedColumns);
+            RecordFilters.Clear();
+            foreach (RecordFilterDescriptor f in other.RecordFilters) RecordFilters.Add(f);
         }
 
         public override bool GetModified() { return modified || columns.Modified || base.GetModified(); }
@@ -166,6 +197,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         }
 
         [Browsable(false)]
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableDescriptor TableDescriptor { get; internal set; }
         public string Name { get { return name; } set { name = value; } }
         public string MappingName { get; set; }
@@ -177,12 +209,16 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public bool AllowGroupByColumn { get; set; }
         public string Format { get; set; }
         [Browsable(false)]
+        [System.Xml.Serialization.XmlIgnore]
         public FieldDescriptor FieldDescriptor { get; internal set; }
         [PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridCell))]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate ItemTemplate { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridCell))]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate EditItemTemplate { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridCell))]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate HeaderTemplate { get; set; }
 
         public string GetName() { return name; }
@@ -289,6 +325,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public GridColumnSpanDescriptor(string name) { Name = name; }
         public GridColumnSpanDescriptor(string name, Syncfusion.Windows.Forms.Grid.GridRangeInfo range) { Name = name; Range = range; }
         public string Name { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public Syncfusion.Windows.Forms.Grid.GridRangeInfo Range { get; set; }
     }
 
@@ -297,6 +334,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
     {
         private readonly List<GridColumnSpanDescriptor> columnSpans = new List<GridColumnSpanDescriptor>();
         public string Name { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public IList<GridColumnSpanDescriptor> ColumnSpans { get { return columnSpans; } }
         public bool ContainsColumn(string name) { return columnSpans.Exists(s => s.Name == name); }
     }
@@ -320,6 +358,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
     /// <summary>A relation of the grid to a nested table.</summary>
     public class GridRelationDescriptor : RelationDescriptor
     {
+        [System.Xml.Serialization.XmlIgnore]
         public new GridTableDescriptor ChildTableDescriptor { get { return (GridTableDescriptor)base.ChildTableDescriptor; } }
     }
 
@@ -332,8 +371,11 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public string Name { get; set; }
         public string Title { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty)]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate TitleTemplate { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public GridTableCellAppearance Appearance { get; } = new GridTableCellAppearance();
+        [System.Xml.Serialization.XmlIgnore]
         public IList<GridSummaryColumnDescriptor> SummaryColumns { get { return summaryColumns; } }
 
         /// <summary>The summary text of a column in a group: the summaries of the column joined.</summary>
@@ -358,6 +400,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public SummaryType SummaryType { get; set; }
         public string Format { get; set; }
         [PersistenceMode(PersistenceMode.InnerProperty)]
+        [System.Xml.Serialization.XmlIgnore]
         public ITemplate DisplayTemplate { get; set; }
 
         public string GetDisplayText(Group group)

@@ -78,7 +78,9 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         public bool ShowCaption { get { return GetValue(ShowCaptionProperty, true); } set { SetValue(ShowCaptionProperty, value); } }
         public bool ShowColumnHeaders { get { return GetValue(ShowColumnHeadersProperty, false); } set { SetValue(ShowColumnHeadersProperty, value); } }
-        public string CaptionText { get { return GetValue(CaptionTextProperty, (string)null); } set { SetValue(CaptionTextProperty, value); } }
+        /// <summary>The caption of a group: {CategoryName} the grouped column's header, {Category} the group's value,
+        /// {RecordCount} its records, {PageCount} the grid's pages.</summary>
+        public string CaptionText { get { return GetValue(CaptionTextProperty, "{CategoryName}: {Category} - {RecordCount} Items"); } set { SetValue(CaptionTextProperty, value); } }
         public bool ShowFilterBarTextCell { get { return GetValue(ShowFilterBarTextCellProperty, false); } set { SetValue(ShowFilterBarTextCellProperty, value); } }
         public bool ShowFilterEmptyOption { get { return GetValue(ShowFilterEmptyOptionProperty, false); } set { SetValue(ShowFilterEmptyOptionProperty, value); } }
         public bool AllowActiveFilteringMode { get { return GetValue(AllowActiveFilteringModeProperty, false); } set { SetValue(AllowActiveFilteringModeProperty, value); } }

@@ -565,6 +565,7 @@ namespace Syncfusion.Grouping
         public FieldDescriptor(string name, PropertyDescriptor property) { Name = name; MappingName = name; PropertyDescriptor = property; }
         public string Name { get; set; }
         public string MappingName { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public PropertyDescriptor PropertyDescriptor { get; set; }
         public Type FieldPropertyType { get { return PropertyDescriptor == null ? typeof(object) : PropertyDescriptor.PropertyType; } }
     }
@@ -588,6 +589,7 @@ namespace Syncfusion.Grouping
         public RelationKind RelationKind { get; set; }
         public string Name { get; set; }
         public string MappingName { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public TableDescriptor ChildTableDescriptor { get; set; }
     }
 
@@ -617,11 +619,14 @@ namespace Syncfusion.Grouping
         [System.Xml.Serialization.XmlIgnore]
         public Engine Engine { get; internal set; }
         public string Name { get; set; }
+        [System.Xml.Serialization.XmlIgnore]
         public FieldDescriptorCollection Fields { get { return fields; } }
         public SortColumnDescriptorCollection SortedColumns { get { return sortedColumns; } }
         public SortColumnDescriptorCollection GroupedColumns { get { return groupedColumns; } }
         public RecordFilterDescriptorCollection RecordFilters { get { return recordFilters; } }
+        [System.Xml.Serialization.XmlIgnore]
         public RelationDescriptorCollection Relations { get { return relations; } }
+        [System.Xml.Serialization.XmlIgnore]
         public SortColumnDescriptorCollection PrimaryKeyColumns { get { return primaryKeyColumns; } }
         public virtual bool GetModified() { return sortedColumns.Count > 0 || groupedColumns.Count > 0 || recordFilters.Count > 0; }
 
@@ -993,6 +998,7 @@ namespace Syncfusion.Grouping
         [System.Xml.Serialization.XmlIgnore]
         public SourceListSet SourceListSet { get { return sourceListSet; } }
 
+        [System.Xml.Serialization.XmlIgnore]
         public TableDescriptor TableDescriptor
         {
             get

@@ -14,9 +14,20 @@ namespace Syncfusion.Web.UI.WebControls.Shared
     {
         public static bool IsStringEmpty(string s) { return string.IsNullOrEmpty(s); }
 
+        static bool partiallyTrusted;
+
+        /// <summary>
+        /// Runs the code of this application domain without the security permission, as a partially trusted
+        /// host does. Mono does not enforce code access security, so a host that runs the code so (a test) says
+        /// it here; the licence check itself still refuses.
+        /// </summary>
+        public static void RunPartiallyTrusted() { partiallyTrusted = true; }
+
         /// <summary>True where the code runs with the rights to read its licence.</summary>
         public static bool IsSecurityPermissionAvailable()
         {
+            if (partiallyTrusted)
+                return false;
             try
             {
                 new SecurityPermission(PermissionState.Unrestricted).Demand();

@@ -1,0 +1,97 @@
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data.SqlClient;
+using System.IO;
+using System.Linq;
+using System.Net.Http;
+using System.Reflection;
+using System.Web.Hosting;
+using Syncfusion.Web.UI.WebControls.Grid.Grouping;
+using Syncfusion.Web.UI.WebControls.Shared;
+using Xunit;
+
+/// <summary>
+/// The grid's example page (052_SyncfusionWebUIWebControlsGridGr/example) served as stubs/WebServer serves it: the
+/// product's settings from the SQL Server stand-in, grouped by value, ten records a page. The grid's licence check
+/// always refuses, so the site runs its code partially trusted, which the grid's constructor allows.
+/// </summary>
+public class GridPageTests
+{
+    const string Connection = "Data Source=127.0.0.1;Initial Catalog=eyeShare;User ID=sa;Password=sa";
+    const string Prefix = "http://127.0.0.1:18052/";
+    static readonly Lazy<GridSite> Site = new Lazy<GridSite>(GridSite.Serve);
+
+    public class GridSite : ApplicationServer
+    {
+        public void Start(string prefix)
+        {
+            Utilities.RunPartiallyTrusted();
+            Listen(prefix);
+        }
+
+        public static GridSite Serve()
+        {
+            string root = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../052_SyncfusionWebUIWebControlsGridGr/example"));
+            Directory.CreateDirectory(Path.Combine(root, "bin"));
+            foreach (string file in Directory.GetFiles(AppContext.BaseDirectory, "*.dll"))
+                File.Copy(file, Path.Combine(root, "bin", Path.GetFileName(file)), true);
+            var site = (GridSite)ApplicationHost.CreateApplicationHost(typeof(GridSite), "/", root);
+            site.Start(Prefix);
+            return site;
+        }
+    }
+
+    static string Get(string path)
+    {
+        GC.KeepAlive(Site.Value);
+        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
+            return client.GetStringAsync(Prefix + path).Result;
+    }
+
+    /// <summary>The settings' names by value, in the order the table gives them.</summary>
+    static List<KeyValuePair<string, string>> Settings()
+    {
+        var rows = new List<KeyValuePair<string, string>>();
+        using (var connection = new SqlConnection(Connection))
+        using (var command = new SqlCommand("SELECT [Name], [Value] FROM dbo.TBL_Settings", connection))
+        {
+            connection.Open();
+            using (var reader = command.ExecuteReader())
+                while (reader.Read())
+                    rows.Add(new KeyValuePair<string, string>(reader.GetString(0), reader.IsDBNull(1) ? "" : reader.GetString(1)));
+        }
+        return rows;
+    }
+
+    static List<string> NamesShown(string html, IEnumerable<string> names)
+    {
+        return names.Where(n => html.Contains(">" + n + "<")).ToList();
+    }
+
+    [Fact]
+    public void TheSettingsAreShownGroupedByValueTenRecordsAPage()
+    {
+        var settings = Settings();
+        var byValue = settings.OrderBy(s => s.Value, StringComparer.CurrentCultureIgnoreCase).ToList();
+        string first = Get("Default.aspx");
+        string second = Get("Default.aspx?page=2");
+
+        var firstNames = NamesShown(first, settings.Select(s => s.Key));
+        var secondNames = NamesShown(second, settings.Select(s => s.Key));
+        Assert.Equal(byValue.Take(10).Select(s => s.Key).OrderBy(n => n), firstNames.OrderBy(n => n));
+        Assert.Equal(byValue.Skip(10).Take(10).Select(s => s.Key).OrderBy(n => n), secondNames.OrderBy(n => n));
+
+        string firstValue = byValue[0].Value;
+        Assert.Contains("Value: " + firstValue + " - " + settings.Count(s => s.Value == firstValue) + " Items", first);
+        // The second page starts inside the group of its first record, whose caption it repeats.
+        string continued = byValue[10].Value;
+        Assert.Contains("Value: " + continued + " - " + settings.Count(s => s.Value == continued) + " Items", second);
+    }
+
+    [Fact]
+    public void TheLicenceCheckRefusesAGridMadeWithFullRights()
+    {
+        Assert.Throws<LicenseException>(() => new GridGroupingControl());
+    }
+}
