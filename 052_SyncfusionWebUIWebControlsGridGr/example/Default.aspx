@@ -5,7 +5,8 @@
 <script runat="server">
     void Page_Load(object sender, EventArgs e)
     {
-        Grid.TableDescriptor.GroupedColumns.Add("Value");
+        if (!IsPostBack)
+            Grid.TableDescriptor.GroupedColumns.Add("Value");
         Grid.CurrentPage = Request.QueryString["page"] == null ? 1 : int.Parse(Request.QueryString["page"]);
         Grid.DataBind();
         Grid.Table.TopLevelGroup.ExpandAllGroups();

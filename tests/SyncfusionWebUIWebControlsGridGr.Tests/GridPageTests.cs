@@ -64,6 +64,21 @@ public class GridPageTests
         return rows;
     }
 
+    /// <summary>Posts the page back as a click on a column header does: the grid's SORT event.</summary>
+    static string PostBack(string page, string eventArgument)
+    {
+        var fields = new Dictionary<string, string>();
+        foreach (System.Text.RegularExpressions.Match m in System.Text.RegularExpressions.Regex.Matches(page, "<input type=\"hidden\" name=\"([^\"]*)\"[^>]*value=\"([^\"]*)\""))
+            fields[m.Groups[1].Value] = System.Net.WebUtility.HtmlDecode(m.Groups[2].Value);
+        fields["__EVENTTARGET"] = "Grid";
+        fields["__EVENTARGUMENT"] = eventArgument;
+        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
+        {
+            var response = client.PostAsync(Prefix + "Default.aspx", new FormUrlEncodedContent(fields)).Result;
+            return response.Content.ReadAsStringAsync().Result;
+        }
+    }
+
     static List<string> NamesShown(string html, IEnumerable<string> names)
     {
         return names.Where(n => html.Contains(">" + n + "<")).ToList();
@@ -87,6 +102,19 @@ public class GridPageTests
         // The second page starts inside the group of its first record, whose caption it repeats.
         string continued = byValue[10].Value;
         Assert.Contains("Value: " + continued + " - " + settings.Count(s => s.Value == continued) + " Items", second);
+    }
+
+    [Fact]
+    public void AHeaderClickSortsTheRecordsOfEachGroupByThatColumn()
+    {
+        var settings = Settings();
+        string sorted = PostBack(Get("Default.aspx"), "SORT:CH:CH_DefaultView_Name:");
+
+        var expected = settings.OrderBy(s => s.Value, StringComparer.CurrentCultureIgnoreCase)
+            .ThenBy(s => s.Key, StringComparer.CurrentCultureIgnoreCase).Take(10).Select(s => s.Key).ToList();
+        var shown = expected.Select(n => sorted.IndexOf(">" + n + "<", StringComparison.Ordinal)).ToList();
+        Assert.DoesNotContain(-1, shown);
+        Assert.Equal(shown.OrderBy(i => i), shown);
     }
 
     [Fact]
