@@ -43,6 +43,7 @@ Public Class UsersGroups
                 If reader.Read() Then
                     TextBox1.Text = reader(1)
                     TextBox2.Text = reader(2)
+                    reader.Close()
                     Try
                         cmd = New SqlClient.SqlCommand("SELECT * FROM users_groups_array where ugnumber  =  " & GroupNumber, con)
                         reader = cmd.ExecuteReader()

@@ -43,7 +43,7 @@ Public Class SitesTests
         ' a retired site's duties move to the default site
         Dim duty = ReadBack("INSERT INTO Duty (Dname, Site) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", name, number)
         SelectRow(screen, number)
-        WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
+        WithDialog(Of DeleteList)(AddressOf Confirm, Sub() Click(screen, "DeleteBtn"))
         Assert.Equal(1, CInt(ReadBack("SELECT Status FROM Sites WHERE Number = @p0", number)))
         Assert.Equal(0, CInt(ReadBack("SELECT Site FROM Duty WHERE Dnumber = @p0", duty)))
     End Sub
@@ -60,3 +60,10 @@ Public Class SitesTests
     End Sub
 
 End Class
+
+Friend Module Deleting
+    ''' <summary>Confirms the delete list; one that offers nothing to delete is cancelled.</summary>
+    Public Sub Confirm(ByVal d As DeleteList)
+        If d.OKBtn.Enabled Then d.OKBtn.PerformClick() Else d.CancelBtn.PerformClick()
+    End Sub
+End Module
