@@ -196,7 +196,13 @@ namespace Infragistics.Win.UltraWinGrid
             set { if (activeRow == value) return; activeRow = value; OnActiveRowShown(); AfterRowActivate?.Invoke(this, EventArgs.Empty); }
         }
 
-        internal void FireInitializeRow(UltraGridRow row, bool re) { InitializeRow?.Invoke(this, new InitializeRowEventArgs(row, re)); }
+        UltraGridRow initializing; // a row's InitializeRow that sets its own cells is not raised again for it
+        internal void FireInitializeRow(UltraGridRow row, bool re)
+        {
+            if (initializing == row) return;
+            var was = initializing; initializing = row;
+            try { InitializeRow?.Invoke(this, new InitializeRowEventArgs(row, re)); } finally { initializing = was; }
+        }
 
         internal bool DeleteRows(UltraGridRow[] rows, bool prompt)
         {
