@@ -128,7 +128,7 @@ Public Class TemplatesControl
                     newitem.Name = CStr(SelectedRow.GetCellData("Tname"))
                     ' A non-empty list means workflows still use this template. Each string
                     ' becomes one line of the HTML remark.
-                    RefList = wf.CanCommandBeDeleted(tnumber)
+                    RefList = wf.CanTemplateBeDeleted(tnumber)
                     If RefList.Count > 0 Then
                         ' Unchecked and disabled so the user cannot pick a referenced template for
                         ' deletion.

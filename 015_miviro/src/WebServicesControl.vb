@@ -123,7 +123,7 @@ Public Class WebServicesControl
                     ItemToAdd.Name = SelectedRow.GetCellData("Name")
                     Dim wf As New WorkflowVerifier.WorkflowVerifier(connectionstring)
                     Dim wf_list As New List(Of String)
-                    wf_list = wf.CanCodeBeDeleted(webServiceid)
+                    wf_list = wf.CanExternalServiceBeDeleted(webServiceid)
 
                     ' A referenced entry is shown unchecked and disabled, so it cannot be picked
                     ' in the dialog. The remark lists the blocking workflows, one per line.

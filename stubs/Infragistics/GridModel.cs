@@ -399,7 +399,11 @@ namespace Infragistics.Win.UltraWinGrid
             {
                 if (Column.DataColumn != null && Row.ListObject is UltraDataRow dr) dr.SetCellValue(Column.DataColumn, value);
                 else if (Column.Descriptor != null && Row.ListObject != null && !Column.Descriptor.IsReadOnly)
-                    Column.Descriptor.SetValue(Row.ListObject, value == null || Column.DataType.IsInstanceOfType(value) || value == DBNull.Value ? value : Convert.ChangeType(value, Nullable.GetUnderlyingType(Column.DataType) ?? Column.DataType));
+                {
+                    var v = value == null || Column.DataType.IsInstanceOfType(value) || value == DBNull.Value ? value : Convert.ChangeType(value, Nullable.GetUnderlyingType(Column.DataType) ?? Column.DataType);
+                    // an unchanged value is not written back (a row being added to a data view is not edited again while it is added)
+                    if (!Equals(Column.Descriptor.GetValue(Row.ListObject), v)) Column.Descriptor.SetValue(Row.ListObject, v);
+                }
                 else { own = value; hasOwn = true; }
                 Row.Refresh();
             }

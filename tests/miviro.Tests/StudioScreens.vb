@@ -66,15 +66,25 @@ Public Module StudioScreens
     ''' </summary>
     Public Function WithDialog(Of TDialog As Form)(ByVal fill As Action(Of TDialog), ByVal job As Action) As List(Of String)
         Dim handled As New HashSet(Of Form)
+        Dim failed As Exception = Nothing
         Dim answer As New Timer With {.Interval = 100}
         AddHandler answer.Tick, Sub()
                                     For Each shown As TDialog In Application.OpenForms.OfType(Of TDialog)().ToList()
-                                        If shown.Visible AndAlso handled.Add(shown) Then fill(shown)
+                                        If Not shown.Visible OrElse Not handled.Add(shown) Then Continue For
+                                        Try
+                                            fill(shown)
+                                        Catch ex As Exception
+                                            ' A failed check closes the dialog, so that the job returns and the test reports it.
+                                            failed = ex
+                                            shown.Close()
+                                        End Try
                                     Next
                                 End Sub
         answer.Start()
         Try
-            Return Notifications.Answered(job)
+            Dim texts = Notifications.Answered(job)
+            If failed IsNot Nothing Then Throw New Exception("while the dialog was shown", failed)
+            Return texts
         Finally
             answer.Stop()
         End Try
