@@ -351,10 +351,8 @@ Partial Public Class SettingsControl
 
             Dim key1 As String = ""
             Try
-                ' The file read is the one last chosen in OpenFileDialog1, not the text in
-                ' LicensePathTxt, so a path typed by hand is only checked for being empty or
-                ' "reset".
-                Dim b As New System.IO.StreamReader(OpenFileDialog1.FileName)
+                ' The file read is the path in LicensePathTxt, typed by hand or chosen with Browse.
+                Dim b As New System.IO.StreamReader(LicensePathTxt.Text)
                 Dim x As String = b.ReadToEnd()
                 b.Close()
 
