@@ -113,7 +113,11 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         private readonly GridTableCellStyleInfoStore store;
 
         public GridTableCellStyleInfo() : this(new GridTableCellStyleInfoStore()) { }
-        public GridTableCellStyleInfo(GridStyleInfoStore store) { this.store = store as GridTableCellStyleInfoStore ?? new GridTableCellStyleInfoStore(); }
+        public GridTableCellStyleInfo(GridStyleInfoStore store)
+        {
+            this.store = store as GridTableCellStyleInfoStore ?? new GridTableCellStyleInfoStore();
+            Interior = new Syncfusion.Drawing.BrushInfo(Color.White);
+        }
 
         /// <summary>A style that shows another cell's style, with that cell's identity.</summary>
         public GridTableCellStyleInfo(GridTableCellViewStyleInfoIdentity view) : this()
@@ -157,7 +161,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         {
             foreach (StyleInfoProperty sip in other.store.Properties)
                 if (other.store.HasValue(sip)) store.SetValue(sip, other.store.GetValue(sip));
-            if (other.BackColor != Color.Empty) BackColor = other.BackColor;
+            if (other.BackColor != Color.Empty) { BackColor = other.BackColor; Interior = new Syncfusion.Drawing.BrushInfo(other.BackColor); }
             if (other.TextColor != Color.Empty) TextColor = other.TextColor;
             if (other.CellType != null) CellType = other.CellType;
             if (other.Format != null) Format = other.Format;

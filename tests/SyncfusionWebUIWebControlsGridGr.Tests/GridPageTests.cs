@@ -32,9 +32,12 @@ public class GridPageTests
 
         public static GridSite Serve()
         {
-            string root = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../052_SyncfusionWebUIWebControlsGridGr/example"));
+            string example = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../052_SyncfusionWebUIWebControlsGridGr/example"));
+            string root = Path.Combine(AppContext.BaseDirectory, "site");
             Directory.CreateDirectory(Path.Combine(root, "bin"));
-            foreach (string file in Directory.GetFiles(AppContext.BaseDirectory, "*.dll"))
+            File.Copy(Path.Combine(example, "Default.aspx"), Path.Combine(root, "Default.aspx"), true);
+            File.Copy(Path.Combine(AppContext.BaseDirectory, "Export.aspx"), Path.Combine(root, "Export.aspx"), true);
+            foreach (string file in Directory.GetFiles(AppContext.BaseDirectory, "*.dll").Concat(Directory.GetFiles(AppContext.BaseDirectory, "*.exe")))
                 File.Copy(file, Path.Combine(root, "bin", Path.GetFileName(file)), true);
             var site = (GridSite)ApplicationHost.CreateApplicationHost(typeof(GridSite), "/", root);
             site.Start(Prefix);
@@ -115,6 +118,41 @@ public class GridPageTests
         var shown = expected.Select(n => sorted.IndexOf(">" + n + "<", StringComparison.Ordinal)).ToList();
         Assert.DoesNotContain(-1, shown);
         Assert.Equal(shown.OrderBy(i => i), shown);
+    }
+
+    [Fact]
+    public void TheGroupedGridIsExportedToExcelWithItsCaptionsAndRecords()
+    {
+        var settings = Settings();
+        byte[] xls;
+        GC.KeepAlive(Site.Value);
+        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
+            xls = client.GetByteArrayAsync(Prefix + "Export.aspx?as=xls").Result;
+        var sheet = new NPOI.HSSF.UserModel.HSSFWorkbook(new MemoryStream(xls)).GetSheetAt(0);
+        var texts = new List<string>();
+        for (int r = sheet.FirstRowNum; r <= sheet.LastRowNum; r++)
+            if (sheet.GetRow(r) != null)
+                foreach (var cell in sheet.GetRow(r).Cells) texts.Add(cell.ToString());
+
+        Assert.All(settings, s => Assert.Contains(s.Key, texts));
+        string value = settings[0].Value;
+        Assert.Contains(texts, t => t.Contains("Value: " + value + " - " + settings.Count(s => s.Value == value) + " Items"));
+    }
+
+    [Fact]
+    public void TheGroupedGridIsExportedToWordWithItsCaptionsAndRecords()
+    {
+        var settings = Settings();
+        byte[] doc;
+        GC.KeepAlive(Site.Value);
+        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
+            doc = client.GetByteArrayAsync(Prefix + "Export.aspx?as=doc").Result;
+        var document = new NPOI.XWPF.UserModel.XWPFDocument(new MemoryStream(doc));
+        var texts = document.Tables.SelectMany(t => t.Rows).SelectMany(r => r.GetTableCells()).Select(c => c.GetText()).ToList();
+
+        Assert.All(settings, s => Assert.Contains(s.Key, texts));
+        string value = settings[0].Value;
+        Assert.Contains(texts, t => t.Contains("Value: " + value + " - " + settings.Count(s => s.Value == value) + " Items"));
     }
 
     [Fact]

@@ -245,10 +245,10 @@ namespace Syncfusion.GridHelper.V2.Grouping
 				{
 					if(gCnt > 0)
 					{
-						// For a flat grid with grouping there is one row per record per grouped
-						// column, plus 5 spare rows. For example, 10 records and 2 groups give 25
-						// rows.
-						this.RCount = rCnt * gCnt + 5;
+						// For a flat grid with grouping there is one row per record, one caption row
+						// at most per record per grouped column, plus 5 spare rows. For example, 10
+						// records and 2 grouped columns give 35 rows.
+						this.RCount = rCnt * (gCnt + 1) + 5;
 						this.CCount = columncount;
 					}
 					else
