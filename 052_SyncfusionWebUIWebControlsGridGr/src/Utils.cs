@@ -31,11 +31,18 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             return "E" + element.ParentTable.DisplayElements.IndexOf(element).ToString(CultureInfo.InvariantCulture);
         }
 
-        public static Element GetTableElementFromKey(string key, GridTable table) { return GetTableElement(key, table); }
+        public static Element GetTableElementFromKey(string key, GridTable table) { return GetTableElement(key, table) as Element; }
 
-        public static Element GetTableElement(string key, GridTable table)
+        /// <summary>The element a key names, or the column a header, group or filter key names.</summary>
+        public static object GetTableElement(string key, GridTable table)
         {
             if (string.IsNullOrEmpty(key)) return null;
+            if (key.Length > 3 && key[2] == '_')
+            {
+                GridTable keyTable;
+                bool isHeader;
+                return GetColumnFromKey(key, table, out keyTable, out isHeader);
+            }
             int i;
             if (key[0] == 'E')
                 return int.TryParse(key.Substring(1), out i) && i < table.DisplayElements.Count ? table.DisplayElements[i] : null;

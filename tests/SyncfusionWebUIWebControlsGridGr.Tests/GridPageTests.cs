@@ -121,6 +121,18 @@ public class GridPageTests
     }
 
     [Fact]
+    public void AFilterBarChoiceShowsOnlyTheRecordsOfThatValue()
+    {
+        var settings = Settings();
+        string filtered = PostBack(Get("Default.aspx"), "FILTER:FB:CH_DefaultView_Value:60");
+
+        Assert.Equal(settings.Where(s => s.Value == "60").Select(s => s.Key).OrderBy(n => n),
+            NamesShown(filtered, settings.Select(s => s.Key)).OrderBy(n => n));
+        Assert.Contains("Value: 60 - " + settings.Count(s => s.Value == "60") + " Items", filtered);
+        Assert.DoesNotContain("Value: 0 - ", filtered);
+    }
+
+    [Fact]
     public void TheGroupedGridIsExportedToExcelWithItsCaptionsAndRecords()
     {
         var settings = Settings();
