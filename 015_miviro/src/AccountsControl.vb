@@ -64,6 +64,7 @@ Public Class AccountsControl
             Dim m_items = MyBase.SingleRowMenuItems
             Dim cpy As New ToolStripMenuItem("Copy", Nothing, AddressOf HandleCopy) With {.Size = New Size(100, 22), .Image = My.Resources.copy_24.ToBitmap}
             m_items.Add(cpy)
+            m_items.Add(New ToolStripMenuItem("Dashboard settings", Nothing, Sub() Call New Dashboard_settings(CInt(GetSelectedRowsData()(0).GetCellData("Unumber"))).ShowDialog(Me)) With {.Size = New Size(100, 22)})
             Return m_items
         End Get
     End Property
