@@ -29,7 +29,7 @@ namespace ActivityLibraryUserControls
         protected UserControlCodeEditor()
         {
             lblCodeName = new Label { AutoSize = true, Location = new System.Drawing.Point(3, 6), Text = "Name:" };
-            cmbCodeName = new UltraComboEditor { Name = "cmbCodeName", Location = new System.Drawing.Point(90, 3), Size = new System.Drawing.Size(250, 21) };
+            cmbCodeName = new UltraComboEditor { Name = "cmbCodeName", DropDownStyle = Infragistics.Win.DropDownStyle.DropDown, Location = new System.Drawing.Point(90, 3), Size = new System.Drawing.Size(250, 21) };
             lblDescription = new Label { AutoSize = true, Location = new System.Drawing.Point(3, 33), Text = "Description:" };
             txtDescription = new TextBox { Name = "txtDescription", Location = new System.Drawing.Point(90, 30), Size = new System.Drawing.Size(250, 20) };
             lblAssemblies = new Label { AutoSize = true, Location = new System.Drawing.Point(360, 6), Text = "Referenced assemblies:" };
