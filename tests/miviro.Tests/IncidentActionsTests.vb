@@ -59,4 +59,23 @@ Public Class IncidentActionsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DashboardPausesContinuesAndStopsTheIncidentsWorkflow()
+        LoggedIn.AsUser()
+        Dim number = NewIncident("link down " & Guid.NewGuid().ToString("N"))
+        Dim ev = CStr(Scalar("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
+        engineInstance.RunWorkflow(number, 0, 1, ev)
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            For Each action In {("Pause workflow", 3), ("Continue workflow", 1), ("Stop workflow", 4)}
+                Assert.Single(Notifications.Answered(Sub() Menu(action.Item1)))
+                Assert.Equal(action.Item2, CInt(Scalar("SELECT workflowstate FROM workflowmanager WHERE IncidentNumber = @p0", number)))
+            Next
+        Finally
+            DashboardForm.Dispose()
+        End Try
+    End Sub
+
 End Class
