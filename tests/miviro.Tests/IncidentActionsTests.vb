@@ -78,4 +78,27 @@ Public Class IncidentActionsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DashboardOpensANewIncidentOnceForADeviceAndClassification()
+        LoggedIn.AsUser()
+        Dim host = Unique("host"), cls = Unique("class")
+        Scalar("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0)", host)
+        Scalar("INSERT INTO Classifications_type (cname, Severity, Deleted, IsEventNumber, IncidentNumber) VALUES (@p0, 0, 0, 0, 0)", cls)
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            Dim fill = Sub(d As Newincidents)
+                           d.NameCB.Text = host
+                           d.ClassCB.Text = cls
+                           d.OKBtn.PerformClick()
+                           If d.Visible Then d.Close()
+                       End Sub
+            Assert.Empty(WithDialog(fill, Sub() DashboardForm.BtnNewIncident.PerformClick()))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Object_Name = @p0 AND Class_Name = @p1 AND Object_Type = 0", host, cls)))
+            Assert.Equal({"Incident already exists"}, WithDialog(fill, Sub() DashboardForm.BtnNewIncident.PerformClick()))
+        Finally
+            DashboardForm.Dispose()
+        End Try
+    End Sub
+
 End Class
