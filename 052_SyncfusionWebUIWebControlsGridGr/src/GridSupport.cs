@@ -42,14 +42,14 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public static Exception GetResourceString(string name) { return new Exception(SR.GetString(name)); }
     }
 
-    /// <summary>Writes a data source as text for view state and reads it back: a DataSet or DataTable as XML with
-    /// its schema, anything else as a serialized object.</summary>
+    /// <summary>Writes a data source as text for view state and reads it back: a DataSet, DataTable or DataView (as
+    /// its table) as XML with its schema, anything else as a serialized object.</summary>
     internal static class DataSourceSerializer
     {
         public static string Serialize(object dataSource, out DataSourceType type)
         {
             DataSet ds = dataSource as DataSet;
-            DataTable dt = dataSource as DataTable;
+            DataTable dt = dataSource is DataView ? ((DataView)dataSource).ToTable() : dataSource as DataTable;
             if (ds != null || dt != null)
             {
                 type = ds != null ? DataSourceType.DataSet : DataSourceType.DataTable;
@@ -74,6 +74,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                     return new BinaryFormatter().Deserialize(ms);
             DataSet ds = new DataSet();
             ds.ReadXml(new StringReader(text), XmlReadMode.ReadSchema);
+            // The rows read back are the source's rows as they were, not new ones.
+            ds.AcceptChanges();
             return type == DataSourceType.DataSet ? (object)ds : ds.Tables[0];
         }
     }

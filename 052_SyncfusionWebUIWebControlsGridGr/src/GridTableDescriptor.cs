@@ -159,7 +159,6 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                 foreach (FieldDescriptor f in Fields) columns.AddInternal(new GridColumnDescriptor(f.Name, f.Name, f.Name));
                 columns.Modified = false;
             }
-            foreach (GridColumnDescriptor c in columns) c.FieldDescriptor = Fields[c.MappingName];
             if (visibleColumns.Count == 0)
                 foreach (GridColumnDescriptor c in columns) visibleColumns.Add(new GridVisibleColumnDescriptor(c.Name));
         }
@@ -210,7 +209,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         public string Format { get; set; }
         [Browsable(false)]
         [System.Xml.Serialization.XmlIgnore]
-        public FieldDescriptor FieldDescriptor { get; internal set; }
+        /// <summary>The field the column shows: the table's field of its mapping name.</summary>
+        public FieldDescriptor FieldDescriptor { get { return TableDescriptor == null ? null : TableDescriptor.Fields[MappingName]; } }
         [PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridCell))]
         [System.Xml.Serialization.XmlIgnore]
         public ITemplate ItemTemplate { get; set; }

@@ -684,7 +684,7 @@ namespace Syncfusion.Grouping
         public CurrentRecordManager(Table table) { this.table = table; }
 
         public IRecordUpdateHelper UpdateHelper { get; set; }
-        public Record CurrentRecord { get; private set; }
+        public Record CurrentRecord { get; internal set; }
         public bool IsEditing { get; private set; }
 
         public bool Navigate(Record record)
@@ -715,8 +715,8 @@ namespace Syncfusion.Grouping
 
         public void CancelEdit() { IsEditing = false; }
 
-        /// <summary>Deletes the current record from the source list (through the update helper when it can save
-        /// the record).</summary>
+        /// <summary>Deletes the current record from its data source (through the update helper when it can save the
+        /// record) and from the source list.</summary>
         public void DeleteCurrentRecord()
         {
             Record r = CurrentRecord;
@@ -725,8 +725,9 @@ namespace Syncfusion.Grouping
             table.RaiseEvent(t => t.OnRecordDeleting(e));
             if (e.Cancel) return;
             object item = r.GetData();
-            if (UpdateHelper != null && UpdateHelper.CanSaveRecord(item)) UpdateHelper.DeleteRecord(item, table);
-            else if (item is DataRowView) ((DataRowView)item).Delete();
+            // The update helper deletes the item from its data source first; false means the delete did not end there.
+            if (UpdateHelper != null && UpdateHelper.CanSaveRecord(item) && !UpdateHelper.DeleteRecord(item, table)) return;
+            if (item is DataRowView) ((DataRowView)item).Delete();
             else if (table.SourceList != null && !table.SourceList.IsReadOnly) table.SourceList.Remove(item);
             CurrentRecord = null;
             table.Reinit();
@@ -771,7 +772,12 @@ namespace Syncfusion.Grouping
         public SelectedRecordsCollection SelectedRecords { get { return selectedRecords; } }
         public RelatedTablesCollection RelatedTables { get { return relatedTables; } }
         public ChildTable TopLevelGroup { get { return topLevelGroup; } }
-        public Element CurrentElement { get { return currentElement; } set { currentElement = value; } }
+        /// <summary>The element the user is on; its record is the current record.</summary>
+        public Element CurrentElement
+        {
+            get { return currentElement; }
+            set { currentElement = value; CurrentRecordManager.CurrentRecord = value == null ? null : value.GetRecord(); }
+        }
         /// <summary>A grouping result handed in from outside; none, the table groups its own records.</summary>
         public object PassThroughGroupingResult { get { return null; } }
 

@@ -36,7 +36,8 @@ public class GridPageTests
             string root = Path.Combine(AppContext.BaseDirectory, "site");
             Directory.CreateDirectory(Path.Combine(root, "bin"));
             File.Copy(Path.Combine(example, "Default.aspx"), Path.Combine(root, "Default.aspx"), true);
-            File.Copy(Path.Combine(AppContext.BaseDirectory, "Export.aspx"), Path.Combine(root, "Export.aspx"), true);
+            foreach (string page in new[] { "Export.aspx", "Edit.aspx" })
+                File.Copy(Path.Combine(AppContext.BaseDirectory, page), Path.Combine(root, page), true);
             foreach (string file in Directory.GetFiles(AppContext.BaseDirectory, "*.dll").Concat(Directory.GetFiles(AppContext.BaseDirectory, "*.exe")))
                 File.Copy(file, Path.Combine(root, "bin", Path.GetFileName(file)), true);
             var site = (GridSite)ApplicationHost.CreateApplicationHost(typeof(GridSite), "/", root);
@@ -68,16 +69,19 @@ public class GridPageTests
     }
 
     /// <summary>Posts the page back as a click on a column header does: the grid's SORT event.</summary>
-    static string PostBack(string page, string eventArgument)
+    static string PostBack(string page, string eventArgument) { return PostBack("Default.aspx", page, eventArgument, null); }
+
+    static string PostBack(string path, string page, string eventArgument, string currentRow)
     {
         var fields = new Dictionary<string, string>();
         foreach (System.Text.RegularExpressions.Match m in System.Text.RegularExpressions.Regex.Matches(page, "<input type=\"hidden\" name=\"([^\"]*)\"[^>]*value=\"([^\"]*)\""))
             fields[m.Groups[1].Value] = System.Net.WebUtility.HtmlDecode(m.Groups[2].Value);
         fields["__EVENTTARGET"] = "Grid";
         fields["__EVENTARGUMENT"] = eventArgument;
+        if (currentRow != null) fields["GridCurrentRow"] = currentRow;
         using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
         {
-            var response = client.PostAsync(Prefix + "Default.aspx", new FormUrlEncodedContent(fields)).Result;
+            var response = client.PostAsync(Prefix + path, new FormUrlEncodedContent(fields)).Result;
             return response.Content.ReadAsStringAsync().Result;
         }
     }
@@ -130,6 +134,44 @@ public class GridPageTests
             NamesShown(filtered, settings.Select(s => s.Key)).OrderBy(n => n));
         Assert.Contains("Value: 60 - " + settings.Count(s => s.Value == "60") + " Items", filtered);
         Assert.DoesNotContain("Value: 0 - ", filtered);
+    }
+
+    static void Sql(string sql)
+    {
+        using (var connection = new SqlConnection(Connection))
+        using (var command = new SqlCommand(sql, connection))
+        {
+            connection.Open();
+            command.ExecuteNonQuery();
+        }
+    }
+
+    [Fact]
+    public void TheDeleteButtonDeletesTheCurrentRecordFromTheDataSource()
+    {
+        Sql("IF OBJECT_ID('dbo.GridEditTest') IS NOT NULL DROP TABLE dbo.GridEditTest");
+        Sql("CREATE TABLE dbo.GridEditTest ([Name] nvarchar(50) NOT NULL PRIMARY KEY, [Kind] nvarchar(10) NULL)");
+        Sql("INSERT INTO dbo.GridEditTest ([Name], [Kind]) VALUES ('alpha', 'x')");
+        Sql("INSERT INTO dbo.GridEditTest ([Name], [Kind]) VALUES ('beta', 'y')");
+        Sql("INSERT INTO dbo.GridEditTest ([Name], [Kind]) VALUES ('gamma', 'x')");
+        try
+        {
+            // The current row is posted as its record's key, its index among the table's records.
+            string after = PostBack("Edit.aspx", Get("Edit.aspx"), "DELETE:BB:Delete:", "1");
+
+            Assert.DoesNotContain(">beta<", after);
+            Assert.Contains(">alpha<", after);
+            using (var connection = new SqlConnection(Connection))
+            using (var command = new SqlCommand("SELECT COUNT(*) FROM dbo.GridEditTest WHERE [Name] = 'beta'", connection))
+            {
+                connection.Open();
+                Assert.Equal(0, Convert.ToInt32(command.ExecuteScalar()));
+            }
+        }
+        finally
+        {
+            Sql("DROP TABLE dbo.GridEditTest");
+        }
     }
 
     [Fact]
