@@ -18,6 +18,13 @@ Public Module DashboardData
         End Using
     End Function
 
+    ''' <summary>Closes the test's dashboard; its grid's refresh timer, which runs on until the program ends, is stopped first.</summary>
+    Public Sub CloseDashboard()
+        DashboardForm.DashboardGridControl.DoAutomaticRefresh = False
+        DashboardForm.Dispose()
+        ServerAliveCounter = 0
+    End Sub
+
     ''' <summary>Lets the screen's own timers and messages run for the given time.</summary>
     Public Sub Pump(ByVal milliseconds As Integer)
         Dim until = Now.AddMilliseconds(milliseconds)

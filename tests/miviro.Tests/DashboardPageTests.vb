@@ -36,7 +36,7 @@ Public Class DashboardPageTests
             Pump(3000)
             Assert.Contains(later, Events(grid))
         Finally
-            DashboardForm.Dispose()
+            CloseDashboard()
         End Try
     End Sub
 

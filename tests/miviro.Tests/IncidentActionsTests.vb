@@ -31,7 +31,7 @@ Public Class IncidentActionsTests
                                           End Sub, Sub() Menu("Close"))
             Assert.Equal(3, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", number)))
         Finally
-            DashboardForm.Dispose()
+            CloseDashboard()
         End Try
     End Sub
 
@@ -55,7 +55,7 @@ Public Class IncidentActionsTests
             Assert.Equal("called the vendor", Scalar("SELECT Message FROM TBL_Remarks WHERE HistoryID = @p0", history))
             window.Close()
         Finally
-            DashboardForm.Dispose()
+            CloseDashboard()
         End Try
     End Sub
 
@@ -74,7 +74,7 @@ Public Class IncidentActionsTests
                 Assert.Equal(action.Item2, CInt(Scalar("SELECT workflowstate FROM workflowmanager WHERE IncidentNumber = @p0", number)))
             Next
         Finally
-            DashboardForm.Dispose()
+            CloseDashboard()
         End Try
     End Sub
 
@@ -97,7 +97,7 @@ Public Class IncidentActionsTests
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Object_Name = @p0 AND Class_Name = @p1 AND Object_Type = 0", host, cls)))
             Assert.Equal({"Incident already exists"}, WithDialog(fill, Sub() DashboardForm.BtnNewIncident.PerformClick()))
         Finally
-            DashboardForm.Dispose()
+            CloseDashboard()
         End Try
     End Sub
 

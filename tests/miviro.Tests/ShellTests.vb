@@ -31,6 +31,7 @@ Public Class ShellTests
         Finally
             ' the program ends after an exit; the next test logs in afresh
             engineInstance = Nothing
+            CloseDashboard()
             shell.Dispose()
         End Try
     End Sub
