@@ -1,0 +1,34 @@
+Imports Xunit
+
+' The dashboard's Active Logs tab (DetailedActiveLogsControl): the log lines of the incident selected in the grid, and
+' a line's text result opened in the message window.
+Public Class DetailedActiveLogsTests
+
+    <Fact>
+    Public Sub TheSelectedIncidentsLogLinesAndATextResultAreShown()
+        LoggedIn.AsUser()
+        Dim number = NewIncident("ping lost " & Guid.NewGuid().ToString("N"))
+        Dim ev = CStr(Scalar("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
+        Scalar("INSERT INTO [log] (Eventnumber, Date1, Time1, Emailsubject, WorkflowName, ResultType, Result, Status) VALUES (@p0, @p1, @p1, 'ping', 'wf', 0, @p2, 0)",
+               ev, Now, Text.Encoding.Unicode.GetBytes("3 of 3 lost"))
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            DashboardForm.TabPanel.Tabs.Cast(Of Infragistics.Win.UltraWinTabControl.UltraTab)().Single(Function(t) t.Text = "Active Logs").Selected = True
+            Dim logs = CType(DashboardForm.ActiveLogsTab.Tag, DetailedActiveLogsControl)
+            Dim grid = Rows(logs)
+            Assert.Equal("ping", grid.Rows.Single().Cells("Emailsubject").Value)
+            grid.Rows(0).Selected = True
+            Dim shown = ""
+            WithDialog(Of DetailedMessage)(Sub(d)
+                                               shown = d.TxtMessage.Text
+                                               d.Close()
+                                           End Sub, Sub() logs.GetType().GetMethod("HandleCellClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(logs, {logs, New eyeShareGrid.CellClickedEventArgs(9)}))
+            Assert.Equal("3 of 3 lost", shown)
+        Finally
+            CloseDashboard()
+        End Try
+    End Sub
+
+End Class
