@@ -1,6 +1,7 @@
 Imports Xunit
 
-' The incidents management screens of the management window: classifications (the classifications dialog).
+' The incidents management screens of the management window: classifications (the classifications dialog) and
+' devices, whose delete keeps a device that a saved workflow uses (055's check for hosts).
 Public Class IncidentsManagementTests
 
     <Fact>
@@ -16,6 +17,37 @@ Public Class IncidentsManagementTests
                                                       End Sub, Sub() Click(screen, "Newbtn"))
         Assert.Equal({"Classification name is missing"}, messages)
         Assert.Equal("disks", Scalar("SELECT Description FROM Classifications_type WHERE cname = @p0", name))
+    End Sub
+
+    <Fact>
+    Public Sub ADeviceAWorkflowUsesIsNotDeleted()
+        LoggedIn.AsUser()
+        Dim free = CInt(Scalar("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
+        Dim used = CInt(Scalar("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
+        Dim workflow = Unique("wf")
+        Scalar("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", workflow,
+               "<SequentialWorkflowActivity xmlns:ns0=""clr-namespace:ActivityLibrary;Assembly=ActivityLibrary"" xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/workflow""><ns0:RunCommand HostId=""" & used & """ /></SequentialWorkflowActivity>")
+        ' the dashboard the console keeps behind the management window (Loader.LoadControls), which a delete reloads
+        DashboardForm = New DashboardPage
+        DashboardForm.Show()
+        DashboardForm.Hide()
+        Try
+            Dim screen = Open(Of HostsControl)("IncidentManagementTree", "Devices")
+            SelectRow(screen, used)
+            Dim remark = ""
+            WithDialog(Of DeleteList)(Sub(d)
+                                          Assert.False(d.OKBtn.Enabled)
+                                          remark = CStr(d.UltraGrid1.Rows(0).Cells("Remark").Value)
+                                          d.CancelBtn.PerformClick()
+                                      End Sub, Sub() Click(screen, "DeleteBtn"))
+            Assert.Contains("Workflow " & workflow, remark)
+            SelectRow(screen, free)
+            WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", free)))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", used)))
+        Finally
+            CloseDashboard()
+        End Try
     End Sub
 
 End Class
