@@ -1,0 +1,80 @@
+Imports Infragistics.Win.UltraWinGrid
+Imports Xunit
+
+' Modules (Configuration): a new module passes the engine's licence gate first; an existing one is disabled, enabled
+' and deleted from the screen, which shows its queue counters as the engine gives them.
+Public Class ModulesConfigTests
+
+    Private Shared Function Seeded(ByVal name As String, Optional ByVal mtype As Integer = 10, Optional ByVal voicespeed As Integer = 0) As Integer
+        Return CInt(ReadBack("INSERT INTO modules (mtype, mname, mdescp, mip, mport, enabled, monitored, voicerepeat, voicespeed, deleted) " &
+                             "SELECT @p1, @p0, 'test', MAX(hnumber), '11902', 1, 0, @p2, @p3, 0 FROM hosts WHERE hname = 'localhost'; SELECT SCOPE_IDENTITY()",
+                             name, mtype, If(voicespeed = 0, 0, 2), voicespeed))
+    End Function
+
+    ''' <summary>The module's row as the screen shows it after a reload (Nothing once it is gone).</summary>
+    Private Shared Function Shown(ByVal screen As ModulesControl, ByVal number As Integer) As UltraGridRow
+        screen.ReloadData("")
+        Return Rows(screen).Rows.Cast(Of UltraGridRow)().FirstOrDefault(Function(r) CInt(r.Cells("Mnumber").Value) = number)
+    End Function
+
+    <Fact>
+    Public Sub TheEngineRefusesANewModule()
+        LoggedIn.AsUser()
+        Dim name = Unique("executor")
+        Dim screen = Open(Of ModulesControl)("ConfigurationTree", "Modules")
+        Assert.Equal({"This operation exceeds your license"},
+                     WithDialog(Of Modules)(Sub(d)
+                                                d.TypeCB.Text = "Executor"
+                                                d.TextBox4.Text = name
+                                                d.DeviceCB.Text = "localhost"
+                                                d.TextBox3.Text = "11903"
+                                                d.OKBtn.PerformClick()
+                                                If d.Visible Then d.CancelBtn.PerformClick()
+                                            End Sub, Sub() Click(screen, "Newbtn")))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM modules WHERE mname = @p0", name)))
+    End Sub
+
+    <Fact>
+    Public Sub AModuleIsDisabledEnabledAndDeletedWithItsQueueFromTheEngine()
+        LoggedIn.AsUser()
+        Dim number = Seeded(Unique("executor"))
+        ReadBack("INSERT INTO engine_messages (Direction, ModuleNumber) VALUES ('in', @p0)", number)
+        Dim screen = Open(Of ModulesControl)("ConfigurationTree", "Modules")
+        ' a module that does not answer the engine has no state (the stored one is shown); its in queue is the engine's count
+        Assert.Equal(DBNull.Value, Shown(screen, number).Cells("Isavailable").Value)
+        Assert.Equal(1, CInt(Shown(screen, number).Cells("incom").Value))
+
+        SelectRow(screen, number)
+        Handle(screen, "HandleDisable")
+        Assert.Equal(0, CInt(ReadBack("SELECT enabled FROM modules WHERE mnumber = @p0", number)))
+        Dim row = Shown(screen, number)
+        Assert.Equal("Executor", CType(row.Cells("MType").Value, Drawing.Bitmap).Tag)
+        Assert.Equal(Drawing.Color.DarkGray, row.Appearance.ForeColor)
+        SelectRow(screen, number)
+        Handle(screen, "HandleEnabled")
+        Assert.Equal(1, CInt(ReadBack("SELECT enabled FROM modules WHERE mnumber = @p0", number)))
+
+        SelectRow(screen, number)
+        WithDialog(Of DeleteList)(AddressOf Confirm, Sub() Click(screen, "DeleteBtn"))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM modules WHERE mnumber = @p0", number)))
+        Assert.Null(Shown(screen, number))
+    End Sub
+
+    <Fact>
+    Public Sub AModuleAnSMSModuleSendsThroughIsNotDeleted()
+        LoggedIn.AsUser()
+        Dim queue = Seeded(Unique("queue"), 13)
+        Seeded(Unique("sms"), 2, queue)
+        Dim screen = Open(Of ModulesControl)("ConfigurationTree", "Modules")
+        SelectRow(screen, queue)
+        Dim offered As Boolean = True
+        WithDialog(Of DeleteList)(Sub(d)
+                                      offered = d.OKBtn.Enabled
+                                      Confirm(d)
+                                  End Sub, Sub() Click(screen, "DeleteBtn"))
+        Assert.False(offered)
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM modules WHERE mnumber = @p0", queue)))
+        Assert.NotNull(Shown(screen, queue))
+    End Sub
+
+End Class
