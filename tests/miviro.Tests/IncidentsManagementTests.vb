@@ -1,7 +1,7 @@
 Imports Xunit
 
 ' The incidents management screens of the management window: classifications (the classifications dialog) and
-' devices, whose delete keeps a device that a saved workflow uses (055's check for hosts).
+' devices and incidents, whose delete keeps what a saved workflow uses (055's checks).
 Public Class IncidentsManagementTests
 
     <Fact>
@@ -45,6 +45,36 @@ Public Class IncidentsManagementTests
             WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", free)))
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", used)))
+        Finally
+            CloseDashboard()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnIncidentIsDisabledEnabledAndDeletedUnlessAWorkflowUsesIt()
+        LoggedIn.AsUser()
+        Dim free = NewIncident("fan " & Guid.NewGuid().ToString("N"))
+        Dim used = NewIncident("psu " & Guid.NewGuid().ToString("N"))
+        Scalar("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", Unique("wf"),
+               "<SequentialWorkflowActivity xmlns:ns0=""clr-namespace:ActivityLibrary;Assembly=ActivityLibrary"" xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/workflow""><ns0:ResetIncident IncidentNumber=""" & used & """ /></SequentialWorkflowActivity>")
+        DashboardForm = New DashboardPage
+        DashboardForm.Show()
+        DashboardForm.Hide()
+        Try
+            Dim screen = Open(Of IncidentsControl)("IncidentManagementTree", "Incidents")
+            Dim menu = Sub(text As String) screen.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = text).PerformClick()
+            SelectRow(screen, free)
+            menu("Disable")
+            Assert.Equal(4, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", free)))
+            SelectRow(screen, free)
+            menu("Enable")
+            Assert.Equal(1, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", free)))
+            For Each incident In {used, free}
+                SelectRow(screen, incident)
+                WithDialog(Of DeleteList)(Sub(d) If d.OKBtn.Enabled Then d.OKBtn.PerformClick() Else d.CancelBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
+            Next
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", free)))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", used)))
         Finally
             CloseDashboard()
         End Try
