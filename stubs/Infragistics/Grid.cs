@@ -101,7 +101,7 @@ namespace Infragistics.Win.UltraWinGrid
         {
             if (e.ListChangedType == ListChangedType.PropertyDescriptorAdded || e.ListChangedType == ListChangedType.PropertyDescriptorDeleted || e.ListChangedType == ListChangedType.PropertyDescriptorChanged) { DataBind(); return; }
             if (e.ListChangedType == ListChangedType.ItemChanged) { var r = Rows.GetRowWithListIndex(e.NewIndex); if (r != null) { FireInitializeRow(r, true); RefreshRow(r); } return; }
-            BuildRows(); OnModelReset();
+            ListItemAdded(sender, e); BuildRows(); OnModelReset();
         }
 
         /// <summary>Makes one row per list item; a row whose list object stays keeps its identity.</summary>
@@ -125,7 +125,7 @@ namespace Infragistics.Win.UltraWinGrid
             Rows.List = rows;
             SelectedRowList.RemoveAll(r => !rows.Contains(r));
             if (activeRow != null && !rows.Contains(activeRow)) activeRow = null;
-            foreach (var r in fresh) FireInitializeRow(r, false);
+            InitializeFresh(fresh);
             if (!IsExternalSort) SortRows(band);
             ApplyFilterState();
         }
