@@ -5,7 +5,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Test helper: runs a job of the console while its modal messages (the Notification form) are answered as a user
-''' would, OK where it is offered, else Cancel, and gives back their texts in order.
+''' would, OK where it is offered, else Cancel (a MsgBox is closed), and gives back their texts in order.
 ''' </summary>
 Public Module Notifications
 
@@ -17,6 +17,11 @@ Public Module Notifications
                                         If Not shown.Visible Then Continue For
                                         texts.Add(shown.Label1.Text)
                                         If shown.OKButton.Visible Then shown.OKButton.PerformClick() Else shown.CancelButton.PerformClick()
+                                    Next
+                                    ' MsgBox: its caption and text, closed as OK
+                                    For Each shown As Form In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
+                                        texts.Add(shown.Text & ": " & CStr(shown.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(shown)))
+                                        shown.Close()
                                     Next
                                 End Sub
         answer.Start()
