@@ -28,10 +28,11 @@ namespace ActivityLibraryUserControls
             set { txtUserName.Text = value; }
         }
 
+        // The password as it is kept (044's encryptor text): the definitions store it, discovery decodes it.
         public string Password
         {
-            get { return txtPassword.Text; }
-            set { txtPassword.Text = value; }
+            get { return new EyeShare_Encr.EyeShare_Encr().Enc(txtPassword.Text, 0); }
+            set { txtPassword.Text = string.IsNullOrEmpty(value) ? "" : new EyeShare_Encr.EyeShare_Encr().Deco(value, 0); }
         }
     }
 }

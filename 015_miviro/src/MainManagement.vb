@@ -12,6 +12,7 @@ Public Class MainManagement
 
         eyeShareDAL.DashboardDataProvider.ConnectionString = Public_Subs.connectionstring
         RuleEvaluator.RuleEvaluator.connectionString = Public_Subs.connectionstring
+        ActivityLibraryUserControls.DAL.ConnectionString = Public_Subs.connectionstring
 
 
         NameLabel.Text = userfirstname + " " + userlastname
