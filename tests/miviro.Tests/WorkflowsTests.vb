@@ -1,7 +1,7 @@
 Imports Xunit
 
 ' Workflows (workflow tools): the workflows grid of the root folder. The engine (its stand-in) refuses every licence,
-' so the designer's toolbox, a copy's and an import's licence checks refuse, as the console tells the user; run and
+' so the designer's toolbox, a copy's and an import's licence checks refuse, as the console tells the user; run, export and
 ' delete (with 055's check for workflows that call the one deleted) need no licence.
 Public Class WorkflowsTests
 
@@ -11,8 +11,17 @@ Public Class WorkflowsTests
         Return CInt(ReadBack("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0); SELECT SCOPE_IDENTITY()", name, xoml))
     End Function
 
+    Private Shared Function Descendants(ByVal parent As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each c As Control In parent.Controls
+            all.Add(c)
+            all.AddRange(Descendants(c))
+        Next
+        Return all
+    End Function
+
     <Fact>
-    Public Sub AWorkflowRunsAndIsDeletedUnlessAnotherCallsIt()
+    Public Sub AWorkflowRunsIsExportedAndIsDeletedUnlessAnotherCallsIt()
         LoggedIn.AsUser()
         Dim called = NewWorkflow(Unique("wf")), free = NewWorkflow(Unique("wf"))
         Dim caller = NewWorkflow(Unique("wf"), called)
@@ -24,6 +33,20 @@ Public Class WorkflowsTests
         For Each shown In Application.OpenForms.OfType(Of LogDetails)().ToList()
             shown.Close()
         Next
+
+        ' Export to XML: the save dialog offers the workflow's name; given a path, the file holds the workflow's XOML.
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Unique("export").Replace(" ", "") & ".xml")
+        ReloadAndSelect(screen, free)
+        Dim suggested = CStr(ReadBack("SELECT Name FROM Plans WHERE Pnumber = @p0", free))
+        Dim exported = WithDialog(Of Form)(Sub(d)
+                                              If Not d.GetType().Name.Contains("Dialog") Then Return
+                                              Dim all = Descendants(d)
+                                              all.OfType(Of ComboBox)().First(Function(c) c.Text = suggested).Text = file
+                                              all.OfType(Of Button)().First(Function(b) b.Text.Contains("Save")).PerformClick()
+                                          End Sub, Sub() Handle(screen, "HandleExport"))
+        Assert.Equal({"Workflow exported successfully"}, exported)
+        Assert.Equal(ReadBack("SELECT Xoml FROM Plans WHERE Pnumber = @p0", free), IO.File.ReadAllText(file))
+        IO.File.Delete(file)
 
         ReloadAndSelect(screen, called, free)
         WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
