@@ -101,4 +101,34 @@ Public Class IncidentActionsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DashboardAssignsAUserAndASite()
+        LoggedIn.AsUser()
+        Dim last = Unique("Lee")
+        Dim user = CInt(Scalar("INSERT INTO accounts (uname, fname, lname, role, deleted) VALUES (@p0, 'Ann', @p1, 2, 0); SELECT SCOPE_IDENTITY()", Unique("ann"), last))
+        Dim site = Unique("North")
+        Dim siteNumber = CInt(Scalar("INSERT INTO Sites (Name, Description, Status) VALUES (@p0, '', 0); SELECT SCOPE_IDENTITY()", site))
+        Dim number = NewIncident("raid degraded " & Guid.NewGuid().ToString("N"))
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            Assert.Equal({"User name is missing"}, WithDialog(Of Assigntos)(Sub(d)
+                                                                               d.UltraComboEditor1.Text = ""
+                                                                               d.OKBtn.PerformClick()
+                                                                               d.UltraComboEditor1.Text = "Ann " & last
+                                                                               d.UltraComboEditor2.Text = "Email"
+                                                                               d.OKBtn.PerformClick()
+                                                                           End Sub, Sub() Menu("Assign to")))
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0 AND UserNumber = @p1", number, user)))
+            WithDialog(Of AssignSite)(Sub(d)
+                                          d.UltraComboEditor1.Text = site
+                                          d.OKBtn.PerformClick()
+                                      End Sub, Sub() Menu("Assign site"))
+            Assert.Equal(siteNumber, CInt(Scalar("SELECT Site FROM Incidents WHERE Number = @p0", number)))
+        Finally
+            CloseDashboard()
+        End Try
+    End Sub
+
 End Class
