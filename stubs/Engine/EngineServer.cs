@@ -15,7 +15,7 @@ using ModuleComm.Commons.ServiceContracts;
 namespace EngineStandIn
 {
     [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single, ConcurrencyMode = ConcurrencyMode.Multiple, UseSynchronizationContext = false)]
-    public class EngineServer : EngineService, ModuleService
+    public partial class EngineServer : EngineService, ModuleService
     {
         const string NoLicense = "No license is installed";
         readonly DateTime started = DateTime.Now;
@@ -115,8 +115,6 @@ namespace EngineStandIn
         public bool LoadSchedules() { return true; }
         public bool LoadRules() { return true; }
         public bool ReLoadSettings() { return true; }
-        public bool ADConnection(string EventNumber) { return true; }
-        public bool SyncActiveDirectory(string EventNumber) { return true; }
         public bool ADSyncAbort() { return true; }
         public bool ReloadDevicesProcess() { return true; }
         public bool ReloadClassifications() { return true; }

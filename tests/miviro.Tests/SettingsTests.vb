@@ -3,7 +3,7 @@ Imports Xunit
 ' Settings (Configuration): the settings page as the management window shows it; saving, and installing a licence file.
 Public Class SettingsTests
 
-    Private Shared Function Page() As SettingsControl
+    Friend Shared Function Page() As SettingsControl
         If Public_Subs.Management Is Nothing OrElse Public_Subs.Management.IsDisposed Then
             Public_Subs.Management = New MainManagement
             Public_Subs.Management.Show()

@@ -1,0 +1,52 @@
+Imports Xunit
+
+' Active Directory from the Settings page, against the directory stand-in (stubs/ActiveDirectory, example.local on
+' 127.0.0.1): connect through the engine, list the units through 035, choose one and sync its users into accounts.
+Public Class ActiveDirectoryTests
+
+    <Fact>
+    Public Sub TheUsersOfAChosenUnitAreSyncedIntoAccounts()
+        LoggedIn.AsUser()
+        Dim settings = SettingsTests.Page()
+        settings.UltraTabControl1.Tabs(1).Selected = True
+        settings.TextBox14.Text = "example.local"
+        settings.TextBox16.Text = "127.0.0.1"
+        settings.TextBox8.Text = "Administrator"
+        settings.TextBox7.Text = "Admin123"
+        settings.ComboBox4.Text = "OUs"
+        settings.CheckBox22.Checked = False
+
+        ' the engine's answers (and the questions) are confirmed; the waiting messages are left to the console
+        Dim shown As New List(Of String)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each waiting In Application.OpenForms.OfType(Of Notification)().Where(Function(n) n.Visible AndAlso n.OKButton.Visible).ToList()
+                                        shown.Add(waiting.Label1.Text)
+                                        waiting.OKButton.PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Try
+            settings.ConnectBtn.PerformClick()
+            Assert.Equal({"Domain Connection Established"}, shown)
+            Assert.Equal({"OU=North,OU=Sales,DC=example,DC=local", "OU=Sales,DC=example,DC=local", "OU=Support,DC=example,DC=local"},
+                         settings.UltraComboEditor1.Items.Cast(Of Object)().Select(Function(i) i.ToString()).OrderBy(Function(i) i))
+
+            ' the unit's name typed (the real editor is editable: it suggests and appends as one types)
+            settings.UltraComboEditor1.DropDownStyle = Infragistics.Win.DropDownStyle.DropDown
+            settings.UltraComboEditor1.Text = "OU=Sales,DC=example,DC=local"
+            settings.AddBtn.PerformClick()
+            Assert.Equal({"OU=Sales,DC=example,DC=local"}, settings.ListBox2.Items.Cast(Of String)())
+            shown.Clear()
+            settings.SyncBtn.PerformClick()
+            Assert.Equal("Do you want to synchronize users now?", shown.First())
+            Assert.StartsWith("Users synchronization completed", shown.Last())
+        Finally
+            answer.Stop()
+        End Try
+        Assert.Equal("Smith", ReadBack("SELECT LName FROM accounts WHERE Uname = 'alice' AND Deleted = 0 AND ActiveDirectoryID <> ''"))
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM accounts WHERE Uname = 'bob' AND Deleted = 0 AND ActiveDirectoryID <> ''")))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM accounts WHERE Uname = 'carol'")))
+    End Sub
+
+End Class
