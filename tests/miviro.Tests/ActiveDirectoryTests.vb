@@ -15,6 +15,7 @@ Public Class ActiveDirectoryTests
         settings.TextBox7.Text = "Admin123"
         settings.ComboBox4.Text = "OUs"
         settings.CheckBox22.Checked = False
+        settings.ListBox2.Items.Clear() ' no unit chosen yet (as the user removes them)
 
         ' the engine's answers (and the questions) are confirmed; the waiting messages are left to the console
         Dim shown As New List(Of String)
