@@ -146,14 +146,10 @@ Public Class EmailModuleTests
 End Class
 
 ''' <summary>
-''' The engine's side: starts the module's host and the e-mail registry settings, opens the module
-''' through 048 and inits it; records what the module calls back.
+''' The engine's side (tests/Shared/EngineSide.vb): starts the module's host with the e-mail registry
+''' settings, opens the module through 048 and inits it.
 ''' </summary>
-Public Class EngineSide
-
-    Public ReadOnly Received As New List(Of SerializableDictionary)
-    Public Answer As String = "ok"
-    Public ReadOnly [Module] As ModuleProxy.ModuleServiceProxy
+Partial Public Class EngineSide
 
     Public Sub New()
         Dim settings As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\brilaVik Email Server")
@@ -162,24 +158,13 @@ Public Class EngineSide
         settings.SetValue("RestrictedEmails", New String() {"blocked@localhost = ""spam source"""}, RegistryValueKind.MultiString)
         renveLix.renveLix.regis()
         renveLix.AsynchronousSocketListener.StartListening()
-        ' The module's callbacks come while a test waits on it: they are not to queue behind the test's thread.
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        [Module] = ModuleProxy.ModuleProxy.GetModuleService("127.0.0.1", "11101", "",
-            Function(message)
-                SyncLock Received
-                    Received.Add(message)
-                End SyncLock
-                Return Answer
-            End Function)
-        Dim init As New InitData
-        init.SetDictionary(New Dictionary(Of String, String) From {
+        Open("11101", New Dictionary(Of String, String) From {
             {"ModuleNumber", "5"}, {"GAASIPAddress", "127.0.0.1"}, {"ModuleNotActive", "0"},
             {"ModulePOP3", "127.0.0.1"}, {"ModulePOP3User", "brilavik"}, {"ModulePOP3Pass", "brilavik"},
             {"ModuleSMTP", "127.0.0.1"}, {"ModuleSMTPOut", "brilavik@localhost"},
             {"AdminUsersList", "Email:admin@localhost#$#Phone:0501234567#$#"},
             {"GAASMonitorTimeout", "3"}, {"GAASMonitorTimes", "1"},
             {"GAASDownMSG", "eyeShare server is down"}, {"GAASDownMSGU", "eyeShare server is up"}})
-        Assert.Equal("5", [Module].Init(init)("ModuleNumber"))
         ' Mail left from an earlier run.
         renveLix.Engine.timer3()
     End Sub
