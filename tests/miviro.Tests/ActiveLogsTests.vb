@@ -8,9 +8,9 @@ Public Class ActiveLogsTests
     Public Sub AnEventsLogLinesAreShownFromTheActiveLogs()
         LoggedIn.AsUser()
         Dim ev = Guid.NewGuid().ToString("N").Substring(0, 16)
-        Dim id = CInt(Scalar("INSERT INTO TBL_EventLog (EventNumber, [Date], SourceModule, Subject, Body, ShowLog, Site) VALUES (@p0, @p1, 0, 'disk full', 'on host1', 0, 0); SELECT SCOPE_IDENTITY()", ev, Now))
+        Dim id = CInt(ReadBack("INSERT INTO TBL_EventLog (EventNumber, [Date], SourceModule, Subject, Body, ShowLog, Site) VALUES (@p0, @p1, 0, 'disk full', 'on host1', 0, 0); SELECT SCOPE_IDENTITY()", ev, Now))
         For Each line In {"mail sent", "call answered"}
-            Scalar("INSERT INTO [log] (Eventnumber, Date1, Time1, Emailsubject, Remark1, WorkflowName) VALUES (@p0, @p1, @p1, @p2, '', 'wf')", ev, Now, line)
+            ReadBack("INSERT INTO [log] (Eventnumber, Date1, Time1, Emailsubject, Remark1, WorkflowName) VALUES (@p0, @p1, @p1, @p2, '', 'wf')", ev, Now, line)
         Next
         Dim screen = Open(Of ActiveLogsControl)("ActiveLogsTreeControl", "Active Logs")
         SelectRow(screen, id)

@@ -3,19 +3,9 @@ Public Module DashboardData
 
     ''' <summary>A new open incident with a unique event number; returns its number.</summary>
     Public Function NewIncident(ByVal text As String, Optional ByVal severity As Integer = 2, Optional ByVal objectType As Integer = 0) As Integer
-        Return CInt(Scalar("INSERT INTO Incidents (DateOpen, Eventnumber, Theevent, Severity, State1, Last_update_date, IsProblem, TTRAVG, Object_Name, Class_Name, Object_Type, Site, CurrentHistoryID) " &
+        Return CInt(ReadBack("INSERT INTO Incidents (DateOpen, Eventnumber, Theevent, Severity, State1, Last_update_date, IsProblem, TTRAVG, Object_Name, Class_Name, Object_Type, Site, CurrentHistoryID) " &
                            "VALUES (@p0, @p1, @p2, @p3, 1, @p0, 0, 0, 'host1', 'Disk', @p4, @p5, 0); SELECT SCOPE_IDENTITY()",
                            Now, Guid.NewGuid().ToString("N").Substring(0, 16), text, severity, objectType, LoggedInUserSiteNumber))
-    End Function
-
-    Public Function Scalar(ByVal sql As String, ParamArray values As Object()) As Object
-        Using conn As New SqlClient.SqlConnection(connectionstring), cmd As New SqlClient.SqlCommand(sql, conn)
-            For i As Integer = 0 To values.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, values(i))
-            Next
-            conn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
     End Function
 
     ''' <summary>Closes the test's dashboard; its grid's refresh timer, which runs on until the program ends, is stopped first.</summary>

@@ -24,7 +24,7 @@ Public Class DashboardPageTests
             Assert.Contains(text, Events(grid))
             Assert.Equal("Event", grid.DisplayLayout.Bands(0).Columns("Theevent").Header.Caption)
             ' the open gauge's needle shows the engine's count of open incidents
-            Dim open = CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE state1 < 3 AND IsProblem = 0"))
+            Dim open = CInt(ReadBack("SELECT COUNT(*) FROM Incidents WHERE state1 < 3 AND IsProblem = 0"))
             Dim needle = CType(CType(CType(Find(Of Infragistics.Win.UltraWinGauge.UltraGauge)(DashboardForm, "Guage_TotalOpen").Gauges(0), Infragistics.UltraGauge.Resources.RadialGauge).Scales(0), Infragistics.UltraGauge.Resources.RadialGaugeScale).Markers(0), Infragistics.UltraGauge.Resources.RadialGaugeNeedle)
             Assert.Equal(CDbl(open), CDbl(needle.Value))
             ' the classification chart has a series for the incident's classification

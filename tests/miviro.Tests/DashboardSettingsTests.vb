@@ -20,8 +20,8 @@ Public Class DashboardSettingsTests
                                                          End Sub,
                                                          Sub() screen.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().Single(Function(m) m.Text = "Dashboard settings").PerformClick())
         Assert.Equal({"Empty display names are not allowed", "In order for the changes to take affect, Please restart your dashboard."}, messages)
-        Assert.Equal(name, Scalar("SELECT DisplayName FROM TBL_TableColumns WHERE UserNumber = 1 AND DBField = 'Theevent'"))
-        Scalar("UPDATE TBL_TableColumns SET DisplayName = 'Event' WHERE UserNumber = 1 AND DBField = 'Theevent'")
+        Assert.Equal(name, ReadBack("SELECT DisplayName FROM TBL_TableColumns WHERE UserNumber = 1 AND DBField = 'Theevent'"))
+        ReadBack("UPDATE TBL_TableColumns SET DisplayName = 'Event' WHERE UserNumber = 1 AND DBField = 'Theevent'")
     End Sub
 
 End Class

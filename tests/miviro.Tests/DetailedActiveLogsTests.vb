@@ -8,8 +8,8 @@ Public Class DetailedActiveLogsTests
     Public Sub TheSelectedIncidentsLogLinesAndATextResultAreShown()
         LoggedIn.AsUser()
         Dim number = NewIncident("ping lost " & Guid.NewGuid().ToString("N"))
-        Dim ev = CStr(Scalar("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
-        Scalar("INSERT INTO [log] (Eventnumber, Date1, Time1, Emailsubject, WorkflowName, ResultType, Result, Status) VALUES (@p0, @p1, @p1, 'ping', 'wf', 0, @p2, 0)",
+        Dim ev = CStr(ReadBack("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
+        ReadBack("INSERT INTO [log] (Eventnumber, Date1, Time1, Emailsubject, WorkflowName, ResultType, Result, Status) VALUES (@p0, @p1, @p1, 'ping', 'wf', 0, @p2, 0)",
                ev, Now, Text.Encoding.Unicode.GetBytes("3 of 3 lost"))
         DashboardForm = New DashboardPage
         Try

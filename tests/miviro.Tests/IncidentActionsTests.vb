@@ -17,19 +17,19 @@ Public Class IncidentActionsTests
             DashboardForm.Show()
             SelectRow(DashboardForm.DashboardGridControl, number)
             WithDialog(Of TakeOwnership)(Sub(d) d.UltraButton1.PerformClick(), Sub() Menu("Take ownership"))
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0 AND UserNumber = 1", number)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0 AND UserNumber = 1", number)))
 
             WithDialog(Of StatusMessage)(Sub(d)
                                              d.UltraTextEditor1.Text = "on it"
                                              d.OKBtn.PerformClick()
                                          End Sub, Sub() Menu("Status message"))
-            Assert.Equal("on it", Scalar("SELECT StatusMessage FROM Incidents WHERE Number = @p0", number))
+            Assert.Equal("on it", ReadBack("SELECT StatusMessage FROM Incidents WHERE Number = @p0", number))
 
             WithDialog(Of CloseIncidents)(Sub(d)
                                               d.UltraTextEditor1.Text = "fixed"
                                               d.OKBtn.PerformClick()
                                           End Sub, Sub() Menu("Close"))
-            Assert.Equal(3, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", number)))
+            Assert.Equal(3, CInt(ReadBack("SELECT State1 FROM Incidents WHERE Number = @p0", number)))
         Finally
             CloseDashboard()
         End Try
@@ -39,7 +39,7 @@ Public Class IncidentActionsTests
     Public Sub TheIncidentWindowAddsARemarkToTheCurrentHistory()
         LoggedIn.AsUser()
         Dim number = NewIncident("queue full " & Guid.NewGuid().ToString("N"))
-        Dim history = CInt(Scalar("INSERT INTO TBL_Incidents_History (IncidentNumber, DateOpen) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", number, Now))
+        Dim history = CInt(ReadBack("INSERT INTO TBL_Incidents_History (IncidentNumber, DateOpen) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", number, Now))
         DashboardForm = New DashboardPage
         Try
             DashboardForm.Show()
@@ -52,7 +52,7 @@ Public Class IncidentActionsTests
                                                      d.OKBtn.PerformClick()
                                                  End Sub, Sub() window.RemarkBtn.PerformClick())
             Assert.Equal({"Remark message is empty"}, messages)
-            Assert.Equal("called the vendor", Scalar("SELECT Message FROM TBL_Remarks WHERE HistoryID = @p0", history))
+            Assert.Equal("called the vendor", ReadBack("SELECT Message FROM TBL_Remarks WHERE HistoryID = @p0", history))
             window.Close()
         Finally
             CloseDashboard()
@@ -63,7 +63,7 @@ Public Class IncidentActionsTests
     Public Sub DashboardPausesContinuesAndStopsTheIncidentsWorkflow()
         LoggedIn.AsUser()
         Dim number = NewIncident("link down " & Guid.NewGuid().ToString("N"))
-        Dim ev = CStr(Scalar("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
+        Dim ev = CStr(ReadBack("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
         engineInstance.RunWorkflow(number, 0, 1, ev)
         DashboardForm = New DashboardPage
         Try
@@ -71,7 +71,7 @@ Public Class IncidentActionsTests
             SelectRow(DashboardForm.DashboardGridControl, number)
             For Each action In {("Pause workflow", 3), ("Continue workflow", 1), ("Stop workflow", 4)}
                 Assert.Single(Notifications.Answered(Sub() Menu(action.Item1)))
-                Assert.Equal(action.Item2, CInt(Scalar("SELECT workflowstate FROM workflowmanager WHERE IncidentNumber = @p0", number)))
+                Assert.Equal(action.Item2, CInt(ReadBack("SELECT workflowstate FROM workflowmanager WHERE IncidentNumber = @p0", number)))
             Next
         Finally
             CloseDashboard()
@@ -82,8 +82,8 @@ Public Class IncidentActionsTests
     Public Sub DashboardOpensANewIncidentOnceForADeviceAndClassification()
         LoggedIn.AsUser()
         Dim host = Unique("host"), cls = Unique("class")
-        Scalar("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0)", host)
-        Scalar("INSERT INTO Classifications_type (cname, Severity, Deleted, IsEventNumber, IncidentNumber) VALUES (@p0, 0, 0, 0, 0)", cls)
+        ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0)", host)
+        ReadBack("INSERT INTO Classifications_type (cname, Severity, Deleted, IsEventNumber, IncidentNumber) VALUES (@p0, 0, 0, 0, 0)", cls)
         DashboardForm = New DashboardPage
         Try
             DashboardForm.Show()
@@ -94,7 +94,7 @@ Public Class IncidentActionsTests
                            If d.Visible Then d.Close()
                        End Sub
             Assert.Empty(WithDialog(fill, Sub() DashboardForm.BtnNewIncident.PerformClick()))
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Object_Name = @p0 AND Class_Name = @p1 AND Object_Type = 0", host, cls)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Incidents WHERE Object_Name = @p0 AND Class_Name = @p1 AND Object_Type = 0", host, cls)))
             Assert.Equal({"Incident already exists"}, WithDialog(fill, Sub() DashboardForm.BtnNewIncident.PerformClick()))
         Finally
             CloseDashboard()
@@ -105,9 +105,9 @@ Public Class IncidentActionsTests
     Public Sub DashboardAssignsAUserAndASite()
         LoggedIn.AsUser()
         Dim last = Unique("Lee")
-        Dim user = CInt(Scalar("INSERT INTO accounts (uname, fname, lname, role, deleted) VALUES (@p0, 'Ann', @p1, 2, 0); SELECT SCOPE_IDENTITY()", Unique("ann"), last))
+        Dim user = CInt(ReadBack("INSERT INTO accounts (uname, fname, lname, role, deleted) VALUES (@p0, 'Ann', @p1, 2, 0); SELECT SCOPE_IDENTITY()", Unique("ann"), last))
         Dim site = Unique("North")
-        Dim siteNumber = CInt(Scalar("INSERT INTO Sites (Name, Description, Status) VALUES (@p0, '', 0); SELECT SCOPE_IDENTITY()", site))
+        Dim siteNumber = CInt(ReadBack("INSERT INTO Sites (Name, Description, Status) VALUES (@p0, '', 0); SELECT SCOPE_IDENTITY()", site))
         Dim number = NewIncident("raid degraded " & Guid.NewGuid().ToString("N"))
         DashboardForm = New DashboardPage
         Try
@@ -120,12 +120,12 @@ Public Class IncidentActionsTests
                                                                                d.UltraComboEditor2.Text = "Email"
                                                                                d.OKBtn.PerformClick()
                                                                            End Sub, Sub() Menu("Assign to")))
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0 AND UserNumber = @p1", number, user)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0 AND UserNumber = @p1", number, user)))
             WithDialog(Of AssignSite)(Sub(d)
                                           d.UltraComboEditor1.Text = site
                                           d.OKBtn.PerformClick()
                                       End Sub, Sub() Menu("Assign site"))
-            Assert.Equal(siteNumber, CInt(Scalar("SELECT Site FROM Incidents WHERE Number = @p0", number)))
+            Assert.Equal(siteNumber, CInt(ReadBack("SELECT Site FROM Incidents WHERE Number = @p0", number)))
         Finally
             CloseDashboard()
         End Try

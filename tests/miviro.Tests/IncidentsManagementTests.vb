@@ -16,16 +16,16 @@ Public Class IncidentsManagementTests
                                                           d.OKBtn.PerformClick()
                                                       End Sub, Sub() Click(screen, "Newbtn"))
         Assert.Equal({"Classification name is missing"}, messages)
-        Assert.Equal("disks", Scalar("SELECT Description FROM Classifications_type WHERE cname = @p0", name))
+        Assert.Equal("disks", ReadBack("SELECT Description FROM Classifications_type WHERE cname = @p0", name))
     End Sub
 
     <Fact>
     Public Sub ADeviceAWorkflowUsesIsNotDeleted()
         LoggedIn.AsUser()
-        Dim free = CInt(Scalar("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
-        Dim used = CInt(Scalar("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
+        Dim free = CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
+        Dim used = CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
         Dim workflow = Unique("wf")
-        Scalar("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", workflow,
+        ReadBack("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", workflow,
                "<SequentialWorkflowActivity xmlns:ns0=""clr-namespace:ActivityLibrary;Assembly=ActivityLibrary"" xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/workflow""><ns0:RunCommand HostId=""" & used & """ /></SequentialWorkflowActivity>")
         ' the dashboard the console keeps behind the management window (Loader.LoadControls), which a delete reloads
         DashboardForm = New DashboardPage
@@ -43,8 +43,8 @@ Public Class IncidentsManagementTests
             Assert.Contains("Workflow " & workflow, remark)
             SelectRow(screen, free)
             WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", free)))
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", used)))
+            Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", free)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", used)))
         Finally
             CloseDashboard()
         End Try
@@ -55,7 +55,7 @@ Public Class IncidentsManagementTests
         LoggedIn.AsUser()
         Dim free = NewIncident("fan " & Guid.NewGuid().ToString("N"))
         Dim used = NewIncident("psu " & Guid.NewGuid().ToString("N"))
-        Scalar("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", Unique("wf"),
+        ReadBack("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", Unique("wf"),
                "<SequentialWorkflowActivity xmlns:ns0=""clr-namespace:ActivityLibrary;Assembly=ActivityLibrary"" xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/workflow""><ns0:ResetIncident IncidentNumber=""" & used & """ /></SequentialWorkflowActivity>")
         DashboardForm = New DashboardPage
         DashboardForm.Show()
@@ -65,16 +65,16 @@ Public Class IncidentsManagementTests
             Dim menu = Sub(text As String) screen.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = text).PerformClick()
             SelectRow(screen, free)
             menu("Disable")
-            Assert.Equal(4, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", free)))
+            Assert.Equal(4, CInt(ReadBack("SELECT State1 FROM Incidents WHERE Number = @p0", free)))
             SelectRow(screen, free)
             menu("Enable")
-            Assert.Equal(1, CInt(Scalar("SELECT State1 FROM Incidents WHERE Number = @p0", free)))
+            Assert.Equal(1, CInt(ReadBack("SELECT State1 FROM Incidents WHERE Number = @p0", free)))
             For Each incident In {used, free}
                 SelectRow(screen, incident)
                 WithDialog(Of DeleteList)(Sub(d) If d.OKBtn.Enabled Then d.OKBtn.PerformClick() Else d.CancelBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
             Next
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", free)))
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", used)))
+            Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", free)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", used)))
         Finally
             CloseDashboard()
         End Try

@@ -25,9 +25,9 @@ Public Class ShellTests
             Assert.True(Public_Subs.Management.Visible)
             Assert.False(DashboardForm.Visible)
 
-            Scalar("UPDATE TBL_Dashboard_Settings SET Value = '' WHERE UserNumber = 1 AND Name = 'DashboardSettings'")
+            ReadBack("UPDATE TBL_Dashboard_Settings SET Value = '' WHERE UserNumber = 1 AND Name = 'DashboardSettings'")
             Assert.Equal({"Are you sure you want to exit?"}, Notifications.Answered(Sub() Assert.True(shell.CloseDashboard())))
-            Assert.NotEqual("", Scalar("SELECT Value FROM TBL_Dashboard_Settings WHERE UserNumber = 1 AND Name = 'DashboardSettings'"))
+            Assert.NotEqual("", ReadBack("SELECT Value FROM TBL_Dashboard_Settings WHERE UserNumber = 1 AND Name = 'DashboardSettings'"))
         Finally
             ' the program ends after an exit; the next test logs in afresh
             engineInstance = Nothing

@@ -97,7 +97,7 @@ Public Module StudioScreens
         m.Invoke(found, Nothing)
     End Sub
 
-    ''' <summary>The first column of the first row a query gives (what a job wrote, read back).</summary>
+    ''' <summary>The first column of the first row a statement gives (what a job wrote, read back; or a row a test puts in).</summary>
     Public Function ReadBack(ByVal sql As String, ParamArray values As Object()) As Object
         Using conn As New SqlClient.SqlConnection(connectionstring), cmd As New SqlClient.SqlCommand(sql, conn)
             For i As Integer = 0 To values.Length - 1

@@ -31,18 +31,18 @@ Public Class WorkflowFoldersTests
             Dim folder = tree.SelectedNodes(0)
             Assert.True(folder.IsEditing)
             Dim name = "Reports " & Guid.NewGuid().ToString("N").Substring(0, 6)
-            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE KeyPath = @p0", folder.FullPath)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE KeyPath = @p0", folder.FullPath)))
             Dim oldPath = folder.FullPath
             EndEdit(tree, folder, name)
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE KeyPath = @p0", oldPath)))
-            Assert.Equal(name, Scalar("SELECT Name FROM TBL_WorkflowFolders WHERE KeyPath = @p0", "Workflows\" & name))
+            Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE KeyPath = @p0", oldPath)))
+            Assert.Equal(name, ReadBack("SELECT Name FROM TBL_WorkflowFolders WHERE KeyPath = @p0", "Workflows\" & name))
             ' a name with a backslash is refused
             Dim renamed = tree.GetNodeByKey("Workflows\" & name)
             Assert.Equal({"Name contains restricted characters"}, Notifications.Answered(Sub() EndEdit(tree, renamed, "a\b")))
 
             renamed.Selected = True
             Assert.Equal({"Delete folder " & name & "?"}, Notifications.Answered(Sub() .Delete.PerformClick()))
-            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE Name = @p0", name)))
+            Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE Name = @p0", name)))
         End With
     End Sub
 
