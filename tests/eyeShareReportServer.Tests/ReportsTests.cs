@@ -24,14 +24,7 @@ public class ReportsTests
 
     public ReportsTests()
     {
-        GsmDatabase.Scalar("SELECT 1");
-        AppDomain.CurrentDomain.SetData(".appPath", AppDomain.CurrentDomain.BaseDirectory);
-        AppDomain.CurrentDomain.SetData(".appVPath", "/");
-        AppDomain.CurrentDomain.SetData(".appId", "eyeShareReportServer.Tests");
-        HttpContext context = new HttpContext(new HttpRequest("", "http://127.0.0.1/Pages/Login.aspx", ""), new HttpResponse(new StringWriter()));
-        SessionStateUtility.AddHttpSessionStateToContext(context, new HttpSessionStateContainer("test", new SessionStateItemCollection(),
-            new HttpStaticObjectsCollection(), 20, true, HttpCookieMode.UseCookies, SessionStateMode.InProc, false));
-        HttpContext.Current = context;
+        HttpContext context = RequestContext.Start("eyeShareReportServer.Tests", "http://127.0.0.1/Pages/Login.aspx");
         typeof(ConfigModule).GetField("_hasApplicationStarted", Members).SetValue(null, true);
         NameValueCollection settings = new NameValueCollection();
         settings["ActiveDirectoryAuthentication"] = "eyeShare";

@@ -21,15 +21,7 @@ public class SiteTests
 {
     public SiteTests()
     {
-        GsmDatabase.Scalar("SELECT 1");
-        // The site's folder as the web application's root, as xsp4 would set it.
-        AppDomain.CurrentDomain.SetData(".appPath", AppDomain.CurrentDomain.BaseDirectory);
-        AppDomain.CurrentDomain.SetData(".appVPath", "/");
-        AppDomain.CurrentDomain.SetData(".appId", "ralroVikWebsite.Tests");
-        HttpContext context = new HttpContext(new HttpRequest("", "http://127.0.0.1/Pages/Main.aspx", ""), new HttpResponse(new StringWriter()));
-        SessionStateUtility.AddHttpSessionStateToContext(context, new HttpSessionStateContainer("test", new SessionStateItemCollection(),
-            new HttpStaticObjectsCollection(), 20, true, HttpCookieMode.UseCookies, SessionStateMode.InProc, false));
-        HttpContext.Current = context;
+        RequestContext.Start("ralroVikWebsite.Tests", "http://127.0.0.1/Pages/Main.aspx");
     }
 
     private static LoggedInUserState LogIn(int user)
