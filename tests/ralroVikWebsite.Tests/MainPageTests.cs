@@ -195,9 +195,9 @@ public class MainPageTests
         Browser browser = new Browser(Prefix).SignIn(Name(user), "secret").PostBack("tbNavigation$tbNavigation", "1");
         Assert.Equal(Name(user), browser.Fields()["ucUserDetails$txtUserName"]);
 
-        string mobile = GsmDatabase.Unique("054");
+        string mobile = GsmDatabase.Unique("054"), phone = GsmDatabase.Unique("031"), home = GsmDatabase.Unique("032");
         string answer = browser.CallService("Services/UserWebService.asmx/UpdateUserAccount",
-            "{\"sUserNumber\":\"" + user + "\",\"phoneNumber\":\"031\",\"mobileNumber\":\"" + mobile + "\",\"homeNumber\":\"032\"}");
+            "{\"sUserNumber\":\"" + user + "\",\"phoneNumber\":\"" + phone + "\",\"mobileNumber\":\"" + mobile + "\",\"homeNumber\":\"" + home + "\"}");
 
         Assert.Contains("\"Text\":\"ok\"", answer);
         Assert.Equal(mobile, GsmDatabase.Scalar("SELECT Pnumber2 FROM dbo.Accounts WHERE Unumber = @p0", user));
@@ -206,7 +206,7 @@ public class MainPageTests
         string taken = GsmDatabase.Unique("054");
         GsmDatabase.AddUser(GsmDatabase.Unique("other"), null, taken);
         answer = browser.CallService("Services/UserWebService.asmx/UpdateUserAccount",
-            "{\"sUserNumber\":\"" + user + "\",\"phoneNumber\":\"031\",\"mobileNumber\":\"" + taken + "\",\"homeNumber\":\"032\"}");
+            "{\"sUserNumber\":\"" + user + "\",\"phoneNumber\":\"" + phone + "\",\"mobileNumber\":\"" + taken + "\",\"homeNumber\":\"" + home + "\"}");
         Assert.Contains("\"Text\":\"err\"", answer);
         Assert.Equal(mobile, GsmDatabase.Scalar("SELECT Pnumber2 FROM dbo.Accounts WHERE Unumber = @p0", user));
     }
