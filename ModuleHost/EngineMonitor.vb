@@ -21,9 +21,26 @@ Partial Public Class AsynchronousSocketListener
 End Class
 
 ''' <summary>
-''' The service's timers: each is stopped while its job runs, so runs never overlap.
+''' The service's start: its registry settings seeded from app.config, and its timers: each is stopped
+''' while its job runs, so runs never overlap.
 ''' </summary>
 Module ServiceTimers
+    ''' <summary>
+    ''' Sets each app.config setting under each of the given registry keys where it is not set, and the
+    ''' product's installation path (this folder) where none is set; returns the product's key.
+    ''' </summary>
+    Public Function SeedSettings(ByVal ParamArray keys As String()) As Microsoft.Win32.RegistryKey
+        For Each key As String In keys
+            Dim settings As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(key)
+            For Each name As String In System.Configuration.ConfigurationManager.AppSettings
+                If settings.GetValue(name) Is Nothing Then settings.SetValue(name, System.Configuration.ConfigurationManager.AppSettings(name))
+            Next
+        Next
+        Dim product As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik")
+        If product.GetValue("InstallationPath") Is Nothing Then product.SetValue("InstallationPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        Return product
+    End Function
+
     Public Sub RunTimer(ByVal timer As System.Timers.Timer, ByVal job As Action)
         AddHandler timer.Elapsed, Sub()
                                       timer.Enabled = False

@@ -1,4 +1,3 @@
-Imports System.Configuration
 Imports System.ServiceProcess
 Imports Microsoft.Win32
 
@@ -19,12 +18,7 @@ Public Class renveLixService
 
     <MTAThread()>
     Shared Sub Main()
-        Dim settings As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\brilaVik Email Server")
-        For Each name As String In ConfigurationManager.AppSettings
-            If settings.GetValue(name) Is Nothing Then settings.SetValue(name, ConfigurationManager.AppSettings(name))
-        Next
-        Dim product As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik")
-        If product.GetValue("InstallationPath") Is Nothing Then product.SetValue("InstallationPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        Dim product As RegistryKey = SeedSettings("SOFTWARE\brilaVik\brilaVik Email Server")
         IO.Directory.CreateDirectory(product.GetValue("InstallationPath") & "\brilaVik Email Server")
         ServiceBase.Run(New renveLixService)
     End Sub

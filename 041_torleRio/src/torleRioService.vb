@@ -1,6 +1,4 @@
-Imports System.Configuration
 Imports System.ServiceProcess
-Imports Microsoft.Win32
 
 ''' <summary>
 ''' The SMS module's service "torleRio" (its installer's name): seeds its registry settings from
@@ -18,14 +16,7 @@ Public Class torleRioService
 
     <MTAThread()>
     Shared Sub Main()
-        Dim settings As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\brilaVik SMS Server")
-        Dim readerSettings As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\eyeShare\eyeShare SMS Server")
-        For Each name As String In ConfigurationManager.AppSettings
-            If settings.GetValue(name) Is Nothing Then settings.SetValue(name, ConfigurationManager.AppSettings(name))
-            If readerSettings.GetValue(name) Is Nothing Then readerSettings.SetValue(name, ConfigurationManager.AppSettings(name))
-        Next
-        Dim product As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik")
-        If product.GetValue("InstallationPath") Is Nothing Then product.SetValue("InstallationPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))
+        SeedSettings("SOFTWARE\brilaVik\brilaVik SMS Server", "SOFTWARE\eyeShare\eyeShare SMS Server")
         ServiceBase.Run(New torleRioService With {.ServiceName = "torleRio"})
     End Sub
 
