@@ -51,31 +51,26 @@ Public Class SCOM
     ''' cannot be read.
     ''' </summary>
     Public Function GetOpenAlerts() As List(Of String)
-        Try
-            Dim alerts As New List(Of String)
-            For Each alert As Dictionary(Of String, String) In Group.GetAlerts()
-                If alert("ResolutionState") <> "Closed" AndAlso alert("ConnectorId") = "" Then
-                    alert("ConnectorId") = ConnectorName
-                    Group.Update(alert)
-                    alerts.Add(AlertText(alert))
-                End If
-            Next
-            Return alerts
-        Catch ex As Exception
-            writelog(2, "Unable to read the open alerts " & ex.Message)
-            Return Nothing
-        End Try
+        Return TakeOpenAlerts("ConnectorId", ConnectorName)
     End Function
 
     ''' <summary>
     ''' The open alerts whose custom field is still empty; the field is marked.
     ''' </summary>
     Public Function GetOpenAlerts2(ByVal field As String) As List(Of String)
+        Return TakeOpenAlerts(field, Forwarded)
+    End Function
+
+    ''' <summary>
+    ''' The open alerts whose field is still empty, each marked with the value as it is taken. Nothing when
+    ''' the server cannot be read.
+    ''' </summary>
+    Private Function TakeOpenAlerts(ByVal field As String, ByVal value As String) As List(Of String)
         Try
             Dim alerts As New List(Of String)
             For Each alert As Dictionary(Of String, String) In Group.GetAlerts()
                 If alert("ResolutionState") <> "Closed" AndAlso (Not alert.ContainsKey(field) OrElse alert(field) = "") Then
-                    alert(field) = Forwarded
+                    alert(field) = value
                     Group.Update(alert)
                     alerts.Add(AlertText(alert))
                 End If
