@@ -32,7 +32,12 @@ namespace ActivityLibraryUserControls
         public string Password
         {
             get { return new EyeShare_Encr.EyeShare_Encr().Enc(txtPassword.Text, 0); }
-            set { txtPassword.Text = string.IsNullOrEmpty(value) ? "" : new EyeShare_Encr.EyeShare_Encr().Deco(value, 0); }
+            set
+            {
+                // A text that isn't the encryptor's (the designer's placeholder) is shown as it is.
+                try { txtPassword.Text = string.IsNullOrEmpty(value) ? "" : new EyeShare_Encr.EyeShare_Encr().Deco(value, 0); }
+                catch (System.ArgumentNullException) { txtPassword.Text = value; }
+            }
         }
     }
 }
