@@ -40,6 +40,11 @@ Public Class WebServicesTests
                                                  End While
                                              End Sub) With {.IsBackground = True}
         serving.Start()
+        ' Under Mono the first web service proxy of a process starts System.Web's HttpRuntime, which hands the process's
+        ' configuration to ASP.NET's: that reads the test host's own file, not this assembly's, and the engine link of
+        ' the tests that follow would find no "clientConf". The configuration system is put back at the end.
+        Dim configSystem = Type.GetType("System.Configuration.ConfigurationManager, System.Configuration").GetField("configSystem", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Dim programsConfiguration = configSystem.GetValue(Nothing)
         Try
             Dim screen = Open(Of WebServicesControl)("WorkflowDesignerTree", "Web Services")
             For Each added In {name, used}
@@ -55,11 +60,7 @@ Public Class WebServicesTests
                                                             End While
                                                             services.SelectedIndex = 0
                                                             Find(Of Infragistics.Win.UltraWinEditors.UltraComboEditor)(d, "cmbWebMethod").SelectedIndex = 0
-                                                            Try
-                                                                d.UserControlWebServiceDiscovery1.SaveWebService()
-                                                            Catch ex As Exception
-                                                                IO.File.WriteAllText("/tmp/hh/ws.log", ex.ToString())
-                                                            End Try
+                                                            d.UserControlWebServiceDiscovery1.SaveWebService()
                                                             d.OKBtn.PerformClick()
                                                         End Sub, Sub() Click(screen, "Newbtn")))
             Next
@@ -78,6 +79,7 @@ Public Class WebServicesTests
             ReadBack("DELETE FROM Plans WHERE Pnumber = @p0", workflow)
         Finally
             listener.Close()
+            configSystem.SetValue(Nothing, programsConfiguration)
         End Try
     End Sub
 

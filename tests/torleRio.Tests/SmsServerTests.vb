@@ -31,6 +31,10 @@ Public Class SmsServerFixture
         Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\brilaVik SMS Server")
             key.SetValue("SSPPInterval", "2")
         End Using
+        ' The helpers are run from the installation path in the registry: this checkout's out/.
+        Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik")
+            key.SetValue("InstallationPath", Path.Combine(Root, "out"))
+        End Using
         File.Delete(Path.Combine(ModemDir, "torleRio.lock"))
         ' The engine stand-in drives the module of the SMS row (db/041_torleRio.sql) on port 11041: the
         ' tests' server, a copy beside it, listens on 11141.
