@@ -33,3 +33,6 @@ GO
 -- "Workflows\Best Practices").
 INSERT INTO dbo.TBL_WorkflowFolders ([Name], KeyPath) VALUES ('Best Practices', 'Workflows\Best Practices'), ('Snippets', 'Workflows\Snippets');
 GO
+-- The incident window's instances (IncidentManagemenet.LoadInstancesTable): each event's state, text and parent event.
+ALTER TABLE dbo.Incidents_Logs ADD State int NULL, EventText nvarchar(max) NULL, ParentEventNumber nvarchar(50) NULL;
+GO

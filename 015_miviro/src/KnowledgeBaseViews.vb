@@ -37,7 +37,7 @@ Public Class KnowledgeBaseViews
                             DeviceNumber = ExecuteReader("host_number")
                             classname = ExecuteReader("Class_Name")
                             ClassNumber = ExecuteReader("class_number")
-                            devicetype = ExecuteReader("devicetype")
+                            devicetype = ExecuteReader("Object_Type")
                             Severity = ExecuteReader("Severity")
                             EventNumber = ExecuteReader("EventNumber")
                             State = ExecuteReader("State1")
@@ -77,12 +77,11 @@ Public Class KnowledgeBaseViews
                     cmd.Parameters.AddWithValue("@ClassNumber", ClassNumber)
                     Using ExecuteReader = cmd.ExecuteReader()
                         While ExecuteReader.Read()
-                            ' This command runs on the same connection while the outer reader is
-                            ' still open. The connection string must therefore enable multiple
-                            ' active result sets. Otherwise the first inner ExecuteReader throws,
-                            ' and the Catch below ends loading with no solutions read.
-                            Using cmd1 As New SqlClient.SqlCommand("SELECT * FROM Solutions where snumber = @snumber", conn)
+                            ' This command runs on a connection of its own while the outer reader is
+                            ' still open (one connection would need multiple active result sets).
+                            Using conn1 As New SqlClient.SqlConnection(connectionstring), cmd1 As New SqlClient.SqlCommand("SELECT * FROM Solutions where snumber = @snumber", conn1)
                                 cmd1.Parameters.AddWithValue("@snumber", ExecuteReader("SolutionNumber"))
+                                conn1.Open()
                                 Using ExecuteReader1 = cmd1.ExecuteReader()
                                     If ExecuteReader1.Read() Then
                                         solutionarrayc = solutionarrayc + 1

@@ -151,7 +151,7 @@ Namespace eyeShare.Classes
             InstallationPath = AppDomain.CurrentDomain.BaseDirectory
         End Sub
 
-        ''' <summary>Reads TBL_Settings into eyeShareSettings, each row into the field of its name.</summary>
+        ''' <summary>Reads TBL_Settings into eyeShareSettings, each row into the field of its name; then the incidents (ReloadIncidents), as each login does.</summary>
         Public Sub ReadSystemSettings()
             Dim renamed As New Dictionary(Of String, String) From {{"ServerUpMsg", "ServerMsgUp"}, {"ServerDownMsg", "ServerMsgDown"}, {"ModuleUpMsg", "ModuleMsgUP"}, {"ModuleDownMsg", "ModuleMsgDown"}}
             Try
@@ -169,6 +169,7 @@ Namespace eyeShare.Classes
             Catch ex As Exception
                 writelog(2, "Unable to read system settings " & ex.Message)
             End Try
+            ReloadIncidents()
         End Sub
 
         ''' <summary>Reloads IncidentListLoader from the Incidents table.</summary>
@@ -193,9 +194,9 @@ Namespace eyeShare.Classes
             End Try
         End Sub
 
-        ''' <summary>True while a workflow of the incident's event runs (status 0 or 1 in Incidents_Logs).</summary>
+        ''' <summary>True once the engine has run a workflow for the event (its workflowmanager row, whose state the caller reads).</summary>
         Public Function WorkflowRunning(ByVal ev As Object) As Boolean
-            Using conn As New SqlConnection(connectionstring), cmd As New SqlCommand("SELECT COUNT(*) FROM Incidents_Logs WHERE eventnumber = @ev AND status IN (0, 1)", conn)
+            Using conn As New SqlConnection(connectionstring), cmd As New SqlCommand("SELECT COUNT(*) FROM workflowmanager WHERE EventNumber = @ev", conn)
                 cmd.Parameters.AddWithValue("@ev", ev)
                 conn.Open()
                 Return CInt(cmd.ExecuteScalar()) > 0
