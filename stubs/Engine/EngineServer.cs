@@ -36,7 +36,8 @@ namespace EngineStandIn
 
         public DateTime GetServerClock()
         {
-            return DateTime.Now;
+            // the console shows the server clock as UTC in the user's time zone
+            return DateTime.UtcNow;
         }
 
         public SerializableDictionary GetModuleConfiguration(SerializableDictionary moduleInfo)

@@ -29,7 +29,7 @@ namespace EngineProxy.Tests
                 SerializableDictionary configuration = engine.GetModuleConfiguration(new SerializableDictionary(new Dictionary<string, string> { { "Type", "Dashboard" } }));
                 Assert.Contains("127.0.0.1", configuration["ConnectionString"]);
                 Assert.Equal("System.Data.SqlClient", configuration["dbProvider"]);
-                Assert.InRange(engine.GetServerClock(), DateTime.Now.AddMinutes(-1), DateTime.Now.AddMinutes(1));
+                Assert.InRange(engine.GetServerClock(), DateTime.UtcNow.AddMinutes(-1), DateTime.UtcNow.AddMinutes(1));
             }
         }
 

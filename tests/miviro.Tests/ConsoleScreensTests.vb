@@ -52,4 +52,136 @@ Public Class ConsoleScreensTests
         End Try
     End Sub
 
+    ' A page the help links hand to the shell: here a script that notes its own name when it is opened.
+    Private Shared Function Page(ByVal folder As String, ByVal name As String) As String
+        Dim file = IO.Path.Combine(folder, name)
+        IO.File.WriteAllText(file, "#!/bin/sh" & vbLf & "echo ""$0"" >> """ & folder & "/opened""" & vbLf)
+        Process.Start("chmod", "+x """ & file & """").WaitForExit()
+        Return file
+    End Function
+
+    Private Shared Function Opened(ByVal folder As String, ByVal count As Integer) As String()
+        Dim file = IO.Path.Combine(folder, "opened")
+        Dim until = Now.AddSeconds(10)
+        While Now < until AndAlso (Not IO.File.Exists(file) OrElse IO.File.ReadAllLines(file).Length < count)
+            Pump(100)
+        End While
+        Return If(IO.File.Exists(file), IO.File.ReadAllLines(file), New String() {})
+    End Function
+
+    <Fact>
+    Public Sub HelpLinksOpenTheAddressesOfTheSettings()
+        LoggedIn.AsUser()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim help = Page(folder, "help.html"), tutorials = Page(folder, "tutorials.html"), support = Page(folder, "support.html")
+        For Each setting In {({"OnlineHelpURL", help}), ({"OnlineTutorials", tutorials}), ({"SupportLink", support}), ({"ShowTutorialsWindow", "1"})}
+            ReadBack("UPDATE TBL_Settings SET Value = @p1 WHERE Name = @p0", setting(0), setting(1))
+        Next
+        Dim shell As New Loader
+        Try
+            ' the application menu's online help and tutorials
+            shell.OnLineHelpMenu.PerformClick()
+            shell.OnLineTutorials.PerformClick()
+            Assert.Equal({help, tutorials}, Opened(folder, 2))
+        Finally
+            shell.Dispose()
+        End Try
+        ' the tutorials window's two links; closed with its box cleared, it is not shown at the next start
+        Using window As New TutorialPage
+            window.Show()
+            For Each link In {window.tutorialLink, window.support}
+                link.GetType().GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+            Next
+            Assert.Equal({help, tutorials, tutorials, support}, Opened(folder, 4))
+            window.showNextStartup.Checked = False
+            window.Close()
+        End Using
+        Assert.Equal("0", ReadBack("SELECT Value FROM TBL_Settings WHERE Name = 'ShowTutorialsWindow'"))
+        For Each setting In {"OnlineHelpURL", "OnlineTutorials", "SupportLink"}
+            ReadBack("UPDATE TBL_Settings SET Value = '' WHERE Name = @p0", setting)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OpensEveryScreenAndItsDialogs()
+        LoggedIn.AsUser()
+        Dim problems As New List(Of String)
+        Dim log = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Logs", "miviro.log")
+        Dim logged = 0
+        ' what the console logs while a screen or an empty dialog opens (skipped: what an edit of a row logs, which
+        ' depends on the row), and each exception it lets through
+        Dim note As Action(Of String, Boolean) = Sub(where, keep)
+                                                     Dim text = If(IO.File.Exists(log), IO.File.ReadAllText(log), "")
+                                                     If keep Then problems.AddRange(text.Substring(Math.Min(logged, text.Length)).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) where & ": " & l))
+                                                     logged = text.Length
+                                                 End Sub
+        Dim thrown As Threading.ThreadExceptionEventHandler = Sub(o, e) problems.Add(e.Exception.ToString())
+        ' each dialog a click opens is closed again; the console's own windows and messages stay
+        Dim open As Action(Of Action) = Sub(job) WithDialog(Of Form)(Sub(d)
+                                                                         If TypeOf d Is Loader OrElse TypeOf d Is MainManagement OrElse TypeOf d Is DashboardPage OrElse TypeOf d Is Notification Then Return
+                                                                         d.Close()
+                                                                     End Sub, job)
+        Dim screens As New List(Of eyeShareGrid.Grid)
+        Dim shell As New Loader
+        LoaderForm = shell
+        note("", False)
+        AddHandler Application.ThreadException, thrown
+        Try
+            Notifications.Answered(Sub() shell.LoadControls())
+            note("login", True)
+            shell.LoadDashboard()
+            For Each tab As Infragistics.Win.UltraWinTabControl.UltraTab In DashboardForm.TabPanel.Tabs
+                tab.Selected = True
+                note("dashboard " & tab.Text, True)
+            Next
+            For Each button In {DashboardForm.BtnMessage, DashboardForm.BtnNewIncident, DashboardForm.BtnAbout}
+                open(Sub() button.PerformClick())
+                note("dashboard " & button.Name, True)
+            Next
+            open(Sub() shell.LicenseInfoMenu.PerformClick())
+            note("licence details", True)
+            shell.LoadManagement()
+            With Public_Subs.Management
+                For Each tree In {.StudioTree, .WorkflowDesignerTree, .IncidentManagementTree, .ResourcesTree, .ConfigurationTree, .ActiveLogsTreeControl}
+                    Dim nodes As New List(Of UltraTreeNode)
+                    Dim walk As Action(Of TreeNodesCollection) = Sub(level)
+                                                                     For Each node As UltraTreeNode In level
+                                                                         nodes.Add(node)
+                                                                         walk(node.Nodes)
+                                                                     Next
+                                                                 End Sub
+                    walk(tree.Nodes)
+                    For Each node In nodes
+                        Dim screen = TryCast(node.Tag, Control)
+                        If TypeOf screen Is eyeShareGrid.Grid Then screens.Add(CType(screen, eyeShareGrid.Grid))
+                        Try
+                            Notifications.Answered(Sub() node.Selected = True)
+                            note(node.Key, True)
+                            If screen Is Nothing Then Continue For
+                            Dim grid = CType(screen.Controls.Find("UltraGrid1", True).FirstOrDefault(), Infragistics.Win.UltraWinGrid.UltraGrid)
+                            For Each button In {"Newbtn", "EditBtn", "ManageBtn", "ViewLogBtn"}
+                                If screen.Controls.Find(button, True).Length = 0 Then Continue For
+                                If grid IsNot Nothing AndAlso grid.Rows.Count > 0 Then grid.Selected.Rows.Clear() : grid.Rows(0).Selected = True
+                                open(Sub() Click(screen, button))
+                                note(node.Key & " " & button, button = "Newbtn")
+                            Next
+                        Catch ex As Exception
+                            problems.Add(node.Key & ": " & ex.ToString())
+                        End Try
+                    Next
+                Next
+            End With
+        Finally
+            RemoveHandler Application.ThreadException, thrown
+            ' the log screens refresh on their own until the program ends
+            For Each grid In screens
+                grid.DoAutomaticRefresh = False
+            Next
+            CloseDashboard()
+            shell.Dispose()
+        End Try
+        Assert.True(problems.Count = 0, String.Join(vbLf & "----" & vbLf, problems))
+    End Sub
+
 End Class
