@@ -127,14 +127,18 @@ Public Class ConsoleScreensTests
         LoaderForm = shell
         note("", False)
         AddHandler Application.ThreadException, thrown
+        ' the severities as a fresh start of the program has them (the dashboard adds them to these once a run)
+        DashboardSeveritiesNames.Clear() : DashboardSeveritiesColor1.Clear() : DashboardSeveritiesColor2.Clear()
         Try
-            Notifications.Answered(Sub() shell.LoadControls())
-            note("login", True)
+            ' the program's start: the engine on this machine, so it logs in on its own (Loader_Load) and opens both windows
+            Notifications.Answered(Sub() shell.Show())
+            note("start", True)
             shell.LoadDashboard()
             For Each tab As Infragistics.Win.UltraWinTabControl.UltraTab In DashboardForm.TabPanel.Tabs
                 tab.Selected = True
                 note("dashboard " & tab.Text, True)
             Next
+            DashboardForm.TabPanel.Tabs(0).Selected = True
             For Each button In {DashboardForm.BtnMessage, DashboardForm.BtnNewIncident, DashboardForm.BtnAbout}
                 open(Sub() button.PerformClick())
                 note("dashboard " & button.Name, True)
