@@ -36,3 +36,7 @@ GO
 -- The incident window's instances (IncidentManagemenet.LoadInstancesTable): each event's state, text and parent event.
 ALTER TABLE dbo.Incidents_Logs ADD State int NULL, EventText nvarchar(max) NULL, ParentEventNumber nvarchar(50) NULL;
 GO
+-- A logged event's row also carries the name its event origin shows (GetInfo.LoadEventNames reads ID and Name;
+-- TBL_EventLog.EventOrigin is that ID).
+ALTER TABLE dbo.TBL_LogEvents ADD [Name] nvarchar(max) NULL;
+GO

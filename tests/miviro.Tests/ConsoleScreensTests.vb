@@ -52,6 +52,72 @@ Public Class ConsoleScreensTests
         End Try
     End Sub
 
+    ' What the tree does when the user ends a label edit with the given text.
+    Private Shared Sub EndEdit(ByVal tree As UltraTree, ByVal node As UltraTreeNode, ByVal text As String)
+        tree.GetType().GetMethod("OnAfterLabelEdit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tree, {New NodeLabelEditEventArgs(node, text)})
+    End Sub
+
+    <Fact>
+    Public Sub ALogCategoryShowsItsEventsAndIsRenamedAndDeleted()
+        LoggedIn.AsUser()
+        With Management()
+            Dim tree = .ActiveLogsTreeControl
+            .UltraExplorerBar1.Groups("Active Logs").Selected = True
+            tree.Nodes("Active Logs").Selected = True
+            .Add.PerformClick()
+            Dim name = Unique("Servers")
+            EndEdit(tree, tree.SelectedNodes(0), name)
+            Dim category = CInt(ReadBack("SELECT ID FROM TBL_LogsCategories WHERE Name = @p0 AND KeyPath = @p1", name, "Active Logs\" & name))
+            ' an event logged in the category, and one in none
+            Dim events = {Guid.NewGuid().ToString("N").Substring(0, 16), Guid.NewGuid().ToString("N").Substring(0, 16)}
+            Dim origin = CInt(ReadBack("INSERT INTO TBL_LogEvents (Name, EventNumber, LogsCategoryID) VALUES ('disk rule', @p0, @p1); SELECT SCOPE_IDENTITY()", events(0), category))
+            For Each ev In events
+                ReadBack("INSERT INTO TBL_EventLog (EventNumber, [Date], SourceModule, Subject, Body, ShowLog, Site, EventOrigin) VALUES (@p0, @p1, 0, 'disk full', 'on host1', 0, 0, @p2)", ev, Now, origin)
+            Next
+            Dim folder = tree.GetNodeByKey("Active Logs\" & name)
+            folder.Selected = True
+            Dim grid = Rows(CType(folder.Tag, ActiveLogsControl))
+            Assert.Equal({events(0)}, grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().Select(Function(r) CStr(r.Cells("EventNumber").Value)).ToArray())
+            CType(folder.Tag, ActiveLogsControl).DoAutomaticRefresh = False
+
+            Assert.Equal({"Delete category " & name & "?"}, Notifications.Answered(Sub() .Delete.PerformClick()))
+            Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_LogsCategories WHERE ID = @p0", category)))
+            Assert.Null(tree.GetNodeByKey("Active Logs\" & name))
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub AWorkflowDraggedOntoAnotherFolderMovesThere()
+        LoggedIn.AsUser()
+        Dim workflow = Unique("Nightly")
+        Dim number = CInt(ReadBack("INSERT INTO Plans (Name, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", workflow))
+        With Management()
+            Dim tree = .WorkflowDesignerTree
+            .UltraExplorerBar1.Groups("Workflow Designer").Selected = True
+            tree.Nodes("Workflows").Selected = True
+            .Add.PerformClick()
+            Dim folder = tree.SelectedNodes(0)
+            Dim target = CType(folder.Tag, WorkflowsControl)
+            ' the workflow picked up in the root folder's grid, as the grid's selection drag hands it on
+            Dim source = Open(Of WorkflowsControl)("WorkflowDesignerTree", "Workflows")
+            SelectRow(source, number)
+            Dim data = CType(source.GetType().GetProperty("GetDragData", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(source), WorkflowsControl.WorkflowDragData)
+            data.DragData = CType(Handle(source, "GetSelectedRowsData"), List(Of eyeShareGrid.MyDataRow))
+            Dim where = tree.PointToScreen(New Drawing.Point(folder.Bounds.X + 2, folder.Bounds.Y + folder.Bounds.Height \ 2))
+            Dim drop As New DragEventArgs(New DataObject(data), 0, where.X, where.Y, DragDropEffects.Move, DragDropEffects.None)
+            ' over the folder it came from the drop is refused; over another standard folder it is a move
+            Dim over = tree.PointToScreen(New Drawing.Point(tree.Nodes("Workflows").Bounds.X + 2, tree.Nodes("Workflows").Bounds.Y + 2))
+            Dim back As New DragEventArgs(New DataObject(data), 0, over.X, over.Y, DragDropEffects.Move, DragDropEffects.None)
+            For Each e In {back, drop}
+                tree.GetType().GetMethod("OnDragOver", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tree, {e})
+            Next
+            Assert.Equal(DragDropEffects.None, back.Effect)
+            Assert.Equal(DragDropEffects.Move, drop.Effect)
+            Assert.Equal("Would you like to move the selected workflow to folder " & folder.FullPath, Notifications.Answered(Sub() tree.GetType().GetMethod("OnDragDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tree, {drop})).Single())
+            Assert.Equal(target.WorkflowFolderID, CInt(ReadBack("SELECT WorkflowFolderID FROM Plans WHERE Pnumber = @p0", number)))
+        End With
+    End Sub
+
     ' A page the help links hand to the shell: here a script that notes its own name when it is opened.
     Private Shared Function Page(ByVal folder As String, ByVal name As String) As String
         Dim file = IO.Path.Combine(folder, name)
