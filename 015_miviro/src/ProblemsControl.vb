@@ -271,7 +271,7 @@ Public Class ProblemsControl
                         deleteitem.Index = Erecord
                         deleteitem.Name = GetInfo.GetProblemName(Erecord)
 
-                        Workflows = verifier.CanIncidentBeDeleted(Erecord)
+                        Workflows = verifier.CanIncidentBeDeleted(r.GetCellData("Number"))
 
                         Dim tempstring As String = ""
                         Conditions_Arrays = From Itemtosearch In _
