@@ -146,14 +146,20 @@ Public Class IncidentScreensTests
 
                 Dim hostName = Unique("host")
                 Dim host = CInt(ReadBack("INSERT INTO Hosts (Hname, Hdescription, IPAddress, Deleted, DeviceType, Site, Platform) VALUES (@p0, 'rack', '', 0, 0, 0, 0); SELECT SCOPE_IDENTITY()", hostName))
+                Dim taken = Unique("host")
+                ReadBack("INSERT INTO Hosts (Hname, Hdescription, IPAddress, Deleted, DeviceType, Site, Platform) VALUES (@p0, '', '', 0, 0, 0, 0)", taken)
                 Dim devices = Open(Of HostsControl)("IncidentManagementTree", "Devices")
                 Assert.Equal(1, Search(devices, hostName))
                 SelectRow(devices, host)
-                WithDialog(Of Hosts)(Sub(d)
-                                         Assert.Equal("rack", d.TextBox2.Text)
-                                         d.TextBox3.Text = "127.0.0.1"
-                                         d.OKBtn.PerformClick()
-                                     End Sub, Sub() Click(devices, "EditBtn"))
+                Dim messages = WithDialog(Of Hosts)(Sub(d)
+                                                        Assert.Equal("rack", d.TextBox2.Text)
+                                                        d.TextBox1.Text = taken
+                                                        d.OKBtn.PerformClick()
+                                                        d.TextBox1.Text = hostName
+                                                        d.TextBox3.Text = "127.0.0.1"
+                                                        d.OKBtn.PerformClick()
+                                                    End Sub, Sub() Click(devices, "EditBtn"))
+                Assert.Equal({"Device name already exists"}, messages)
                 Assert.Equal("127.0.0.1", ReadBack("SELECT IPAddress FROM Hosts WHERE Hnumber = @p0", host))
             End Sub)
     End Sub
@@ -162,22 +168,25 @@ Public Class IncidentScreensTests
     Public Sub AnIncidentIsFoundItsPropertiesSetAndItIsResetAndClosed()
         WithDashboard(
             Sub()
-                Dim oldName = Unique("class"), className = Unique("class")
-                For Each name In {oldName, className}
-                    ReadBack("INSERT INTO Classifications_type (cname, description, severity, deleted, iseventnumber, incidentnumber) VALUES (@p0, '', 0, 0, 0, 0)", name)
-                Next
+                Dim oldName = Unique("class"), taken = Unique("class"), className = Unique("class")
+                Dim numbers = {oldName, taken, className}.Select(Function(name) CInt(ReadBack("INSERT INTO Classifications_type (cname, description, severity, deleted, iseventnumber, incidentnumber) VALUES (@p0, '', 0, 0, 0, 0); SELECT SCOPE_IDENTITY()", name))).ToList()
                 Dim text = Unique("overheat")
-                Dim incident = NewIncident(text)
-                ReadBack("UPDATE Incidents SET Class_Name = @p0, AlertMax = 0 WHERE Number = @p1", oldName, incident)
+                Dim incident = NewIncident(text), other = NewIncident(Unique("other"))
+                ReadBack("UPDATE Incidents SET Host_number = @p0, Class_number = @p1, Class_Name = @p2, AlertMax = 0 WHERE Number = @p0", incident, numbers(0), oldName)
+                ReadBack("UPDATE Incidents SET Host_number = @p0, Class_number = @p1 WHERE Number = @p2", incident, numbers(1), other)
                 Dim screen = Open(Of IncidentsControl)("IncidentManagementTree", "Incidents")
                 Assert.Equal(1, Search(screen, text))
                 SelectRow(screen, incident)
-                WithDialog(Of IncidentProperties)(Sub(d)
-                                                      Assert.Equal(oldName, d.ComboBox1.Text)
-                                                      d.ComboBox1.Text = className
-                                                      d.CheckBox1.Checked = True
-                                                      d.OKBtn.PerformClick()
-                                                  End Sub, Sub() Click(screen, "EditBtn"))
+                Dim messages = WithDialog(Of IncidentProperties)(Sub(d)
+                                                                     Assert.Equal(oldName, d.ComboBox1.Text)
+                                                                     d.ComboBox1.Text = taken
+                                                                     d.OKBtn.PerformClick()
+                                                                     d.ComboBox1.Text = className
+                                                                     d.CheckBox1.Checked = True
+                                                                     d.OKBtn.PerformClick()
+                                                                 End Sub, Sub() Click(screen, "EditBtn"))
+                Assert.Single(messages)
+                Assert.EndsWith(" - " & taken & " already exists", messages(0))
                 Assert.Equal(className, ReadBack("SELECT Class_Name FROM Incidents WHERE Number = @p0", incident))
                 Assert.Equal(1, CInt(ReadBack("SELECT AlertMax FROM Incidents WHERE Number = @p0", incident)))
 
