@@ -150,23 +150,23 @@ Public Class ConsoleScreensTests
             shell.OnLineHelpMenu.PerformClick()
             shell.OnLineTutorials.PerformClick()
             Assert.Equal({help, tutorials}, Opened(folder, 2))
+            ' the tutorials window's two links; closed with its box cleared, it is not shown at the next start
+            Using window As New TutorialPage
+                window.Show()
+                For Each link In {window.tutorialLink, window.support}
+                    link.GetType().GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+                Next
+                Assert.Equal({help, tutorials, tutorials, support}, Opened(folder, 4))
+                window.showNextStartup.Checked = False
+                window.Close()
+            End Using
+            Assert.Equal("0", ReadBack("SELECT Value FROM TBL_Settings WHERE Name = 'ShowTutorialsWindow'"))
         Finally
             shell.Dispose()
-        End Try
-        ' the tutorials window's two links; closed with its box cleared, it is not shown at the next start
-        Using window As New TutorialPage
-            window.Show()
-            For Each link In {window.tutorialLink, window.support}
-                link.GetType().GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+            For Each setting In {"OnlineHelpURL", "OnlineTutorials", "SupportLink", "ShowTutorialsWindow"}
+                ReadBack("UPDATE TBL_Settings SET Value = @p1 WHERE Name = @p0", setting, If(setting = "ShowTutorialsWindow", "0", ""))
             Next
-            Assert.Equal({help, tutorials, tutorials, support}, Opened(folder, 4))
-            window.showNextStartup.Checked = False
-            window.Close()
-        End Using
-        Assert.Equal("0", ReadBack("SELECT Value FROM TBL_Settings WHERE Name = 'ShowTutorialsWindow'"))
-        For Each setting In {"OnlineHelpURL", "OnlineTutorials", "SupportLink"}
-            ReadBack("UPDATE TBL_Settings SET Value = '' WHERE Name = @p0", setting)
-        Next
+        End Try
     End Sub
 
     <Fact>
