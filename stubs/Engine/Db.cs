@@ -54,8 +54,9 @@ namespace EngineStandIn
 
         public static int Int(object value)
         {
-            int number;
-            return value == null || value == System.DBNull.Value || !int.TryParse(value.ToString(), out number) ? 0 : number;
+            // a whole number, also from an average (SQL Server's AVG of an int column is an int; the stand-in's a real)
+            double number;
+            return value == null || value == System.DBNull.Value || !double.TryParse(value.ToString(), out number) ? 0 : (int)number;
         }
     }
 }
