@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds every project of All.sln, starts the stand-in servers the tests need, and runs every test.
-# Run it under a display: xvfb-run -a ./test.sh
+# Run it under a display: xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" ./test.sh
 set -eu
 cd "$(dirname "$0")"
 export MONO_IOMAP=all

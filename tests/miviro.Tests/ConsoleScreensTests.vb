@@ -126,6 +126,7 @@ Public Class ConsoleScreensTests
         Return file
     End Function
 
+    ''' <summary>The pages the browser was started with (each start runs on its own, so in any order).</summary>
     Private Shared Function Opened(ByVal folder As String, ByVal count As Integer) As String()
         Dim file = IO.Path.Combine(folder, "opened")
         Dim until = Now.AddSeconds(10)
@@ -149,14 +150,14 @@ Public Class ConsoleScreensTests
             ' the application menu's online help and tutorials
             shell.OnLineHelpMenu.PerformClick()
             shell.OnLineTutorials.PerformClick()
-            Assert.Equal({help, tutorials}, Opened(folder, 2))
+            Assert.Equal({help, tutorials}, Opened(folder, 2).OrderBy(Function(f) f))
             ' the tutorials window's two links; closed with its box cleared, it is not shown at the next start
             Using window As New TutorialPage
                 window.Show()
                 For Each link In {window.tutorialLink, window.support}
                     link.GetType().GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
                 Next
-                Assert.Equal({help, tutorials, tutorials, support}, Opened(folder, 4))
+                Assert.Equal({help, support, tutorials, tutorials}, Opened(folder, 4).OrderBy(Function(f) f))
                 window.showNextStartup.Checked = False
                 window.Close()
             End Using

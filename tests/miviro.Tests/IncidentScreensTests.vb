@@ -91,6 +91,8 @@ Public Class IncidentScreensTests
             Sub()
                 Dim name = Unique("service"), siteName = Unique("site")
                 Dim site = CInt(ReadBack("INSERT INTO Sites (Name, Description, Status, TimeZone) VALUES (@p0, '', 0, 'UTC'); SELECT SCOPE_IDENTITY()", siteName))
+                ' the console's site names, reloaded as the Sites screen does after it adds one
+                SiteDictionary = GetInfo.Load_Sites()
                 Dim screen = Open(Of ServicesControl)("IncidentManagementTree", "Services")
                 Dim messages = WithDialog(Of Services)(Sub(d)
                                                            d.OKBtn.PerformClick()

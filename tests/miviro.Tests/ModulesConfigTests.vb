@@ -4,6 +4,17 @@ Imports Xunit
 ' Modules (Configuration): a new module passes the engine's licence gate first; an existing one is disabled, enabled
 ' and deleted from the screen, which shows its queue counters as the engine gives them.
 Public Class ModulesConfigTests
+    Implements IDisposable
+
+    ' The Modules screen asks the engine for its counters in every cell it paints: after each test its refresh is stopped
+    ' and another screen shown in its place, so that it doesn't go on painting through the later tests.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Public_Subs.Management Is Nothing OrElse Public_Subs.Management.IsDisposed Then Return
+        Dim tree = CType(Public_Subs.Management.Controls.Find("ConfigurationTree", True)(0), Infragistics.Win.UltraWinTree.UltraTree)
+        Dim screen = TryCast(tree.GetNodeByKey("Modules").Tag, ModulesControl)
+        If screen IsNot Nothing Then screen.DoAutomaticRefresh = False
+        tree.GetNodeByKey("Variables").Selected = True
+    End Sub
 
     Private Shared Function Seeded(ByVal name As String, Optional ByVal mtype As Integer = 10, Optional ByVal voicespeed As Integer = 0) As Integer
         Return CInt(ReadBack("INSERT INTO modules (mtype, mname, mdescp, mip, mport, enabled, monitored, voicerepeat, voicespeed, deleted) " &

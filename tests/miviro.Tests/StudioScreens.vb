@@ -65,12 +65,21 @@ Public Module StudioScreens
     ''' console's messages are answered. Gives back the messages' texts.
     ''' </summary>
     Public Function WithDialog(Of TDialog As Form)(ByVal fill As Action(Of TDialog), ByVal job As Action) As List(Of String)
-        Dim handled As New HashSet(Of Form)
+        Dim handled As New Dictionary(Of Form, Date)
         Dim failed As Exception = Nothing
         Dim answer As New Timer With {.Interval = 100}
         AddHandler answer.Tick, Sub()
                                     For Each shown As TDialog In Application.OpenForms.OfType(Of TDialog)().ToList()
-                                        If Not shown.Visible OrElse Not handled.Add(shown) Then Continue For
+                                        If Not shown.Visible Then Continue For
+                                        If handled.ContainsKey(shown) Then
+                                            ' one the fill left open would hold the job for good
+                                            If Now > handled(shown).AddSeconds(30) AndAlso failed Is Nothing Then
+                                                failed = New InvalidOperationException("the dialog stayed open")
+                                                shown.Close()
+                                            End If
+                                            Continue For
+                                        End If
+                                        handled(shown) = Now
                                         Try
                                             fill(shown)
                                         Catch ex As Exception

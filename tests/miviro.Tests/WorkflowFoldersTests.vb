@@ -13,10 +13,11 @@ Public Class WorkflowFoldersTests
     <Fact>
     Public Sub AddsRenamesAndDeletesAFolderButNotTheRoot()
         LoggedIn.AsUser()
-        If Public_Subs.Management Is Nothing OrElse Public_Subs.Management.IsDisposed Then
-            Public_Subs.Management = New MainManagement
-            Notifications.Answered(Sub() Public_Subs.Management.Show())
-        End If
+        ' a window of its own: in another test's window the root may be selected already, and selecting it again does not
+        ' set the menu
+        If Public_Subs.Management IsNot Nothing Then Public_Subs.Management.Dispose()
+        Public_Subs.Management = New MainManagement
+        Notifications.Answered(Sub() Public_Subs.Management.Show())
         With Public_Subs.Management
             Dim tree = .WorkflowDesignerTree
             .UltraExplorerBar1.Groups("Workflow Designer").Selected = True
