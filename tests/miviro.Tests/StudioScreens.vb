@@ -65,7 +65,7 @@ Public Module StudioScreens
     ''' console's messages are answered. Gives back the messages' texts.
     ''' </summary>
     Public Function WithDialog(Of TDialog As Form)(ByVal fill As Action(Of TDialog), ByVal job As Action) As List(Of String)
-        Dim handled As New Dictionary(Of Form, Date)
+        Dim handled As New Dictionary(Of Form, Date) ' when the fill of each returned
         Dim failed As Exception = Nothing
         Dim answer As New Timer With {.Interval = 100}
         AddHandler answer.Tick, Sub()
@@ -73,15 +73,16 @@ Public Module StudioScreens
                                         If Not shown.Visible Then Continue For
                                         If handled.ContainsKey(shown) Then
                                             ' one the fill left open would hold the job for good
-                                            If Now > handled(shown).AddSeconds(30) AndAlso failed Is Nothing Then
+                                            If Now - handled(shown) > TimeSpan.FromSeconds(30) AndAlso failed Is Nothing Then
                                                 failed = New InvalidOperationException("the dialog stayed open")
                                                 shown.Close()
                                             End If
                                             Continue For
                                         End If
-                                        handled(shown) = Now
+                                        handled(shown) = Date.MaxValue
                                         Try
                                             fill(shown)
+                                            handled(shown) = Now
                                         Catch ex As Exception
                                             ' A failed check closes the dialog, so that the job returns and the test reports it.
                                             failed = ex
