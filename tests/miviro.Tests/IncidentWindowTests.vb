@@ -9,10 +9,11 @@ Public Class IncidentWindowTests
         DashboardForm.DashboardGridControl.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().Single(Function(m) m.Text = text).PerformClick()
     End Sub
 
-    ''' <summary>An open incident of host1 (its device and class numbers are its own number) with a current history entry and one instance whose rule runs a workflow.</summary>
+    ''' <summary>An open incident of host1 (its device and class numbers are its own number negated: no device or class that a
+    ''' later test adds has them) with a current history entry and one instance whose rule runs a workflow.</summary>
     Private Shared Function IncidentWithInstance(ByVal text As String) As (Number As Integer, EventNumber As String)
         Dim number = NewIncident(text)
-        ReadBack("UPDATE Incidents SET Host_number = Number, Class_number = Number WHERE Number = @p0", number)
+        ReadBack("UPDATE Incidents SET Host_number = -Number, Class_number = -Number WHERE Number = @p0", number)
         Dim ev = CStr(ReadBack("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
         Dim history = CInt(ReadBack("INSERT INTO TBL_Incidents_History (IncidentNumber, DateOpen) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", number, Now))
         ReadBack("INSERT INTO Incidents_Logs (HistoryID, IncidentNumber, Eventnumber, DateOpen, State, EventText, runworkflow, ParentEventNumber) VALUES (@p0, @p1, @p2, @p3, 1, @p4, 1, '')", history, number, ev, Now, text)
@@ -105,7 +106,7 @@ Public Class IncidentWindowTests
         Dim incident = IncidentWithInstance(text)
         Dim article = Unique("Check the mains")
         Dim solution = CInt(ReadBack("INSERT INTO Solutions (Sname, Shortdesc, Longdesc) VALUES (@p0, 'Incident %IncidentNumber%', ''); SELECT SCOPE_IDENTITY()", article))
-        ReadBack("INSERT INTO TBL_Incidents_Solutions (SolutionNumber, Type, ObjectNumber, Rank) VALUES (@p0, 3, @p1, 1)", solution, incident.Number) ' its device's article
+        ReadBack("INSERT INTO TBL_Incidents_Solutions (SolutionNumber, Type, ObjectNumber, Rank) VALUES (@p0, 3, @p1, 1)", solution, -incident.Number) ' its device's article
         DashboardForm = New DashboardPage
         Try
             DashboardForm.Show()

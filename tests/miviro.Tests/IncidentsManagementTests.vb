@@ -42,7 +42,10 @@ Public Class IncidentsManagementTests
                                       End Sub, Sub() Click(screen, "DeleteBtn"))
             Assert.Contains("Workflow " & workflow, remark)
             SelectRow(screen, free)
-            WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
+            WithDialog(Of DeleteList)(Sub(d)
+                                          Assert.True(d.OKBtn.Enabled, String.Concat(d.UltraGrid1.Rows(0).Cells("Name").Value, ": ", d.UltraGrid1.Rows(0).Cells("Remark").Value))
+                                          d.OKBtn.PerformClick()
+                                      End Sub, Sub() Click(screen, "DeleteBtn"))
             Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", free)))
             Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Hosts WHERE Hnumber = @p0", used)))
         Finally

@@ -11,6 +11,8 @@ Public Class SettingsTests
         Dim tree = CType(Public_Subs.Management.Controls.Find("ConfigurationTree", True)(0), Infragistics.Win.UltraWinTree.UltraTree)
         tree.GetNodeByKey("Modules").Selected = True
         tree.GetNodeByKey("Settings").Selected = True
+        ' the Modules screen stays behind, and each of its refreshes would ask the engine for every cell again
+        CType(tree.GetNodeByKey("Modules").Tag, ModulesControl).DoAutomaticRefresh = False
         Return CType(tree.GetNodeByKey("Settings").Tag, SettingsControl)
     End Function
 
