@@ -12,6 +12,8 @@ status=${PIPESTATUS[0]}
 # a test project that failed is run once more on its own, on freshly started stand-in servers (they are
 # shared, and a write lock left by one project's session can hold up the next)
 failed=$(grep -oE "^Failed! .* - [A-Za-z.]+\.Tests\.dll" /tmp/test-run.log | grep -oE "[A-Za-z.]+\.Tests\.dll$" || true)
+# and so is one whose test process crashed (Mono's WinForms, now and then: "Test Run Aborted")
+failed=$(echo $failed $(awk '/^Test run for /{n=split($4, p, "/"); dll=p[n]} /^Test Run Aborted/{print dll}' /tmp/test-run.log))
 if [ "$status" != 0 ] && [ -n "$failed" ]; then
   status=0
   for s in stubs/*/stop.sh; do [ -f "$s" ] && bash "$s" || true; done
