@@ -17,13 +17,20 @@ Public Class ActiveDirectoryTests
         settings.CheckBox22.Checked = False
         settings.ListBox2.Items.Clear() ' no unit chosen yet (as the user removes them)
 
-        ' the engine's answers (and the questions) are confirmed; the waiting messages are left to the console
+        ' the engine's answers (and the questions) are confirmed; the waiting messages are left to the console, unless the
+        ' engine's result is a minute late (then the wait is cancelled, as a user would, and the test fails)
         Dim shown As New List(Of String)
         Dim answer As New Timer With {.Interval = 100}
+        Dim late = Now.AddMinutes(1)
         AddHandler answer.Tick, Sub()
-                                    For Each waiting In Application.OpenForms.OfType(Of Notification)().Where(Function(n) n.Visible AndAlso n.OKButton.Visible).ToList()
-                                        shown.Add(waiting.Label1.Text)
-                                        waiting.OKButton.PerformClick()
+                                    For Each waiting In Application.OpenForms.OfType(Of Notification)().Where(Function(n) n.Visible).ToList()
+                                        If waiting.OKButton.Visible Then
+                                            shown.Add(waiting.Label1.Text)
+                                            waiting.OKButton.PerformClick()
+                                            late = Now.AddMinutes(1)
+                                        ElseIf Now > late Then
+                                            waiting.CancelButton.PerformClick()
+                                        End If
                                     Next
                                 End Sub
         answer.Start()
