@@ -14,6 +14,8 @@ Public Module LoggedIn
         ServerKeepAlive = True
         eyeShareServerIP = "127.0.0.1"
         eyeShareServerPort = "11000"
+        ' a login of its own opens its own engine link (a link that a timed-out call left faulted failed every later test)
+        engineInstance = Nothing
         If Not Server.ServerCommunicateion(Nothing, False) Then Throw New InvalidOperationException("the engine stand-in does not answer on 127.0.0.1:11000")
         Dim dict As New SerializableDictionary()
         dict("Type") = "Dashboard"
