@@ -19,7 +19,7 @@ Public Class CommandsTests
     Public Sub ACommandIsAddedRunAndItsResultShown()
         LoggedIn.AsUser()
         Dim name = Unique("cmd"), host = Unique("host")
-        Dim device = CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", host))
+        Dim device = NewDevice(host)
         Dim screen = Open(Of CommandsControl)("WorkflowDesignerTree", "Commands")
 
         Assert.Empty(WithDialog(Fill(name, "hostname", host), Sub() Click(screen, "Newbtn")))

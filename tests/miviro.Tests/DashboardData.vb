@@ -8,6 +8,11 @@ Public Module DashboardData
                            Now, Guid.NewGuid().ToString("N").Substring(0, 16), text, severity, objectType, LoggedInUserSiteNumber))
     End Function
 
+    ''' <summary>A new device (a host of site 0) of that name; returns its number.</summary>
+    Public Function NewDevice(ByVal name As String) As Integer
+        Return CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", name))
+    End Function
+
     ''' <summary>Closes the test's dashboard; its grid's refresh timer, which runs on until the program ends, is stopped first.</summary>
     Public Sub CloseDashboard()
         DashboardForm.DashboardGridControl.DoAutomaticRefresh = False

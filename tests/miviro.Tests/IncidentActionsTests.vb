@@ -82,7 +82,7 @@ Public Class IncidentActionsTests
     Public Sub DashboardOpensANewIncidentOnceForADeviceAndClassification()
         LoggedIn.AsUser()
         Dim host = Unique("host"), cls = Unique("class")
-        ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0)", host)
+        NewDevice(host)
         ReadBack("INSERT INTO Classifications_type (cname, Severity, Deleted, IsEventNumber, IncidentNumber) VALUES (@p0, 0, 0, 0, 0)", cls)
         DashboardForm = New DashboardPage
         Try

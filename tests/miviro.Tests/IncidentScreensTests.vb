@@ -174,7 +174,7 @@ Public Class IncidentScreensTests
                 Dim numbers = {oldName, taken, className}.Select(Function(name) CInt(ReadBack("INSERT INTO Classifications_type (cname, description, severity, deleted, iseventnumber, incidentnumber) VALUES (@p0, '', 0, 0, 0, 0); SELECT SCOPE_IDENTITY()", name))).ToList()
                 Dim text = Unique("overheat")
                 Dim incident = NewIncident(text), other = NewIncident(Unique("other"))
-                Dim device = CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
+                Dim device = NewDevice(Unique("host"))
                 ReadBack("UPDATE Incidents SET Host_number = @p3, Class_number = @p1, Class_Name = @p2, AlertMax = 0 WHERE Number = @p0", incident, numbers(0), oldName, device)
                 ReadBack("UPDATE Incidents SET Host_number = @p0, Class_number = @p1 WHERE Number = @p2", device, numbers(1), other)
                 Dim screen = Open(Of IncidentsControl)("IncidentManagementTree", "Incidents")

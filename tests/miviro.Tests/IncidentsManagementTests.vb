@@ -22,8 +22,8 @@ Public Class IncidentsManagementTests
     <Fact>
     Public Sub ADeviceAWorkflowUsesIsNotDeleted()
         LoggedIn.AsUser()
-        Dim free = CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
-        Dim used = CInt(ReadBack("INSERT INTO Hosts (Hname, Deleted, DeviceType, Site) VALUES (@p0, 0, 0, 0); SELECT SCOPE_IDENTITY()", Unique("host")))
+        Dim free = NewDevice(Unique("host"))
+        Dim used = NewDevice(Unique("host"))
         Dim workflow = Unique("wf")
         ReadBack("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, @p1, 0, 0, 0)", workflow,
                "<SequentialWorkflowActivity xmlns:ns0=""clr-namespace:ActivityLibrary;Assembly=ActivityLibrary"" xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/workflow""><ns0:RunCommand HostId=""" & used & """ /></SequentialWorkflowActivity>")
