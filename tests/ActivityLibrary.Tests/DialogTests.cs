@@ -9,6 +9,10 @@ using System.Workflow.ComponentModel.Design;
 using ActivityLibrary;
 using Xunit;
 
+// Mono's WinForms and libgdiplus crash natively ("double free or corruption") when the dialog and view
+// tests build controls on two threads at once: they run one after another.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 // Opens an activity's settings dialog the way the designer does (a double click on the activity in
 // the workflow view), fills it and presses OK from a timer while the dialog runs.
 public class DialogTests
