@@ -35,6 +35,9 @@ Module ServiceTimers
             For Each name As String In System.Configuration.ConfigurationManager.AppSettings
                 If settings.GetValue(name) Is Nothing Then settings.SetValue(name, System.Configuration.ConfigurationManager.AppSettings(name))
             Next
+            ' Written out now: Mono gives the module's own opening of the key (with a trailing backslash) a handle
+            ' of its own, which reads the values from the disk.
+            settings.Flush()
         Next
         Dim product As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik")
         If product.GetValue("InstallationPath") Is Nothing Then product.SetValue("InstallationPath", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c))

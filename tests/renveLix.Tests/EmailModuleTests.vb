@@ -36,7 +36,7 @@ Public Class EmailModuleTests
     End Function
 
     Private Shared Function Delivered(ByVal user As String, ByVal subject As String) As String
-        Dim box As String = "/tmp/brilavik-mail/mail/" & user & "/Maildir/new"
+        Dim box As String = If(Environment.GetEnvironmentVariable("MAILSERVER_ROOT"), "/tmp/brilavik-mail") & "/mail/" & user & "/Maildir/new"
         If Not Directory.Exists(box) Then Return Nothing
         Return Directory.GetFiles(box).Select(Function(f) File.ReadAllText(f)).FirstOrDefault(Function(m) m.Contains(subject))
     End Function
@@ -146,16 +146,16 @@ Public Class EmailModuleTests
 End Class
 
 ''' <summary>
-''' The engine's side (tests/Shared/EngineSide.vb): starts the module's host with the e-mail registry
-''' settings, opens the module through 048 and inits it.
+''' The engine's side (tests/Shared/EngineSide.vb): seeds the e-mail registry settings as the service's
+''' start does (the ports from this project's app.config), starts the module's host, opens the module
+''' through 048 and inits it.
 ''' </summary>
 Partial Public Class EngineSide
 
     Public Sub New()
         Dim settings As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\brilaVik Email Server")
-        settings.SetValue("SMTPPort", "2525")
-        settings.SetValue("POPPort", "1110")
         settings.SetValue("RestrictedEmails", New String() {"blocked@localhost = ""spam source"""}, RegistryValueKind.MultiString)
+        renveLix.SeedSettings("SOFTWARE\brilaVik\brilaVik Email Server")
         renveLix.renveLix.regis()
         renveLix.AsynchronousSocketListener.StartListening()
         Open("11101", New Dictionary(Of String, String) From {
