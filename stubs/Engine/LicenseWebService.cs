@@ -41,7 +41,8 @@ namespace EngineStandIn
 
         static void Answer(HttpListenerContext context)
         {
-            using (new StreamReader(context.Request.InputStream)) { }
+            // read to its end: the next request on a kept-alive connection starts after it
+            using (StreamReader request = new StreamReader(context.Request.InputStream)) request.ReadToEnd();
             string operation = (context.Request.Headers["SOAPAction"] ?? "").Trim('"');
             operation = operation.Substring(operation.LastIndexOf('/') + 1);
             string body = operation == ""
