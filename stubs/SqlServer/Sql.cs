@@ -247,8 +247,8 @@ namespace SqlServerStandIn
                 if (!l && i > 0 && o[i - 1].Kind == TK.Op && o[i - 1].Text == ")")
                 {
                     int d = 0, j = i - 1;
-                    for (; j >= 0; j--) { if (o[j].Text == ")" && o[j].Kind == TK.Op) d++; else if (o[j].Text == "(" && o[j].Kind == TK.Op) { d--; if (d == 0) break; } }
-                    l = j > 0 && o[j - 1].IsText;
+                    for (; j >= 0; j--) { if (o[j].Text == ")" && o[j].Kind == TK.Op) d++; else if (o[j].Text == "(" && o[j].Kind == TK.Op) { d--; if (d == 0) break; } else if (d == 1 && o[j].Kind == TK.Op && o[j].Text == "||") l = true; }
+                    l = l || j > 0 && o[j - 1].IsText;
                 }
                 if (l || r) o[i] = new Tok(TK.Op, "||") { };
             }

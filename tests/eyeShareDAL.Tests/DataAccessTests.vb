@@ -190,4 +190,14 @@ Public Class DataAccessTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub JoinsTextColumnsWithAConditionalText()
+        Dim db = DashboardDataProvider.GetDashBoardData()
+        Dim h As New Host With {.Hname = "web", .IPAddress = "127.0.0.1", .Deleted = 0}
+        db.Hosts.InsertOnSubmit(h)
+        db.SubmitChanges()
+        Dim label = DashboardDataProvider.GetDashBoardData().Hosts.Where(Function(x) x.Hnumber = h.Hnumber).Select(Function(x) x.Hname & " " & x.IPAddress & If(x.Deleted = 1, " (deleted)", "")).Single()
+        Assert.Equal("web 127.0.0.1", label)
+    End Sub
+
 End Class
