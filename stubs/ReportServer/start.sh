@@ -1,4 +1,4 @@
-#!/bin/sh
+#!/usr/bin/env bash
 # Starts the report server's stand-in (stubs/ReportServer, not part of the product) in the background,
 # after the SQL Server stand-in, unless port 11082 already answers; waits until it does. Uses the built out/.
 here=$(cd "$(dirname "$0")" && pwd)
