@@ -8,6 +8,8 @@ using System.Web.UI;
 using System.Web.UI.Design;
 using System.Web.UI.WebControls;
 
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("SyncfusionWebUIWebControlsGridGr.Tests")]
+
 namespace Syncfusion.Web.UI.WebControls.Shared
 {
     public static class Utilities
@@ -18,10 +20,10 @@ namespace Syncfusion.Web.UI.WebControls.Shared
 
         /// <summary>
         /// Runs the code of this application domain without the security permission, as a partially trusted
-        /// host does. Mono does not enforce code access security, so a host that runs the code so (a test) says
-        /// it here; the licence check itself still refuses.
+        /// host does. Mono does not enforce code access security, so a host that runs the code so says it here.
+        /// Only the grid's test assembly sees it, so no page or site skips the licence check, which still refuses.
         /// </summary>
-        public static void RunPartiallyTrusted() { partiallyTrusted = true; }
+        internal static void RunPartiallyTrusted() { partiallyTrusted = true; }
 
         /// <summary>True where the code runs with the rights to read its licence.</summary>
         public static bool IsSecurityPermissionAvailable()
