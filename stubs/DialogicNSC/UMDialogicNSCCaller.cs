@@ -24,7 +24,6 @@ namespace DialogicNSC
   public static unsafe class NativeDialogicNSC
   {
     private delegate void IntCallback(int value);
-    private delegate void TextCallback(char* text);
 
     private static readonly ConcurrentDictionary<IntPtr, ManualResetEvent> s_Stop = new ConcurrentDictionary<IntPtr, ManualResetEvent>();
 
@@ -150,7 +149,7 @@ namespace DialogicNSC
       {
         if (stop.WaitOne(noInputTimeout)) return;
         char empty = '\0';
-        Marshal.GetDelegateForFunctionPointer(p->OnRecognitionCompleted, typeof(TextCallback)).DynamicInvoke(System.Reflection.Pointer.Box(&empty, typeof(char*)));
+        ((delegate* unmanaged[Stdcall]<char*, void>)p->OnRecognitionCompleted)(&empty);
       });
     }
   }

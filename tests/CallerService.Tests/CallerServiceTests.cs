@@ -229,5 +229,19 @@ namespace CallerService.Tests
             engine.Caller.Init(init);
             Assert.Equal("1 removed", engine.Caller.TerminateCallsByWorkflowId(0));
         }
+
+        [Fact]
+        public void NscSpeechRecognitionEndsWithNoTextWhenNoOneSpeaks()
+        {
+            var host = new DialogicNSC.DialogicNSCCallHost(8, false, null, null);
+            var heard = new System.Collections.Concurrent.BlockingCollection<string>();
+            host.RecognizeSpeechEnded += (s, e) => heard.Add(e.EventDetails);
+            var caller = new DialogicNSC.ManagedDialogicNSCCaller(9);
+            caller.SetOwner(host);
+            caller.ExecuteAction(new RecognizeSpeechAction(null, new RecognitionParameters(200, 0, 0, 0, 0, 0), TimeSpan.FromSeconds(10)));
+            Assert.True(heard.TryTake(out string text, 5000));
+            Assert.Equal("", text);
+            caller.Dispose();
+        }
     }
 }
