@@ -3,12 +3,14 @@
 // contract to the console, the web sites and the settings readers, and the ModuleService contract to
 // the alert tools that Init a message, on one net.tcp address from app.config. Configuration comes from
 // its settings; data answers are read and written in the product database; reload calls are accepted;
-// a workflow run is recorded, not executed; every licence operation refuses.
+// a workflow run is recorded, not executed; a command run goes to the executor module, its answer to
+// ExecutionLog; every licence operation refuses.
 using System;
 using System.Collections.Generic;
 using System.Configuration;
 using System.Data;
 using System.ServiceModel;
+using System.Threading;
 using ModuleComm.Commons.DataContracts;
 using ModuleComm.Commons.ServiceContracts;
 
@@ -21,6 +23,7 @@ namespace EngineStandIn
         readonly DateTime started = DateTime.Now;
         readonly Dictionary<string, DateTime> dashboardPolls = new Dictionary<string, DateTime>();
         readonly ModuleLinks modules;
+        static int lines;
 
         public EngineServer(ModuleLinks modules)
         {
@@ -388,17 +391,45 @@ namespace EngineStandIn
 
         public bool RunCommand(int CommandNumber, string EventNumber)
         {
-            // handed to the executor module (type 10)
-            DataTable command = Db.Query("SELECT Name, Commandrun, CommandParameters, DeviceNumber FROM TBL_Commands WHERE Number = @p0", CommandNumber);
+            // handed to the executor module (type 10): Body the function it runs, Subject its parameters as
+            // "name<Value>value" pairs joined by "<CBCRLF>": the device's address, the command's administrator
+            // and password, then the command's own parameters
+            DataTable command = Db.Query("SELECT c.Commandrun, c.CommandParameters, c.Administrator, c.Password, h.IPAddress, h.hname FROM TBL_Commands c LEFT JOIN hosts h ON h.hnumber = c.DeviceNumber WHERE c.Number = @p0", CommandNumber);
             if (command.Rows.Count == 0)
                 return false;
+            DataRow row = command.Rows[0];
+            string password = row["Password"].ToString();
+            try
+            {
+                password = new EyeShare_Encr.EyeShare_Encr().Deco(password, 0);
+            }
+            catch (Exception)
+            {
+            }
             SerializableDictionary message = new SerializableDictionary();
-            message["Subject"] = command.Rows[0][0].ToString();
-            message["Body"] = (command.Rows[0][1] + " " + command.Rows[0][2]).Trim();
-            message["DeviceNumber"] = command.Rows[0][3].ToString();
+            message["Body"] = row["Commandrun"].ToString();
+            message["Subject"] = "HostName<Value>" + (row["IPAddress"].ToString() != "" ? row["IPAddress"] : row["hname"]) + "<CBCRLF>UserName<Value>" + row["Administrator"]
+                + "<CBCRLF>Password<Value>" + password + "<CBCRLF>" + row["CommandParameters"];
+            message["CommandNumber"] = CommandNumber.ToString();
             message["EventNumber"] = EventNumber ?? "";
+            message["LineNumber"] = Interlocked.Increment(ref lines).ToString();
+            message["TimeoutDate"] = DateTime.Now.AddHours(1).ToString();
             modules.SendToType(10, message);
             return true;
+        }
+
+        /// <summary>
+        /// A module's answer; the executor's result of a command run goes to ExecutionLog, where the console waits for it
+        /// (a text file's lines as text, anything else as the module gives it)
+        /// </summary>
+        public static void Answered(Dictionary<string, string> answer)
+        {
+            string result;
+            if (!answer.ContainsKey("CommandNumber") || !answer.TryGetValue("ReplayMode", out result) || result != "ExecutorResults")
+                return;
+            if (!answer.TryGetValue("ExecutionResultPlain", out result))
+                answer.TryGetValue("ExecutionResult", out result);
+            ADResult(Db.Int(answer["CommandNumber"]), answer["EventNumber"], result);
         }
 
         #endregion

@@ -263,6 +263,7 @@ namespace EngineStandIn
             string number;
             message.TryGetValue("ModuleNumber", out number);
             Record("in", Db.Int(number), message);
+            EngineServer.Answered(message);
         }
 
         static void Record(string direction, int module, Dictionary<string, string> message)

@@ -1,14 +1,14 @@
 Imports Xunit
 
 ' Commands (workflow tools): the commands grid and its Commands dialog; Run saves the command, hands it to the engine
-' and waits for the result the engine puts in ExecutionLog (here written by the test in the engine's place, since the
-' engine stand-in does not run commands).
+' and waits for the result the engine puts in ExecutionLog, once the remote-execution module 017 ran it.
 Public Class CommandsTests
 
-    Private Shared Function Fill(ByVal name As String, ByVal path As String, ByVal device As String) As Action(Of Commands)
+    Private Shared Function Fill(ByVal name As String, ByVal path As String, ByVal device As String, Optional ByVal parameters As String = "") As Action(Of Commands)
         Return Sub(d)
                    d.TextBox1.Text = name
                    d.TextBox3.Text = path
+                   d.TextBox4.Text = parameters
                    d.DeviceCB.Text = device
                    d.OKBtn.PerformClick()
                    If d.Visible Then d.CancelBtn.PerformClick()
@@ -20,34 +20,58 @@ Public Class CommandsTests
         LoggedIn.AsUser()
         Dim name = Unique("cmd"), host = Unique("host")
         Dim device = NewDevice(host)
+        ReadBack("UPDATE Hosts SET IPAddress = '127.0.0.1' WHERE Hnumber = @p0", device)
+        Dim file = IO.Path.GetTempFileName(), lines = "disk C: 12% free" & vbCrLf & "disk D: 80% free" & vbCrLf
+        IO.File.WriteAllText(file, lines)
         Dim screen = Open(Of CommandsControl)("WorkflowDesignerTree", "Commands")
 
-        Assert.Empty(WithDialog(Fill(name, "hostname", host), Sub() Click(screen, "Newbtn")))
+        ' the command is one of 017's functions, its parameters as 017 reads them
+        Assert.Empty(WithDialog(Fill(name, "ReadFile", host, "Path<Value>" & file), Sub() Click(screen, "Newbtn")))
         Dim number = CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))
         Assert.Equal(device, CInt(ReadBack("SELECT DeviceNumber FROM TBL_Commands WHERE Number = @p0", number)))
 
-        ' Run from the dialog: the engine gets the command; its result, once in ExecutionLog, replaces "Executing...".
+        ' 017 started as its README says, and linked by the engine through its modules row
+        Dim start As New ProcessStartInfo("mono", "welveVel.exe") With {.UseShellExecute = False,
+            .WorkingDirectory = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))}
+        start.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim executor = Process.Start(start)
         Dim shownResult As String = Nothing
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    Dim waiting = Application.OpenForms.OfType(Of Notification)().FirstOrDefault(Function(n) n.Visible)
-                                    If waiting Is Nothing Then Return
-                                    If waiting.OKButton.Visible Then
-                                        shownResult = waiting.Label1.Text
-                                        waiting.OKButton.PerformClick()
-                                    ElseIf waiting.Label1.Text = "Executing..." AndAlso CInt(ReadBack("SELECT COUNT(*) FROM ExecutionLog WHERE Commandnumber = @p0", number)) = 0 Then
-                                        Dim sent = CStr(ReadBack("SELECT Params FROM engine_messages WHERE Direction = 'out' AND Subject = @p0 ORDER BY Number DESC", name))
-                                        Dim stamp = sent.Split(ControlChars.Lf).First(Function(l) l.StartsWith("EventNumber=")).Substring(12)
-                                        ReadBack("INSERT INTO ExecutionLog (Commandnumber, Eventnumber, Date, Result) VALUES (@p0, @p1, @p2, '$%^host1$%^')", number, stamp, Now)
-                                    End If
-                                End Sub
-        answer.Start()
-        Dim dialog As New Commands(number, True)
-        dialog.Show()
-        dialog.UltraButton2.PerformClick()
-        answer.Stop()
-        dialog.Close()
-        Assert.Equal("host1", shownResult)
+        Try
+            For i = 1 To 100
+                Try
+                    Using New Net.Sockets.TcpClient("127.0.0.1", 11006)
+                    End Using
+                    Exit For
+                Catch ex As Net.Sockets.SocketException
+                    Threading.Thread.Sleep(300)
+                End Try
+            Next
+            Server.LoadModule(CInt(ReadBack("SELECT Mnumber FROM Modules WHERE Mtype = 10 AND Deleted = 0")), Nothing)
+
+            ' Run from the dialog: the engine has 017 run the command; its result, once in ExecutionLog, replaces
+            ' "Executing..." (a minute late, the wait is cancelled, as a user would, and the test fails)
+            Dim late = Now.AddMinutes(1)
+            Dim answer As New Timer With {.Interval = 100}
+            AddHandler answer.Tick, Sub()
+                                        Dim waiting = Application.OpenForms.OfType(Of Notification)().FirstOrDefault(Function(n) n.Visible)
+                                        If waiting Is Nothing Then Return
+                                        If waiting.OKButton.Visible Then
+                                            shownResult = waiting.Label1.Text
+                                            waiting.OKButton.PerformClick()
+                                        ElseIf Now > late Then
+                                            waiting.CancelButton.PerformClick()
+                                        End If
+                                    End Sub
+            answer.Start()
+            Dim dialog As New Commands(number, True)
+            dialog.Show()
+            dialog.UltraButton2.PerformClick()
+            answer.Stop()
+            dialog.Close()
+        Finally
+            executor.Kill()
+        End Try
+        Assert.Equal(lines, shownResult)
     End Sub
 
     <Fact>
