@@ -160,7 +160,15 @@ namespace EngineStandIn
 
         public bool NewMessage(int DestinationType, int CommType, string Message, int TemplateNumber)
         {
-            // "sender<VBCRLF>recipient number<VBCRLF>subject<VBCRLF>body"; 6 a user, 7 a group
+            return NewMessage(DestinationType, CommType, Message, TemplateNumber, "", 60);
+        }
+
+        /// <summary>
+        /// "sender&lt;VBCRLF&gt;recipient number&lt;VBCRLF&gt;subject&lt;VBCRLF&gt;body"; 6 a user, 7 a group; the
+        /// message is of that event, and its acknowledgement awaited so many minutes
+        /// </summary>
+        bool NewMessage(int DestinationType, int CommType, string Message, int TemplateNumber, string eventNumber, int minutes)
+        {
             string[] parts = Message.Split(new[] { "<VBCRLF>" }, StringSplitOptions.None);
             if (parts.Length < 4)
                 return false;
@@ -183,7 +191,17 @@ namespace EngineStandIn
                 message["TemplateNumber"] = TemplateNumber.ToString();
                 // what the modules read: the user's SMS length, and until when the engine waits for the acknowledgement
                 message["SMSLength"] = Db.Int(user[4]) > 0 ? user[4].ToString() : "160";
-                message["TimeoutDate"] = DateTime.Now.AddHours(1).ToString();
+                message["TimeoutDate"] = DateTime.Now.AddMinutes(minutes).ToString();
+                // what 017 and the IM client 042 read: the line the answers come back on, the user, the event, the
+                // seconds an answer is awaited, that none is asked for (no answer keys), and no spelled text or sound file
+                message["LineNumber"] = Interlocked.Increment(ref lines).ToString();
+                message["ObjectNumber"] = user["unumber"].ToString();
+                message["EventNumber"] = eventNumber;
+                message["Timeout"] = (minutes * 60).ToString();
+                message["RespondRequired"] = "0";
+                message["ResponseKeys"] = "";
+                message["Spelled"] = "";
+                message["FileName"] = "";
                 modules.Send(CommType, message);
             }
             return users.Rows.Count > 0;
@@ -252,7 +270,7 @@ namespace EngineStandIn
             Touch("CurrentAssignObject = @p0, CurrentAssignStatus = 0, ", new List<int> { IncidentNumber }, UserNumber);
             DataTable incident = Db.Query("SELECT theevent FROM Incidents WHERE Number = @p0", IncidentNumber);
             string text = incident.Rows.Count > 0 ? incident.Rows[0][0].ToString() : "";
-            NewMessage(6, CommType, LoggedInUser + "<VBCRLF>" + UserNumber + "<VBCRLF>Incident " + IncidentNumber + " is assigned to you<VBCRLF>" + text, TemplateNumber);
+            NewMessage(6, CommType, LoggedInUser + "<VBCRLF>" + UserNumber + "<VBCRLF>Incident " + IncidentNumber + " is assigned to you<VBCRLF>" + text, TemplateNumber, EventNumber, ExpireTime);
             return true;
         }
 

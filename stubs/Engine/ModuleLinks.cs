@@ -27,7 +27,7 @@ namespace EngineStandIn
     [CallbackBehavior(ConcurrencyMode = ConcurrencyMode.Multiple, UseSynchronizationContext = false)]
     public partial class ModuleLinks : EngineCallback, IEngineCallerContract
     {
-        const int CallerType = 3;
+        const int CallerType = 3, ImType = 4;
 
         class Link
         {
@@ -218,7 +218,7 @@ namespace EngineStandIn
         }
 
         /// <summary>
-        /// to the module of that number, or for the dashboard's e-mail, SMS and phone-call codes to the
+        /// to the module of that number, or for the dashboard's e-mail, SMS, phone-call and IM codes to the
         /// first such module
         /// </summary>
         public void Send(int commType, SerializableDictionary message)
@@ -229,7 +229,7 @@ namespace EngineStandIn
             if (link != null && link.Status.Up)
                 Send(link, message);
             else
-                SendToType(commType == 999991 ? 1 : commType == 999992 ? 2 : commType == 999993 ? CallerType : commType, message);
+                SendToType(commType == 999991 ? 1 : commType == 999992 ? 2 : commType == 999993 ? CallerType : commType == 999994 ? ImType : commType, message);
         }
 
         public void SendToType(int type, SerializableDictionary message)

@@ -1,65 +1,102 @@
+Imports System.Data.SqlClient
 Imports System.IO
+Imports System.ServiceModel
 Imports System.Windows.Forms
 Imports Microsoft.Win32
 Imports ModuleComm.Commons.DataContracts
+Imports ModuleComm.Commons.ServiceContracts
 Imports Syncfusion.Windows.Forms.Grid
 Imports Xunit
 
 ''' <summary>
 ''' The IM client's window (Form1) in the test process, under a display, with its settings in a folder of
-''' its own and its module service on the test's port; the engine's side pushes an alert through 048.
+''' its own and its module service on the test's port; the engine's side pushes an alert through 048, or
+''' the engine stand-in sends a message.
 ''' </summary>
 Public Class ImClientTests
+    Implements IDisposable
 
-    <Fact>
-    Public Sub PushedAlertShowsInTheGridAndItsAcceptGoesBack()
+    Private ReadOnly product As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\eyeShare")
+    Private ReadOnly installed As Object = product.GetValue("InstallationPath")
+    Private ReadOnly form As eyeShareIM.Form1
+    Private ReadOnly grid As GridControl
+
+    Public Sub New()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "eyeshareim-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(folder, "eyeShare IM"))
         File.WriteAllText(Path.Combine(folder, "eyeShare IM", "Conf.ini"), "PopUP = 0" & vbCrLf & "SoundAlert = 0" & vbCrLf & "MessageTimeout = 120" & vbCrLf & "HistoryRecords = 100" & vbCrLf & "AcceptPopUP = 0" & vbCrLf)
-        Dim product As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\eyeShare")
-        Dim installed As Object = product.GetValue("InstallationPath")
         product.SetValue("InstallationPath", folder)
-        Dim form As New eyeShareIM.Form1
-        Try
-            form.Show()
-            Dim engine As New EngineSide
-            engine.Module.DoAction(New SerializableDictionary From {
-                {"Body", "Disk full on SRV3"}, {"RespondRequired", "1"}, {"Tag", "(#31#)"}, {"EventNumber", "E-31"},
-                {"LineNumber", "31"}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
-                {"ResponseKeys", "Response<VBCRLF>Decline"}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
-            Dim grid As GridControl = form.Controls.Find("GridControl1", True)(0)
-            Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV3"))
-            Assert.Equal("Waiting For Response", grid(1, 3).CellValue)
-            Assert.True(Until(Function() engine.Sent("AlertSent", "31").Length > 0))
+        form = New eyeShareIM.Form1
+        form.Show()
+        grid = form.Controls.Find("GridControl1", True)(0)
+    End Sub
 
-            grid.Selections.Add(GridRangeInfo.Row(1))
-            DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton").PerformClick()
-            Assert.Equal("Response", grid(1, 3).CellValue)
-            Assert.True(Until(Function() engine.Sent("SendingToServer", "31").Length > 0))
-            Assert.Equal("(#31#)", engine.Sent("SendingToServer", "31").Single()("Tag"))
+    Public Sub Dispose() Implements IDisposable.Dispose
+        form.Close()
+        If installed IsNot Nothing Then product.SetValue("InstallationPath", installed)
+    End Sub
 
-            ' While the engine refuses, the acknowledgement is tried again at each tick and the window goes on.
-            engine.Answer = "busy"
-            engine.Module.DoAction(New SerializableDictionary From {
-                {"Body", "Service down on SRV4"}, {"RespondRequired", "0"}, {"Tag", "(#32#)"}, {"EventNumber", "E-32"},
-                {"LineNumber", "32"}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
-                {"ResponseKeys", ""}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
-            Assert.True(Until(Function() engine.Sent("AlertSent", "32").Length >= 2))
-            Assert.Equal("Service down on SRV4", grid(1, 2).CellValue)
-        Finally
-            form.Close()
-            If installed IsNot Nothing Then product.SetValue("InstallationPath", installed)
-        End Try
+    <Fact>
+    Public Sub PushedAlertShowsInTheGridAndItsAcceptGoesBack()
+        Dim engine As New EngineSide
+        engine.Module.DoAction(New SerializableDictionary From {
+            {"Body", "Disk full on SRV3"}, {"RespondRequired", "1"}, {"Tag", "(#31#)"}, {"EventNumber", "E-31"},
+            {"LineNumber", "31"}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
+            {"ResponseKeys", "Response<VBCRLF>Decline"}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+        Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV3"))
+        Assert.Equal("Waiting For Response", grid(1, 3).CellValue)
+        Assert.True(Until(Function() engine.Sent("AlertSent", "31").Length > 0))
+
+        grid.Selections.Add(GridRangeInfo.Row(1))
+        DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton").PerformClick()
+        Assert.Equal("Response", grid(1, 3).CellValue)
+        Assert.True(Until(Function() engine.Sent("SendingToServer", "31").Length > 0))
+        Assert.Equal("(#31#)", engine.Sent("SendingToServer", "31").Single()("Tag"))
+
+        ' While the engine refuses, the acknowledgement is tried again at each tick and the window goes on.
+        engine.Answer = "busy"
+        engine.Module.DoAction(New SerializableDictionary From {
+            {"Body", "Service down on SRV4"}, {"RespondRequired", "0"}, {"Tag", "(#32#)"}, {"EventNumber", "E-32"},
+            {"LineNumber", "32"}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
+            {"ResponseKeys", ""}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+        Assert.True(Until(Function() engine.Sent("AlertSent", "32").Length >= 2))
+        Assert.Equal("Service down on SRV4", grid(1, 2).CellValue)
+    End Sub
+
+    <Fact>
+    Public Sub TheEnginesMessageShowsInTheGrid()
+        ' the console's New Message to the Admin by IM (999994), through the engine stand-in and the IM client's
+        ' modules row (db/042_eyeShareIM.sql), pointed for the test at the test's port
+        Dim engine As EngineService = New ChannelFactory(Of EngineService)(New NetTcpBinding(SecurityMode.None), "net.tcp://127.0.0.1:11000/").CreateChannel()
+        Using db As New SqlConnection(engine.GetConnectionString()), port As New SqlCommand("UPDATE Modules SET Mport = @p0 WHERE Mtype = 4 AND Mport = @p1", db)
+            db.Open()
+            port.Parameters.AddWithValue("@p0", "11108")
+            port.Parameters.AddWithValue("@p1", "11008")
+            Assert.Equal(1, port.ExecuteNonQuery())
+            Dim number As Integer = New SqlCommand("SELECT Mnumber FROM Modules WHERE Mport = '11108'", db).ExecuteScalar()
+            Try
+                ' linked once the window listens
+                Assert.True(Until(Function() engine.LoadModule(number) AndAlso engine.GetModuleStatus(number) = 1, 1000))
+                Assert.True(engine.NewMessage(6, 999994, "Admin@Dashboard<VBCRLF>1<VBCRLF>Disk full<VBCRLF>Disk full on SRV5", 0))
+                Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV5"))
+                Assert.Equal("No Response Required", grid(1, 3).CellValue)
+            Finally
+                port.Parameters("@p0").Value = "11008"
+                port.Parameters("@p1").Value = "11108"
+                port.ExecuteNonQuery()
+                engine.LoadModule(number)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>
-    ''' Runs the window's timers until done holds, at most 30 seconds.
+    ''' Runs the window's timers until done holds (asked every so many milliseconds), at most 30 seconds.
     ''' </summary>
-    Private Shared Function Until(ByVal done As Func(Of Boolean)) As Boolean
+    Private Shared Function Until(ByVal done As Func(Of Boolean), Optional ByVal every As Integer = 50) As Boolean
         Dim deadline As Date = Now.AddSeconds(30)
         While Not done() AndAlso Now < deadline
             Application.DoEvents()
-            Threading.Thread.Sleep(50)
+            Threading.Thread.Sleep(every)
         End While
         Return done()
     End Function
