@@ -236,6 +236,7 @@ Public Class SelectWorkflowTemplate
         Using dc = eyeShareDAL.DashboardDataProvider.GetDashBoardData
             Dim arow As Plan = (From Itemtosearch As Plan In dc.Plans Where Itemtosearch.Pnumber = GridRowObject.ObjectRecord).Single
             SelecetedTemplate = arow.Xoml
+            TemplateNumber = arow.Pnumber
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End Using
