@@ -1,7 +1,14 @@
 -- The product database: the rows the programs need to start.
-INSERT INTO dbo.Accounts (Uname, FName, LName, Email, Pnumber1, Pnumber2, Descp, Role, Password1, Deleted, Modulenumber, Getalerts, Site, DashboardMode)
-VALUES ('Admin', 'Admin', '', '', '', '', 'Administrator', 1, '', 0, 1, 0, 1, 0);
-INSERT INTO dbo.Sites ([Name], [Description], Status, TimeZone) VALUES ('Default', 'Default site', 1, 'UTC');
+INSERT INTO dbo.Accounts (Uname, FName, LName, Email, Pnumber1, Pnumber2, Descp, Role, Password1, Deleted, Modulenumber, Getalerts, Site, DashboardMode, Office, SMSLength)
+VALUES ('Admin', 'Admin', '', '', '', '', 'Administrator', 1, '', 0, 1, 0, 0, 0, '', 0);
+-- The default site is number 0, active (status 0), under the name the console accepts for site 0.
+SET IDENTITY_INSERT dbo.Sites ON;
+INSERT INTO dbo.Sites (Number, [Name], [Description], Status, TimeZone) VALUES (0, 'Default Site', 'Default site', 0, 'UTC');
+SET IDENTITY_INSERT dbo.Sites OFF;
+-- The platforms the device dialog offers, numbered as it numbers them (Windows 0, Unix 1).
+SET IDENTITY_INSERT dbo.TBL_OperatingSystems ON;
+INSERT INTO dbo.TBL_OperatingSystems (ID, OSName) VALUES (0, 'Windows'), (1, 'Unix');
+SET IDENTITY_INSERT dbo.TBL_OperatingSystems OFF;
 INSERT INTO dbo.settings (Settings_level, AlertWithSolution, EmailCurrentEscalation, EmailFutureEscalation, EmailPreviousEscalation, SMSCurrentEscalation, VoiceCurrentEscalation,
     IncidentsRefresh, EmailRespondRequired, Services, enable_sut_logs, AlertTimes, AlertMinutes, AlertSuccess, AlertMax, AlertIfResponded, AlertAllReceptions, SolutionRequest, ResetAfter, ResetAfterMinutes)
 VALUES (1, 0, 1, 0, 0, 1, 1, 0, 0, 1, 0, 3, 5, 1, 3, 0, 0, 0, 0, 60);

@@ -251,4 +251,13 @@ public class MainPageTests
         Assert.Contains("eyeShare GSM Error", browser.Page);
         Assert.Contains("does not exist", browser.Page);
     }
+
+    [Fact]
+    public void ShowsTheAdministratorsProfileAsAFreshInstallSeedsIt()
+    {
+        // The password the console's first login gives the administrator.
+        GsmDatabase.Scalar("UPDATE dbo.Accounts SET Password1 = @p0 WHERE Unumber = 1", new eyeShare_Encr.eyeShare_Encr().ComputeHash("Admin", "SHA512", null));
+        Browser browser = new Browser(Prefix).SignIn("Admin", "Admin").PostBack("tbNavigation$tbNavigation", "1");
+        Assert.Equal("Default Site", browser.Fields()["ucUserDetails$txtSite"]);
+    }
 }
