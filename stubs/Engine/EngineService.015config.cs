@@ -18,7 +18,7 @@ namespace EngineStandIn
             var settings = new Dictionary<string, string>();
             foreach (DataRow row in Db.Query("SELECT Name, Value FROM tbl_settings WHERE Name LIKE 'ActiveDirectory%'").Rows)
                 settings[(string)row["Name"]] = row["Value"] as string ?? "";
-            settings["ActiveDirectoryPassword"] = new EyeShare_Encr.EyeShare_Encr().Deco(settings["ActiveDirectoryPassword"], 0);
+            settings["ActiveDirectoryPassword"] = ModuleLinks.Deco(settings["ActiveDirectoryPassword"]);
             return settings;
         }
 

@@ -6,6 +6,8 @@ using System;
 using System.Collections.Generic;
 using System.Configuration;
 using System.Data;
+using System.Reflection;
+using System.Runtime.Serialization;
 using System.ServiceModel;
 using System.Text;
 using System.Threading;
@@ -159,6 +161,18 @@ namespace EngineStandIn
         }
 
         /// <summary>
+        /// 044's decoding without building its class, a WinForms control that needs a display (the engine runs
+        /// without one): 044's Decor with the values its fields start with
+        /// </summary>
+        internal static string Deco(string text)
+        {
+            Type encr = typeof(EyeShare_Encr.EyeShare_Encr);
+            object unbuilt = FormatterServices.GetUninitializedObject(encr);
+            GC.SuppressFinalize(unbuilt);
+            return (string)encr.GetMethod("Decor", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(unbuilt, new object[] { text, "<pass-phrase>", "<salt-value>", "SHA1", 2, "@1B2c3D4e5F6g7H8", 256 });
+        }
+
+        /// <summary>
         /// the module's row under its column names and under the names the modules read
         /// </summary>
         static Dictionary<string, string> Settings(DataRow module)
@@ -169,7 +183,7 @@ namespace EngineStandIn
             string password = module["poppass"].ToString();
             try
             {
-                password = new EyeShare_Encr.EyeShare_Encr().Deco(password, 0);
+                password = Deco(password);
             }
             catch (Exception)
             {
