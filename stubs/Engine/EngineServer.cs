@@ -419,7 +419,7 @@ namespace EngineStandIn
             string password = row["Password"].ToString();
             try
             {
-                password = new EyeShare_Encr.EyeShare_Encr().Deco(password, 0);
+                password = ModuleLinks.Deco(password);
             }
             catch (Exception)
             {
