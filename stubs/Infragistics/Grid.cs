@@ -665,7 +665,7 @@ namespace Infragistics.Win.UltraWinGrid
             get { return selectedRow == null ? null : Cell(selectedRow, ValueMember); }
             set { SelectedRow = Rows.FirstOrDefault(r => Equals(Convert.ToString(Cell(r, ValueMember)), Convert.ToString(value))); }
         }
-        public override string Text { get { return selectedRow == null ? box.Text : Convert.ToString(Cell(selectedRow, DisplayMember)); } set { box.Text = value; } }
+        public override string Text { get { return selectedRow == null || box.DropDownStyle == ComboBoxStyle.DropDown ? box.Text : Convert.ToString(Cell(selectedRow, DisplayMember)); } set { box.Text = value; } }
         class Item { public UltraGridRow Row; public string Text; public override string ToString() { return Text; } }
         protected override void OnModelReset()
         {

@@ -57,4 +57,20 @@ Public Class LoginTests
         Assert.Contains("127.0.0.1", connectionstring)
     End Sub
 
+    ' The page offers the last address used, as its Load binds and selects it; one typed over it is the one the login
+    ' tries (this machine's 127.0.0.2, where the engine does not answer).
+    <Fact>
+    Public Sub TheTypedServerAddressIsTheOneTried()
+        eyeShareServerIP = ""
+        engineInstance = Nothing
+        Dim page As New LoginPage
+        page.cbServerIP.DataSource = New Specialized.StringCollection From {"127.0.0.1"}
+        page.cbServerIP.DataBind()
+        page.cbServerIP.SelectedRow = page.cbServerIP.Rows(0)
+        page.cbServerIP.Text = "127.0.0.2"
+        page.UltraTextEditor2.Text = "Admin"
+        Notifications.Answered(AddressOf page.clicklogin)
+        Assert.Equal("127.0.0.2", eyeShareServerIP)
+    End Sub
+
 End Class
