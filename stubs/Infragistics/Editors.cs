@@ -110,7 +110,6 @@ namespace Infragistics.Win.UltraWinEditors
         public UltraComboEditor()
         {
             valueList.ValueListItems.ListChanged += (s, e) => Refill();
-            base.DropDownStyle = ComboBoxStyle.DropDownList;
             ButtonsRight = new EditorButtonsCollection(b => Controls.Add(b.CreateButton(Click_)));
             ButtonsLeft = new EditorButtonsCollection(b => { Controls.Add(b.CreateButton(Click_)); b.Button.Dock = DockStyle.Left; });
         }
@@ -147,6 +146,8 @@ namespace Infragistics.Win.UltraWinEditors
         object dataSource;
         /// <summary>The list to fill the items from, through DisplayMember and ValueMember.</summary>
         public new object DataSource { get { return dataSource; } set { dataSource = value; DataBind(); } }
+        public new string DisplayMember { get { return base.DisplayMember; } set { base.DisplayMember = value; DataBind(); } }
+        public new string ValueMember { get { return base.ValueMember; } set { base.ValueMember = value; DataBind(); } }
         public void DataBind()
         {
             if (dataSource == null) return;

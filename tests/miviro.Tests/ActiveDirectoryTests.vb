@@ -40,9 +40,8 @@ Public Class ActiveDirectoryTests
             Assert.Equal({"OU=North,OU=Sales,DC=example,DC=local", "OU=Sales,DC=example,DC=local", "OU=Support,DC=example,DC=local"},
                          settings.UltraComboEditor1.Items.Cast(Of Object)().Select(Function(i) i.ToString()).OrderBy(Function(i) i))
 
-            ' the unit's name typed (the real editor is editable: it suggests and appends as one types)
-            settings.UltraComboEditor1.DropDownStyle = Infragistics.Win.DropDownStyle.DropDown
-            settings.UltraComboEditor1.Text = "OU=Sales,DC=example,DC=local"
+            ' the unit picked from the list
+            settings.UltraComboEditor1.SelectedIndex = settings.UltraComboEditor1.FindStringExact("OU=Sales,DC=example,DC=local")
             settings.AddBtn.PerformClick()
             Assert.Equal({"OU=Sales,DC=example,DC=local"}, settings.ListBox2.Items.Cast(Of String)())
             shown.Clear()
