@@ -5,6 +5,9 @@ using ActivityLibraryUserControls;
 using Infragistics.Win.UltraWinEditors;
 using Xunit;
 
+// Mono's WinForms crashes natively when the picker and code editor tests build controls on two threads at once.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 // The site and user pickers of the activity dialogs (FormNewIncident, FormAssignSite) over the SQL Server stand-in:
 // an item is picked by the name it shows and gives its number.
 public class PickerTests
