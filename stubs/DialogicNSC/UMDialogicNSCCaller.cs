@@ -1,13 +1,16 @@
 // Stand-in for the native half of DialogicNSCCaller.dll (the C++ caller over the Dialogic NSC
 // board, which is missing and needs the board). One caller per channel: a dial connects, a voice
-// file plays for the length its WAV header gives, a recording writes a mu-law WAV of the asked
-// length, a recognition hears no input; each ends through the callback the managed caller gave.
+// file plays for the length its WAV header gives, and after the first prompt of a call the far end
+// presses the digits of the appSetting "NSC.Digits"; a recording writes a mu-law WAV of the asked
+// length; a recognition hears the words of the appSetting "NSC.Words" (empty: no input). Each ends
+// through the callback the managed caller gave, a recognition before its call returns.
 global using static DialogicNSC.NativeDialogicNSC;
 
 namespace DialogicNSC
 {
   using System;
   using System.Collections.Concurrent;
+  using System.Configuration;
   using System.IO;
   using System.Linq;
   using System.Runtime.InteropServices;
@@ -18,6 +21,7 @@ namespace DialogicNSC
   {
     public int Channel;
     public int Connected;
+    public int DigitsPressed;
     public IntPtr OnDetectedUserResponse, OnCallConnected, OnCallDisConnected, OnVoiceStreamed, OnRecordVoiceEnded, OnCallInitiatedError, OnRecognitionCompleted;
   }
 
@@ -25,11 +29,18 @@ namespace DialogicNSC
   {
     private delegate void IntCallback(int value);
 
+    private const int DigitMilliseconds = 300;
+
     private static readonly ConcurrentDictionary<IntPtr, ManualResetEvent> s_Stop = new ConcurrentDictionary<IntPtr, ManualResetEvent>();
 
     private static void Raise(IntPtr callback, int value)
     {
       Marshal.GetDelegateForFunctionPointer(callback, typeof(IntCallback)).DynamicInvoke(value);
+    }
+
+    private static string Setting(string name)
+    {
+      return ConfigurationManager.AppSettings["NSC." + name] ?? string.Empty;
     }
 
     private static ManualResetEvent Stop(UMDialogicNSCCaller* p)
@@ -98,7 +109,14 @@ namespace DialogicNSC
       Later(() =>
       {
         while (WaitHandle.WaitAny(new WaitHandle[] { stop, play }, length) == WaitHandle.WaitTimeout && infinite) { }
-        if (p->Connected == 1) Raise(p->OnVoiceStreamed, 0);
+        if (p->Connected != 1) return;
+        Raise(p->OnVoiceStreamed, 0);
+        if (p->DigitsPressed++ > 0) return;
+        foreach (char digit in Setting("Digits"))
+        {
+          if (stop.WaitOne(DigitMilliseconds)) return;
+          Raise(p->OnDetectedUserResponse, digit);
+        }
       });
     }
 
@@ -140,17 +158,15 @@ namespace DialogicNSC
     }
 
     /// <summary>
-    /// No one speaks on this line: after the no-input time the recognition ends with no text.
+    /// The far end says the configured words; with none, the recognition ends after the no-input
+    /// time with no text. The call returns once the recognition has ended.
     /// </summary>
     public static void RecognizeSpeech(UMDialogicNSCCaller* p, ushort noInputTimeout)
     {
-      var stop = Stop(p);
-      Later(() =>
-      {
-        if (stop.WaitOne(noInputTimeout)) return;
-        char empty = '\0';
-        ((delegate* unmanaged[Stdcall]<char*, void>)p->OnRecognitionCompleted)(&empty);
-      });
+      string words = Setting("Words");
+      if (Stop(p).WaitOne(words.Length == 0 ? noInputTimeout : 0)) return;
+      fixed (char* text = words)
+        ((delegate* unmanaged[Stdcall]<char*, void>)p->OnRecognitionCompleted)(text);
     }
   }
 }

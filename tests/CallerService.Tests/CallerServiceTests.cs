@@ -85,11 +85,11 @@ namespace CallerService.Tests
             };
         }
 
-        static Engine InitEngine()
+        static Engine InitEngine(string modem = "0")
         {
             var engine = new Engine();
             var init = new InitData();
-            init.SetDictionary(Settings());
+            init.SetDictionary(Settings(modem: modem));
             Assert.Equal("7", engine.Caller.Init(init)["ModuleNumber"]);
             return engine;
         }
@@ -170,20 +170,19 @@ namespace CallerService.Tests
         }
 
         [Fact]
-        public void NscModemCallConnectsPlaysAndHangsUp()
+        public void NscModemCallConnectsPlaysCollectsDigitsAndHangsUp()
         {
-            var engine = new Engine();
-            var init = new InitData();
-            init.SetDictionary(Settings(modem: "1"));
-            engine.Caller.Init(init);
+            var engine = InitEngine("1");
             Assert.Equal("DialogicNSCCallManager", CallerServiceHost.manager.GetType().Name);
             engine.Caller.MakeCall(Dial("5550100", 61, 17));
             var session = engine.WaitFor(Of<DialActionResult>(61)).AttachedCallSession;
             engine.Caller.AddCallerActions(new List<CallerAction>
             {
                 new PlayAudioAction(session, Prompt, false, true, TimeSpan.FromSeconds(10)),
+                new GetDTMFAction(session, "0123456789", GetDTMFAction.ETerminationType.NumberOfDigits, 2, "", false, TimeSpan.FromSeconds(10)),
                 new DisconnectAction(session, TimeSpan.FromSeconds(10)),
             });
+            Assert.Equal("12", engine.WaitFor(Of<GetDTMFActionResult>(61)).CollectedDigits);
             Assert.Equal(ECallStatus.Finished, engine.WaitFor(Of<DisconnectActionResult>(61)).AttachedCallSession.CallStatus);
             Assert.Contains("completed PlayAudioActionResult", engine.Snapshot());
         }
@@ -231,17 +230,18 @@ namespace CallerService.Tests
         }
 
         [Fact]
-        public void NscSpeechRecognitionEndsWithNoTextWhenNoOneSpeaks()
+        public void NscSpeechRecognitionReportsTheWordsHeard()
         {
-            var host = new DialogicNSC.DialogicNSCCallHost(8, false, null, null);
-            var heard = new System.Collections.Concurrent.BlockingCollection<string>();
-            host.RecognizeSpeechEnded += (s, e) => heard.Add(e.EventDetails);
-            var caller = new DialogicNSC.ManagedDialogicNSCCaller(9);
-            caller.SetOwner(host);
-            caller.ExecuteAction(new RecognizeSpeechAction(null, new RecognitionParameters(200, 0, 0, 0, 0, 0), TimeSpan.FromSeconds(10)));
-            Assert.True(heard.TryTake(out string text, 5000));
-            Assert.Equal("", text);
-            caller.Dispose();
+            var engine = InitEngine("1");
+            engine.Caller.MakeCall(Dial("5550100", 71, 18));
+            var session = engine.WaitFor(Of<DialActionResult>(71)).AttachedCallSession;
+            engine.Caller.AddCallerActions(new List<CallerAction>
+            {
+                new RecognizeSpeechAction(session, new RecognitionParameters(200, 0, 0, 0, 0, 0), TimeSpan.FromSeconds(10)),
+                new DisconnectAction(session, TimeSpan.FromSeconds(10)),
+            });
+            Assert.Equal("yes", engine.WaitFor(Of<RecognizeSpeechActionResult>(71)).RecognitionResult);
+            engine.WaitFor(Of<DisconnectActionResult>(71));
         }
     }
 }
