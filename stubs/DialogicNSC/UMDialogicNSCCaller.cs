@@ -85,6 +85,7 @@ namespace DialogicNSC
     public static void DialPhoneDialogicNSC(UMDialogicNSCCaller* p, sbyte* number)
     {
       var stop = Stop(p);
+      p->DigitsPressed = 0;
       Later(() =>
       {
         if (stop.WaitOne(300)) return;
