@@ -193,13 +193,14 @@ namespace EngineStandIn
                 message["SMSLength"] = Db.Int(user[4]) > 0 ? user[4].ToString() : "160";
                 message["TimeoutDate"] = DateTime.Now.AddMinutes(minutes).ToString();
                 // what 017 and the IM client 042 read: the line the answers come back on, the user, the event, the
-                // seconds an answer is awaited, that none is asked for (no answer keys), and no spelled text or sound file
+                // seconds an answer is awaited, that an event's message asks for one (Respond or Decline: 042 reads ""
+                // as one blank key and offers no button), and no spelled text or sound file
                 message["LineNumber"] = Interlocked.Increment(ref lines).ToString();
                 message["ObjectNumber"] = user["unumber"].ToString();
                 message["EventNumber"] = eventNumber;
                 message["Timeout"] = (minutes * 60).ToString();
-                message["RespondRequired"] = "0";
-                message["ResponseKeys"] = "";
+                message["RespondRequired"] = eventNumber != "" ? "1" : "0";
+                message["ResponseKeys"] = eventNumber != "" ? "Response<VBCRLF>Decline" : "";
                 message["Spelled"] = "";
                 message["FileName"] = "";
                 modules.Send(CommType, message);

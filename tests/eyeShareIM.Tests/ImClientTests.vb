@@ -80,6 +80,20 @@ Public Class ImClientTests
                 Assert.True(engine.NewMessage(6, 999994, "Admin@Dashboard<VBCRLF>1<VBCRLF>Disk full<VBCRLF>Disk full on SRV5", 0))
                 Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV5"))
                 Assert.Equal("No Response Required", grid(1, 3).CellValue)
+
+                ' an incident assigned to the Admin by IM waits for an answer; Respond sends it to the engine
+                Assert.True(engine.NewIncident("Disk full on SRV6"))
+                Dim incident As Integer = New SqlCommand("SELECT MAX(Number) FROM Incidents", db).ExecuteScalar()
+                Assert.True(engine.AssignTo(incident, 1, 999994, 1, "E-" & incident, 5, 0))
+                Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV6"))
+                Assert.Equal("Waiting For Response", grid(1, 3).CellValue)
+                grid.Selections.Add(GridRangeInfo.Row(1))
+                Dim respond As ToolStripItem = DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton")
+                Assert.True(respond.Enabled)
+                respond.PerformClick()
+                Dim answers As New SqlCommand("SELECT COUNT(*) FROM engine_messages WHERE Direction = 'in' AND ReplayMode = 'SendingToServer' AND Params LIKE @p0", db)
+                answers.Parameters.AddWithValue("@p0", "%EventNumber=E-" & incident & vbLf & "%")
+                Assert.True(Until(Function() answers.ExecuteScalar() = 1))
             Finally
                 port.Parameters("@p0").Value = "11008"
                 port.Parameters("@p1").Value = "11108"
