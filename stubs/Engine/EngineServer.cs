@@ -9,6 +9,7 @@ using System;
 using System.Collections.Generic;
 using System.Configuration;
 using System.Data;
+using System.IO;
 using System.ServiceModel;
 using System.Threading;
 using ModuleComm.Commons.DataContracts;
@@ -439,16 +440,36 @@ namespace EngineStandIn
 
         /// <summary>
         /// A module's answer; the executor's result of a command run goes to ExecutionLog, where the console waits for it
-        /// (a text file's lines as text, anything else as the module gives it)
+        /// (a text file's lines as text, a result set's rows as lines of text, anything else as the module gives it)
         /// </summary>
         public static void Answered(Dictionary<string, string> answer)
         {
             string result;
             if (!answer.ContainsKey("CommandNumber") || !answer.TryGetValue("ReplayMode", out result) || result != "ExecutorResults")
                 return;
-            if (!answer.TryGetValue("ExecutionResultPlain", out result))
-                answer.TryGetValue("ExecutionResult", out result);
+            if (!answer.TryGetValue("ExecutionResultPlain", out result) && answer.TryGetValue("ExecutionResult", out result))
+                result = Rows(result);
             ADResult(Db.Int(answer["CommandNumber"]), answer["EventNumber"], result);
+        }
+
+        /// <summary>
+        /// a table written with its schema (017's "resultSet"): one line a row, its values joined by ", "; other text as it is
+        /// </summary>
+        static string Rows(string result)
+        {
+            DataTable set = new DataTable();
+            try
+            {
+                set.ReadXml(new StringReader(result));
+            }
+            catch (Exception)
+            {
+                return result;
+            }
+            List<string> rows = new List<string>();
+            foreach (DataRow row in set.Rows)
+                rows.Add(string.Join(", ", row.ItemArray));
+            return string.Join("\r\n", rows);
         }
 
         #endregion

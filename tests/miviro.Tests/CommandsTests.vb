@@ -29,7 +29,25 @@ Public Class CommandsTests
         Assert.Empty(WithDialog(Fill(name, "ReadFile", host, "Path<Value>" & file), Sub() Click(screen, "Newbtn")))
         Dim number = CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))
         Assert.Equal(device, CInt(ReadBack("SELECT DeviceNumber FROM TBL_Commands WHERE Number = @p0", number)))
+        Assert.Equal(lines, Shown(number))
+    End Sub
 
+    <Fact>
+    Public Sub AResultSetShowsAsText()
+        ' 017 answers WriteFile with a result set, here its Error row: a folder can't be written as a file
+        LoggedIn.AsUser()
+        Dim name = Unique("cmd"), host = Unique("host"), folder = IO.Path.GetTempPath()
+        ReadBack("UPDATE Hosts SET IPAddress = '127.0.0.1' WHERE Hnumber = @p0", NewDevice(host))
+        Dim screen = Open(Of CommandsControl)("WorkflowDesignerTree", "Commands")
+        Assert.Empty(WithDialog(Fill(name, "WriteFile", host, "Path<Value>" & folder & "<CBCRLF>Value<Value>x"), Sub() Click(screen, "Newbtn")))
+        Dim failure = Assert.ThrowsAny(Of Exception)(Sub() IO.File.WriteAllText(folder, "x")).Message
+        Assert.Equal(failure, Shown(CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))))
+    End Sub
+
+    ''' <summary>
+    ''' Runs the command from its Commands dialog and gives the result the console shows.
+    ''' </summary>
+    Private Shared Function Shown(ByVal number As Integer) As String
         ' 017 started as its README says, and linked by the engine through its modules row
         Dim start As New ProcessStartInfo("mono", "welveVel.exe") With {.UseShellExecute = False,
             .WorkingDirectory = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))}
@@ -71,8 +89,8 @@ Public Class CommandsTests
         Finally
             executor.Kill()
         End Try
-        Assert.Equal(lines, shownResult)
-    End Sub
+        Return shownResult
+    End Function
 
     <Fact>
     Public Sub ACommandNeedsANameOfItsOwnAndAPath()
