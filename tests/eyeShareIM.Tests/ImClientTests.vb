@@ -77,11 +77,15 @@ Public Class ImClientTests
             Try
                 ' linked once the window listens
                 Assert.True(Until(Function() engine.LoadModule(number) AndAlso engine.GetModuleStatus(number) = 1, 1000))
+                Dim receipts As New SqlCommand("SELECT COUNT(*) FROM engine_messages WHERE ReplayMode = 'AlertSent'", db)
+                Dim received As Integer = receipts.ExecuteScalar()
                 Assert.True(engine.NewMessage(6, 999994, "Admin@Dashboard<VBCRLF>1<VBCRLF>Disk full<VBCRLF>Disk full on SRV5", 0))
                 Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV5"))
                 Assert.Equal("No Response Required", grid(1, 3).CellValue)
 
-                ' an incident assigned to the Admin by IM waits for an answer; Respond sends it to the engine
+                ' an incident assigned to the Admin by IM waits for an answer; Respond sends it to the engine (sent once
+                ' the first message's receipt is in: a call to the module crossing the module's call can hang on Mono)
+                Assert.True(Until(Function() receipts.ExecuteScalar() > received))
                 Assert.True(engine.NewIncident("Disk full on SRV6"))
                 Dim incident As Integer = New SqlCommand("SELECT MAX(Number) FROM Incidents", db).ExecuteScalar()
                 Assert.True(engine.AssignTo(incident, 1, 999994, 1, "E-" & incident, 5, 0))
