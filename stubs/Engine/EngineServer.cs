@@ -9,6 +9,7 @@ using System;
 using System.Collections.Generic;
 using System.Configuration;
 using System.Data;
+using System.IO;
 using System.ServiceModel;
 using System.Threading;
 using ModuleComm.Commons.DataContracts;
@@ -193,13 +194,14 @@ namespace EngineStandIn
                 message["SMSLength"] = Db.Int(user[4]) > 0 ? user[4].ToString() : "160";
                 message["TimeoutDate"] = DateTime.Now.AddMinutes(minutes).ToString();
                 // what 017 and the IM client 042 read: the line the answers come back on, the user, the event, the
-                // seconds an answer is awaited, that none is asked for (no answer keys), and no spelled text or sound file
+                // seconds an answer is awaited, that an event's message asks for one (Respond or Decline: 042 reads ""
+                // as one blank key and offers no button), and no spelled text or sound file
                 message["LineNumber"] = Interlocked.Increment(ref lines).ToString();
                 message["ObjectNumber"] = user["unumber"].ToString();
                 message["EventNumber"] = eventNumber;
                 message["Timeout"] = (minutes * 60).ToString();
-                message["RespondRequired"] = "0";
-                message["ResponseKeys"] = "";
+                message["RespondRequired"] = eventNumber != "" ? "1" : "0";
+                message["ResponseKeys"] = eventNumber != "" ? "Response<VBCRLF>Decline" : "";
                 message["Spelled"] = "";
                 message["FileName"] = "";
                 modules.Send(CommType, message);
@@ -438,16 +440,36 @@ namespace EngineStandIn
 
         /// <summary>
         /// A module's answer; the executor's result of a command run goes to ExecutionLog, where the console waits for it
-        /// (a text file's lines as text, anything else as the module gives it)
+        /// (a text file's lines as text, a result set's rows as lines of text, anything else as the module gives it)
         /// </summary>
         public static void Answered(Dictionary<string, string> answer)
         {
             string result;
             if (!answer.ContainsKey("CommandNumber") || !answer.TryGetValue("ReplayMode", out result) || result != "ExecutorResults")
                 return;
-            if (!answer.TryGetValue("ExecutionResultPlain", out result))
-                answer.TryGetValue("ExecutionResult", out result);
+            if (!answer.TryGetValue("ExecutionResultPlain", out result) && answer.TryGetValue("ExecutionResult", out result))
+                result = Rows(result);
             ADResult(Db.Int(answer["CommandNumber"]), answer["EventNumber"], result);
+        }
+
+        /// <summary>
+        /// a table written with its schema (017's "resultSet"): one line a row, its values joined by ", "; other text as it is
+        /// </summary>
+        static string Rows(string result)
+        {
+            DataTable set = new DataTable();
+            try
+            {
+                set.ReadXml(new StringReader(result));
+            }
+            catch (Exception)
+            {
+                return result;
+            }
+            List<string> rows = new List<string>();
+            foreach (DataRow row in set.Rows)
+                rows.Add(string.Join(", ", row.ItemArray));
+            return string.Join("\r\n", rows);
         }
 
         #endregion
