@@ -176,6 +176,7 @@ namespace EngineStandIn
                 ? "SELECT a.unumber, a.email, a.Pnumber2, a.Pnumber1, a.SMSLength FROM accounts a, Users_Groups_Array g WHERE g.unumber = a.unumber AND g.ugnumber = @p0 AND a.deleted = 0"
                 : "SELECT unumber, email, Pnumber2, Pnumber1, SMSLength FROM accounts WHERE unumber = @p0 AND deleted = 0";
             DataTable users = Db.Query(sql, Db.Int(parts[1]));
+            bool sent = users.Rows.Count > 0;
             foreach (DataRow user in users.Rows)
             {
                 SerializableDictionary message = new SerializableDictionary();
@@ -202,9 +203,9 @@ namespace EngineStandIn
                 message["ResponseKeys"] = "";
                 message["Spelled"] = "";
                 message["FileName"] = "";
-                modules.Send(CommType, message);
+                sent = modules.Send(CommType, message) && sent;
             }
-            return users.Rows.Count > 0;
+            return sent;
         }
 
         #endregion
@@ -432,8 +433,7 @@ namespace EngineStandIn
             message["EventNumber"] = EventNumber ?? "";
             message["LineNumber"] = Interlocked.Increment(ref lines).ToString();
             message["TimeoutDate"] = DateTime.Now.AddHours(1).ToString();
-            modules.SendToType(10, message);
-            return true;
+            return modules.SendToType(10, message);
         }
 
         /// <summary>

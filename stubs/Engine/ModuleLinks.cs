@@ -232,29 +232,38 @@ namespace EngineStandIn
         }
 
         /// <summary>
-        /// to the module of that number, or for the dashboard's e-mail, SMS, phone-call and IM codes to the
-        /// first such module
+        /// to the first module of the type the console names: its channel (e-mail 1, SMS 2, phone call 3, IM 4), or
+        /// the dashboard's e-mail, SMS, phone-call and IM codes; false when no such module is up
         /// </summary>
-        public void Send(int commType, SerializableDictionary message)
+        public bool Send(int commType, SerializableDictionary message)
         {
-            Link link;
-            lock (links)
-                links.TryGetValue(commType, out link);
-            if (link != null && link.Status.Up)
-                Send(link, message);
-            else
-                SendToType(commType == 999991 ? 1 : commType == 999992 ? 2 : commType == 999993 ? CallerType : commType == 999994 ? ImType : commType, message);
+            return SendToType(commType == 999991 ? 1 : commType == 999992 ? 2 : commType == 999993 ? CallerType : commType == 999994 ? ImType : commType, message);
         }
 
-        public void SendToType(int type, SerializableDictionary message)
+        /// <summary>
+        /// a module started since the last check is linked at once (the modules rows again) and tried then
+        /// </summary>
+        public bool SendToType(int type, SerializableDictionary message)
+        {
+            if (SendToUp(type, message))
+                return true;
+            lock (checking)
+                LoadAll();
+            if (SendToUp(type, message))
+                return true;
+            Record("out", 0, message);
+            return false;
+        }
+
+        bool SendToUp(int type, SerializableDictionary message)
         {
             foreach (Link link in Current())
                 if (link.Type == type && link.Status.Up)
                 {
                     Send(link, message);
-                    return;
+                    return link.Status.Up;
                 }
-            Record("out", 0, message);
+            return false;
         }
 
         void Send(Link link, SerializableDictionary message)

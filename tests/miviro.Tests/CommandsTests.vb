@@ -30,7 +30,7 @@ Public Class CommandsTests
         Dim number = CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))
         Assert.Equal(device, CInt(ReadBack("SELECT DeviceNumber FROM TBL_Commands WHERE Number = @p0", number)))
 
-        ' 017 started as its README says, and linked by the engine through its modules row
+        ' 017 started as its README says; the engine links it through its modules row when the command comes
         Dim start As New ProcessStartInfo("mono", "welveVel.exe") With {.UseShellExecute = False,
             .WorkingDirectory = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
@@ -46,7 +46,6 @@ Public Class CommandsTests
                     Threading.Thread.Sleep(300)
                 End Try
             Next
-            Server.LoadModule(CInt(ReadBack("SELECT Mnumber FROM Modules WHERE Mtype = 10 AND Deleted = 0")), Nothing)
 
             ' Run from the dialog: the engine has 017 run the command; its result, once in ExecutionLog, replaces
             ' "Executing..." (a minute late, the wait is cancelled, as a user would, and the test fails)

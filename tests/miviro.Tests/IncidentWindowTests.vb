@@ -145,7 +145,8 @@ Public Class IncidentWindowTests
                                                           d.BodyTb.Text = body
                                                           d.OKBtn.PerformClick()
                                                       End Sub, Sub() DashboardForm.BtnMessage.PerformClick())
-            Assert.Equal({"Message body is missing"}, messages)
+            ' no IM client is up: the engine records the message and answers false
+            Assert.Equal({"Message body is missing", "Unable to send new message"}, messages)
             Assert.Equal(LoggedInUserName & "@Dashboard", ReadBack("SELECT MsgFrom FROM engine_messages WHERE Direction = 'out' AND Body = @p0", body))
         Finally
             CloseDashboard()

@@ -1,10 +1,13 @@
 Imports System.Collections.Concurrent
 Imports System.Collections.Generic
 Imports System.Diagnostics
+Imports System.Data.SqlClient
 Imports System.IO
+Imports System.ServiceModel
 Imports System.Threading
 Imports Microsoft.Win32
 Imports ModuleComm.Commons.DataContracts
+Imports ModuleComm.Commons.ServiceContracts
 Imports Xunit
 
 ''' <summary>
@@ -181,6 +184,50 @@ Public Class SmsServerTests
         Dim tries As Integer = sms.Received.Where(held).Count()
         Thread.Sleep(3000)
         Assert.Equal(tries + 1, sms.Received.Where(held).Count())
+    End Sub
+
+    <Fact>
+    Public Sub AnIncidentAssignedBySmsReachesTheSmsServerNotModuleTwo()
+        ' The console's Assign To by SMS (its channel 2, a module type) through the engine stand-in, while 017, module 2 of
+        ' db/, is up and linked; the SMS row (db/041_torleRio.sql) pointed for the test at the tests' server.
+        Dim engine As EngineService = New ChannelFactory(Of EngineService)(New NetTcpBinding(SecurityMode.None), "net.tcp://127.0.0.1:11000/").CreateChannel()
+        Dim start As New ProcessStartInfo("mono", "welveVel.exe") With {.WorkingDirectory = Path.Combine(SmsServerFixture.Root, "out"), .UseShellExecute = False}
+        start.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim executor As Process = Process.Start(start)
+        Using db As New SqlConnection(engine.GetConnectionString()), port As New SqlCommand("UPDATE Modules SET Mport = @p0 WHERE Mtype = 2 AND Mport = @p1", db)
+            db.Open()
+            port.Parameters.AddWithValue("@p0", "11141")
+            port.Parameters.AddWithValue("@p1", "11041")
+            Assert.Equal(1, port.ExecuteNonQuery())
+            Dim executorRow As Integer = New SqlCommand("SELECT Mnumber FROM Modules WHERE Mtype = 10 AND Deleted = 0", db).ExecuteScalar()
+            Try
+                Dim deadline As Date = Now.AddSeconds(30)
+                While Not (engine.LoadModule(executorRow) AndAlso engine.GetModuleStatus(executorRow) = 1) AndAlso Now < deadline
+                    Thread.Sleep(300)
+                End While
+                Dim text As String = "raid degraded " & Guid.NewGuid().ToString("N").Substring(0, 8)
+                engine.NewIncident(text)
+                Dim user As New SqlCommand("INSERT INTO accounts (uname, fname, lname, role, deleted, Pnumber2) VALUES (@p0, 'Sam', 'Lee', 2, 0, '0541239876'); SELECT SCOPE_IDENTITY()", db)
+                user.Parameters.AddWithValue("@p0", text)
+                Dim incident As New SqlCommand("SELECT Number FROM Incidents WHERE theevent = @p0", db)
+                incident.Parameters.AddWithValue("@p0", text)
+                Assert.True(engine.AssignTo(incident.ExecuteScalar(), user.ExecuteScalar(), 2, 1, "", 5, 0))
+                deadline = Now.AddSeconds(90)
+                While Not LastSent().Contains("""text"": """ & text) AndAlso Now < deadline
+                    Thread.Sleep(300)
+                End While
+                Assert.Contains("""number"": ""0541239876"", ""text"": """ & text, LastSent())
+            Finally
+                port.Parameters("@p0").Value = "11041"
+                port.Parameters("@p1").Value = "11141"
+                port.ExecuteNonQuery()
+                executor.Kill()
+                executor.WaitForExit()
+                engine.LoadModule(executorRow)
+                engine.LoadModule(New SqlCommand("SELECT Mnumber FROM Modules WHERE Mtype = 2 AND Deleted = 0", db).ExecuteScalar())
+                sms.Connect()
+            End Try
+        End Using
     End Sub
 
     <Fact>
