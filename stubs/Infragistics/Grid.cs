@@ -308,11 +308,18 @@ namespace Infragistics.Win.UltraWinGrid
                 MultiSelect = true, AutoGenerateColumns = false, BackgroundColor = SystemColors.Window, ShowCellToolTips = true
             };
             Controls.Add(View);
-            View.CellValueNeeded += (s, e) => { var c = CellAt(e.RowIndex, e.ColumnIndex); if (c != null) e.Value = c.Value == DBNull.Value ? null : c.Value; };
+            // a cell's value is asked for once a paint (a data source without CacheData asks its owner at each read)
+            View.CellValueNeeded += (s, e) =>
+            {
+                var c = CellAt(e.RowIndex, e.ColumnIndex); if (c == null) return;
+                object v;
+                if (!View.Values.TryGetValue(c, out v)) { v = c.Value; View.Values[c] = v = v == DBNull.Value ? null : v; }
+                e.Value = v;
+            };
             View.CellValuePushed += (s, e) =>
             {
                 var c = CellAt(e.RowIndex, e.ColumnIndex); if (c == null) return;
-                c.Value = e.Value; CellChange?.Invoke(this, new CellEventArgs(c)); AfterCellUpdate?.Invoke(this, new CellEventArgs(c)); OnRowUpdated(c.Row);
+                View.Values.Remove(c); c.Value = e.Value; CellChange?.Invoke(this, new CellEventArgs(c)); AfterCellUpdate?.Invoke(this, new CellEventArgs(c)); OnRowUpdated(c.Row);
             };
             View.CellBeginEdit += (s, e) =>
             {
@@ -414,7 +421,7 @@ namespace Infragistics.Win.UltraWinGrid
             set { if (value != null) { ActiveRow = value.Row; } }
         }
 
-        UltraGridRow RowAt(int index) { return index >= 0 && index < Rows.Count ? Rows[index] : null; }
+        UltraGridRow RowAt(int index) { var list = Rows.List; return index >= 0 && index < list.Count ? list[index] : null; }
         UltraGridCell CellAt(int row, int col)
         {
             var r = RowAt(row);
@@ -477,6 +484,9 @@ namespace Infragistics.Win.UltraWinGrid
         protected override void OnModelReset()
         {
             if (IsUpdating || Disposing || IsDisposed) return;
+            // a reload on another thread (the owner's refresh timer) changes the view's rows on the UI thread, not under its paint
+            if (InvokeRequired) { BeginInvoke((Action)OnModelReset); return; }
+            View.Values.Clear();
             syncing = true;
             try
             {
@@ -613,7 +623,8 @@ namespace Infragistics.Win.UltraWinGrid
             public ScrollBar HorizontalBar { get { return HorizontalScrollBar; } }
             public ScrollBar VerticalBar { get { return VerticalScrollBar; } }
             internal bool Painting;
-            protected override void OnPaint(PaintEventArgs e) { Painting = true; try { base.OnPaint(e); } finally { Painting = false; } }
+            internal readonly Dictionary<UltraGridCell, object> Values = new Dictionary<UltraGridCell, object>(); // the cells' values of this paint
+            protected override void OnPaint(PaintEventArgs e) { Painting = true; Values.Clear(); try { base.OnPaint(e); } finally { Painting = false; } }
         }
     }
 

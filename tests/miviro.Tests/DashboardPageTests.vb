@@ -40,4 +40,33 @@ Public Class DashboardPageTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PaintsWhileADialogIsOpenOverItAndItsRefreshReloads()
+        LoggedIn.AsUser()
+        Dim number = NewIncident("fan failed " & Guid.NewGuid().ToString("N"))
+        Dim thrown As New List(Of String)
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(o, e) thrown.Add(e.Exception.ToString())
+        AddHandler Application.ThreadException, handler
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            ' while the dialog is open new incidents come, so each refresh (on the timer's thread) reloads the grid with more
+            ' rows; the grid behind the dialog is painted again and again meanwhile
+            WithDialog(Of TakeOwnership)(Sub(d)
+                                             For i = 1 To 200
+                                                 If i Mod 20 = 0 Then NewIncident("fan slow " & Guid.NewGuid().ToString("N"))
+                                                 Rows(DashboardForm.DashboardGridControl).Invalidate(True)
+                                                 Pump(50)
+                                             Next
+                                             d.UltraButton1.PerformClick()
+                                         End Sub, Sub() DashboardForm.DashboardGridControl.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().Single(Function(m) m.Text = "Take ownership").PerformClick())
+            Pump(3000)
+            Assert.Empty(thrown)
+        Finally
+            RemoveHandler Application.ThreadException, handler
+            CloseDashboard()
+        End Try
+    End Sub
+
 End Class
