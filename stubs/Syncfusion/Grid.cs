@@ -463,18 +463,19 @@ namespace Syncfusion.Windows.Forms.Grid
             int row, col;
             PointToRowCol(e.Location, out row, out col);
             if (row < 0 || col < 0) return;
-            var args = new GridCellClickEventArgs(row, col, e);
-            CellClick?.Invoke(this, args);
-            if (args.Cancel) return;
-            var style = this[row, col];
-            if (style.CellType == GridCellTypeName.PushButton && style.Enabled)
-                CellButtonClicked?.Invoke(this, new GridCellButtonClickedEventArgs(row, col, new GridCellButton(style.Description)));
+            // the clicked row is selected before the click is raised: 042 and 015's Rules read the selection in CellClick
             if (row > 0 && ListBoxSelectionMode != SelectionMode.None)
             {
                 if (ListBoxSelectionMode == SelectionMode.One || (ModifierKeys & Keys.Control) == 0) Selections.Ranges.Clear();
                 Selections.Ranges.Add(GridRangeInfo.Row(row));
                 OnSelectionChanged(GridRangeInfo.Row(row), GridSelectionReason.Mouse);
             }
+            var args = new GridCellClickEventArgs(row, col, e);
+            CellClick?.Invoke(this, args);
+            if (args.Cancel) return;
+            var style = this[row, col];
+            if (style.CellType == GridCellTypeName.PushButton && style.Enabled)
+                CellButtonClicked?.Invoke(this, new GridCellButtonClickedEventArgs(row, col, new GridCellButton(style.Description)));
         }
 
         protected override void OnMouseDoubleClick(MouseEventArgs e)

@@ -91,7 +91,9 @@ Public Class ImClientTests
                 Assert.True(engine.AssignTo(incident, 1, 999994, 1, "E-" & incident, 5, 0))
                 Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV6"))
                 Assert.Equal("Waiting For Response", grid(1, 3).CellValue)
-                grid.Selections.Add(GridRangeInfo.Row(1))
+                ' the user clicks the first message's row, then the assignment's
+                Click(2)
+                Click(1)
                 Dim respond As ToolStripItem = DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton")
                 Assert.True(respond.Enabled)
                 respond.PerformClick()
@@ -110,6 +112,18 @@ Public Class ImClientTests
     ''' <summary>
     ''' Runs the window's timers until done holds (asked every so many milliseconds), at most 30 seconds.
     ''' </summary>
+    Private Sub Click(ByVal row As Integer)
+        Dim x As Integer = grid.Width \ 2, r, c As Integer
+        For y As Integer = 0 To grid.Height
+            grid.PointToRowCol(New Drawing.Point(x, y), r, c)
+            If r = row AndAlso c >= 0 Then
+                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                Return
+            End If
+        Next
+        Throw New InvalidOperationException("row " & row & " is not shown")
+    End Sub
+
     Private Shared Function Until(ByVal done As Func(Of Boolean), Optional ByVal every As Integer = 50) As Boolean
         Dim deadline As Date = Now.AddSeconds(30)
         While Not done() AndAlso Now < deadline

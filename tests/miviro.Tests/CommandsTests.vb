@@ -87,6 +87,9 @@ Public Class CommandsTests
             dialog.Close()
         Finally
             executor.Kill()
+            executor.WaitForExit()
+            ' the console reloads the stopped module, so the engine lets go of its link and links the next 017 anew
+            Server.LoadModule(CInt(ReadBack("SELECT Mnumber FROM Modules WHERE Mtype = 10 AND Deleted = 0")), Nothing)
         End Try
         Return shownResult
     End Function
