@@ -45,7 +45,9 @@ Public Class ModulesTests
             Rows(screen).Controls.OfType(Of DataGridView)().Single().Refresh()
         Finally
             RemoveHandler source.CellDataRequested, count
+            ' its refresh stopped and another screen shown in its place, so that it doesn't go on painting through the later tests
             screen.DoAutomaticRefresh = False
+            CType(Public_Subs.Management.Controls.Find("ConfigurationTree", True)(0), Infragistics.Win.UltraWinTree.UltraTree).GetNodeByKey("Variables").Selected = True
         End Try
         ' each cell's value (the module's state and queues: calls to the engine) is asked for once
         Assert.Contains(asked.Keys, Function(k) k.EndsWith(" Isavailable"))
