@@ -112,6 +112,15 @@ Public Class ImClientTests
     ''' <summary>
     ''' Runs the window's timers until done holds (asked every so many milliseconds), at most 30 seconds.
     ''' </summary>
+    Private Shared Function Until(ByVal done As Func(Of Boolean), Optional ByVal every As Integer = 50) As Boolean
+        Dim deadline As Date = Now.AddSeconds(30)
+        While Not done() AndAlso Now < deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(every)
+        End While
+        Return done()
+    End Function
+
     Private Sub Click(ByVal row As Integer)
         Dim x As Integer = grid.Width \ 2, r, c As Integer
         For y As Integer = 0 To grid.Height
@@ -123,15 +132,6 @@ Public Class ImClientTests
         Next
         Throw New InvalidOperationException("row " & row & " is not shown")
     End Sub
-
-    Private Shared Function Until(ByVal done As Func(Of Boolean), Optional ByVal every As Integer = 50) As Boolean
-        Dim deadline As Date = Now.AddSeconds(30)
-        While Not done() AndAlso Now < deadline
-            Application.DoEvents()
-            Threading.Thread.Sleep(every)
-        End While
-        Return done()
-    End Function
 End Class
 
 ''' <summary>

@@ -88,4 +88,26 @@ Public Class ModulesConfigTests
         Assert.NotNull(Shown(screen, queue))
     End Sub
 
+    <Fact>
+    Public Sub TheModulesScreenAsksForEachCellOnceAPaint()
+        LoggedIn.AsUser()
+        Dim screen = Open(Of ModulesControl)("ConfigurationTree", "Modules")
+        Dim source = CType(Rows(screen).DataSource, Infragistics.Win.UltraWinDataSource.UltraDataSource)
+        Dim asked As New Dictionary(Of String, Integer)
+        Dim count As Infragistics.Win.UltraWinDataSource.CellDataRequestedEventHandler = Sub(o, e)
+                                                                                                Dim key = e.Row.Index & " " & e.Column.Key
+                                                                                                asked(key) = If(asked.ContainsKey(key), asked(key), 0) + 1
+                                                                                            End Sub
+        AddHandler source.CellDataRequested, count
+        Try
+            ' one paint of the grid's rows (the view underneath, a window of its own, paints at once)
+            Rows(screen).Controls.OfType(Of DataGridView)().Single().Refresh()
+        Finally
+            RemoveHandler source.CellDataRequested, count
+        End Try
+        ' each cell's value (the module's state and queues: calls to the engine) is asked for once
+        Assert.Contains(asked.Keys, Function(k) k.EndsWith(" Isavailable"))
+        Assert.All(asked.Values, Sub(n) Assert.Equal(1, n))
+    End Sub
+
 End Class
