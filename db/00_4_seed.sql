@@ -1,9 +1,10 @@
 -- The product database: the rows the programs need to start.
 INSERT INTO dbo.Accounts (Uname, FName, LName, Email, Pnumber1, Pnumber2, Descp, Role, Password1, Deleted, Modulenumber, Getalerts, Site, DashboardMode, Office, SMSLength)
 VALUES ('Admin', 'Admin', '', '', '', '', 'Administrator', 1, '', 0, 1, 0, 0, 0, '', 0);
--- The default site is number 0, active (status 0), under the name the console accepts for site 0.
+-- The default site is number 0, active (status 0), under the name the console accepts for site 0, in a zone
+-- of UTC's time that the site dialog's list (this system's zones) holds.
 SET IDENTITY_INSERT dbo.Sites ON;
-INSERT INTO dbo.Sites (Number, [Name], [Description], Status, TimeZone) VALUES (0, 'Default Site', 'Default site', 0, 'UTC');
+INSERT INTO dbo.Sites (Number, [Name], [Description], Status, TimeZone) VALUES (0, 'Default Site', 'Default site', 0, 'Africa/Abidjan');
 SET IDENTITY_INSERT dbo.Sites OFF;
 -- The platforms the device dialog offers, numbered as it numbers them (Windows 0, Unix 1).
 SET IDENTITY_INSERT dbo.TBL_OperatingSystems ON;

@@ -49,6 +49,19 @@ Public Class SitesTests
     End Sub
 
     <Fact>
+    Public Sub TheDefaultSiteIsEdited()
+        LoggedIn.AsUser()
+        Dim description = Unique("default")
+        Dim screen = Open(Of SitesControl)("ResourcesTree", "Sites")
+        SelectRow(screen, 0)
+        WithDialog(Of Sites)(Sub(d)
+                                 d.TextBox2.Text = description
+                                 d.OKBtn.PerformClick()
+                             End Sub, Sub() Click(screen, "EditBtn"))
+        Assert.Equal(description, ReadBack("SELECT Description FROM Sites WHERE Number = 0"))
+    End Sub
+
+    <Fact>
     Public Sub ASiteNeedsANameOfItsOwn()
         LoggedIn.AsUser()
         Dim name = Unique("site")
