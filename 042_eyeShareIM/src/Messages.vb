@@ -3,7 +3,7 @@ Public Class Messages
     Private Sub ButtonAdv2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdv2.Click
         ' Cancel reports 1 and leaves MyMessage as it was.
         questionvalue = 1
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Message_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -15,6 +15,6 @@ Public Class Messages
         questionvalue = 0
         ' Send reports 0 and hands the typed reply over through MyMessage.
         MyMessage = Me.TextBox1.Text
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

@@ -91,15 +91,31 @@ Public Class ImClientTests
                 Assert.True(engine.AssignTo(incident, 1, 999994, 1, "E-" & incident, 5, 0))
                 Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV6"))
                 Assert.Equal("Waiting For Response", grid(1, 3).CellValue)
-                ' the user clicks the first message's row, then the assignment's
+                ' a second one, once the first one's receipt is in
+                Assert.True(Until(Function() receipts.ExecuteScalar() > received + 1))
+                Assert.True(engine.NewIncident("Disk full on SRV7"))
+                Assert.True(engine.AssignTo(incident + 1, 1, 999994, 1, "E-" & (incident + 1), 5, 0))
+                Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV7"))
+                ' with the note popup on, as 042's Settings sets it, the user clicks the first message's row, then the
+                ' first assignment's, and responds with a note; the window is enabled again after the note dialog
+                Dim settings As Type = GetType(eyeShareIM.Form1).Assembly.GetType("eyeShareIM.PublicModule")
+                settings.GetField("acceptpopup").SetValue(Nothing, 1)
+                settings.GetField("declinepopup").SetValue(Nothing, 1)
+                Click(3)
                 Click(2)
+                Dim buttons As ToolStrip = form.Controls.Find("ToolStripEx1", True)(0)
+                Assert.True(buttons.Items("AcceptButton").Enabled)
+                Note("on my way")
+                buttons.Items("AcceptButton").PerformClick()
+                Assert.True(form.Enabled)
+                ' the second assignment is declined with a note
                 Click(1)
-                Dim respond As ToolStripItem = DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton")
-                Assert.True(respond.Enabled)
-                respond.PerformClick()
-                Dim answers As New SqlCommand("SELECT COUNT(*) FROM engine_messages WHERE Direction = 'in' AND ReplayMode = 'SendingToServer' AND Params LIKE @p0", db)
+                Note("busy")
+                buttons.Items("DeclineButton").PerformClick()
+                Dim answers As New SqlCommand("SELECT COUNT(*) FROM engine_messages WHERE Direction = 'in' AND ReplayMode = 'SendingToServer' AND ((Params LIKE @p0 AND Body = 'on my way') OR (Params LIKE @p1 AND Body = 'Decline busy'))", db)
                 answers.Parameters.AddWithValue("@p0", "%EventNumber=E-" & incident & vbLf & "%")
-                Assert.True(Until(Function() answers.ExecuteScalar() = 1))
+                answers.Parameters.AddWithValue("@p1", "%EventNumber=E-" & (incident + 1) & vbLf & "%")
+                Assert.True(Until(Function() answers.ExecuteScalar() = 2))
             Finally
                 port.Parameters("@p0").Value = "11008"
                 port.Parameters("@p1").Value = "11108"
@@ -120,6 +136,21 @@ Public Class ImClientTests
         End While
         Return done()
     End Function
+
+    ''' <summary>
+    ''' Types the note into the note dialog once it shows, and sends it.
+    ''' </summary>
+    Private Shared Sub Note(ByVal text As String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog As Form = Application.OpenForms.OfType(Of eyeShareIM.Messages)().FirstOrDefault()
+                                   If dialog Is Nothing Then Return
+                                   timer.Dispose()
+                                   dialog.Controls.Find("TextBox1", True)(0).Text = text
+                                   DirectCast(dialog.Controls.Find("ButtonAdv1", True)(0), Button).PerformClick()
+                               End Sub
+        timer.Start()
+    End Sub
 
     Private Sub Click(ByVal row As Integer)
         Dim x As Integer = grid.Width \ 2, r, c As Integer
