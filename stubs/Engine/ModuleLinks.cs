@@ -6,9 +6,12 @@ using System;
 using System.Collections.Generic;
 using System.Configuration;
 using System.Data;
+using System.Net.Sockets;
 using System.Reflection;
+using System.Runtime.Remoting;
 using System.Runtime.Serialization;
 using System.ServiceModel;
+using System.ServiceModel.Channels;
 using System.Text;
 using System.Threading;
 using CommonCaller.CallerObjects;
@@ -216,11 +219,33 @@ namespace EngineStandIn
         {
             if (link.Proxy == null)
                 return;
-            string[] status = link.Proxy.CheckStatus().Split(':');
+            string[] status = (Gone(link) ? "gone" : link.Proxy.CheckStatus()).Split(':');
             int state, waiting;
             link.Status.Up = status.Length >= 2 && status[0] == "Status" && int.TryParse(status[1], out state);
             link.Status.State = link.Status.Up && int.TryParse(status[1], out state) ? state : -1;
             link.Status.Waiting = status.Length >= 3 && int.TryParse(status[2], out waiting) ? waiting : 0;
+        }
+
+        /// <summary>
+        /// whether the module closed its end of the link (it stopped, or stopped and started again): Mono's channel
+        /// stays open then, and a call on it waits out the binding's minute; the socket under it (048's channel, under
+        /// Mono's proxy, its session channel's TcpClient) reads as closed at once
+        /// </summary>
+        static bool Gone(Link link)
+        {
+            object channel = RemotingServices.GetRealProxy(Field(link.Proxy, "_moduleService"));
+            while (!(channel is IDuplexSessionChannel))
+                channel = Field(channel, "channel");
+            Socket socket = ((TcpClient)Field(channel, "client")).Client;
+            return socket.Poll(0, SelectMode.SelectRead) && socket.Available == 0;
+        }
+
+        static object Field(object owner, string name)
+        {
+            FieldInfo field = null;
+            for (Type type = owner.GetType(); field == null; type = type.BaseType)
+                field = type.GetField(name, BindingFlags.NonPublic | BindingFlags.Instance);
+            return field.GetValue(owner);
         }
 
         public ModuleStatus Status(int number)
@@ -272,6 +297,8 @@ namespace EngineStandIn
             Record("out", link.Number, message);
             try
             {
+                if (Gone(link))
+                    throw new CommunicationException("the module closed its link");
                 link.Proxy.DoAction(message);
             }
             catch (Exception e)

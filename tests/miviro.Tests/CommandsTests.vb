@@ -44,53 +44,82 @@ Public Class CommandsTests
         Assert.Equal(failure, Shown(CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))))
     End Sub
 
+    <Fact>
+    Public Sub ACommandRunAfterItsExecutorStoppedFailsAtOnce()
+        LoggedIn.AsUser()
+        Dim name = Unique("cmd"), host = Unique("host"), file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "x")
+        ReadBack("UPDATE Hosts SET IPAddress = '127.0.0.1' WHERE Hnumber = @p0", NewDevice(host))
+        Dim screen = Open(Of CommandsControl)("WorkflowDesignerTree", "Commands")
+        Assert.Empty(WithDialog(Fill(name, "ReadFile", host, "Path<Value>" & file), Sub() Click(screen, "Newbtn")))
+        Dim number = CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))
+        Assert.Equal("x", Shown(number))
+        ' 017 was linked and is stopped: the engine finds its link closed and the run fails at once
+        Dim took = Stopwatch.StartNew()
+        Assert.Equal("Unable to run command", Ran(number))
+        Assert.InRange(took.Elapsed.TotalSeconds, 0, 5)
+    End Sub
+
     ''' <summary>
-    ''' Runs the command from its Commands dialog and gives the result the console shows.
+    ''' Runs the command from its Commands dialog while 017 runs, and gives the result the console shows.
     ''' </summary>
     Private Shared Function Shown(ByVal number As Integer) As String
-        ' 017 started as its README says; the engine links it through its modules row when the command comes
+        ' the engine links 017 through its modules row when the command comes
+        Dim executor = StartExecutor()
+        Try
+            Return Ran(number)
+        Finally
+            executor.Kill()
+            executor.WaitForExit()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' 017 started as its README says, once it listens.
+    ''' </summary>
+    Friend Shared Function StartExecutor() As Process
         Dim start As New ProcessStartInfo("mono", "welveVel.exe") With {.UseShellExecute = False,
             .WorkingDirectory = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out"))}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Dim executor = Process.Start(start)
-        Dim shownResult As String = Nothing
-        Try
-            For i = 1 To 100
-                Try
-                    Using New Net.Sockets.TcpClient("127.0.0.1", 11006)
-                    End Using
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                    Threading.Thread.Sleep(300)
-                End Try
-            Next
+        For i = 1 To 100
+            Try
+                Using New Net.Sockets.TcpClient("127.0.0.1", 11006)
+                End Using
+                Exit For
+            Catch ex As Net.Sockets.SocketException
+                Threading.Thread.Sleep(300)
+            End Try
+        Next
+        Return executor
+    End Function
 
-            ' Run from the dialog: the engine has 017 run the command; its result, once in ExecutionLog, replaces
-            ' "Executing..." (a minute late, the wait is cancelled, as a user would, and the test fails)
-            Dim late = Now.AddMinutes(1)
-            Dim answer As New Timer With {.Interval = 100}
-            AddHandler answer.Tick, Sub()
-                                        Dim waiting = Application.OpenForms.OfType(Of Notification)().FirstOrDefault(Function(n) n.Visible)
-                                        If waiting Is Nothing Then Return
-                                        If waiting.OKButton.Visible Then
-                                            shownResult = waiting.Label1.Text
-                                            waiting.OKButton.PerformClick()
-                                        ElseIf Now > late Then
-                                            waiting.CancelButton.PerformClick()
-                                        End If
-                                    End Sub
-            answer.Start()
-            Dim dialog As New Commands(number, True)
-            dialog.Show()
-            dialog.UltraButton2.PerformClick()
-            answer.Stop()
-            dialog.Close()
-        Finally
-            executor.Kill()
-            executor.WaitForExit()
-            ' the console reloads the stopped module, so the engine lets go of its link and links the next 017 anew
-            Server.LoadModule(CInt(ReadBack("SELECT Mnumber FROM Modules WHERE Mtype = 10 AND Deleted = 0")), Nothing)
-        End Try
+    ''' <summary>
+    ''' Runs the command from its Commands dialog and gives the result, or the failure, the console shows.
+    ''' </summary>
+    Private Shared Function Ran(ByVal number As Integer) As String
+        ' Run from the dialog: the engine has 017 run the command; its result, once in ExecutionLog, replaces
+        ' "Executing..." (a minute late, the wait is cancelled, as a user would, and the test fails; after a failure
+        ' shown, at once)
+        Dim shownResult As String = Nothing
+        Dim late = Now.AddMinutes(1)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    Dim waiting = Application.OpenForms.OfType(Of Notification)().FirstOrDefault(Function(n) n.Visible)
+                                    If waiting Is Nothing Then Return
+                                    If waiting.OKButton.Visible Then
+                                        shownResult = waiting.Label1.Text
+                                        waiting.OKButton.PerformClick()
+                                    ElseIf Now > late OrElse shownResult IsNot Nothing Then
+                                        waiting.CancelButton.PerformClick()
+                                    End If
+                                End Sub
+        answer.Start()
+        Dim dialog As New Commands(number, True)
+        dialog.Show()
+        dialog.UltraButton2.PerformClick()
+        answer.Stop()
+        dialog.Close()
         Return shownResult
     End Function
 
