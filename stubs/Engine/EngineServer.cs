@@ -151,7 +151,16 @@ namespace EngineStandIn
         }
 
         public int GetModuleStatus(int ModuleNumber) { return modules.Status(ModuleNumber).Up ? 1 : 0; }
-        public int GetModuleState(int ModuleNumber) { return modules.Status(ModuleNumber).State; }
+
+        /// <summary>
+        /// what the console's Modules screen shows: 1 ("UP") for a module linked and working (its state 0), else 0 ("Down")
+        /// </summary>
+        public int GetModuleState(int ModuleNumber)
+        {
+            ModuleStatus status = modules.Status(ModuleNumber);
+            return status.Up && status.State == 0 ? 1 : 0;
+        }
+
         public int GetModuleOutcom(int ModuleNumber) { return modules.Status(ModuleNumber).Waiting; }
 
         public int GetModuleIncom(int ModuleNumber)

@@ -51,8 +51,8 @@ Public Class ModulesConfigTests
         Dim number = Seeded(Unique("executor"))
         ReadBack("INSERT INTO engine_messages (Direction, ModuleNumber) VALUES ('in', @p0)", number)
         Dim screen = Open(Of ModulesControl)("ConfigurationTree", "Modules")
-        ' a module that does not answer the engine has no state (the stored one is shown); its in queue is the engine's count
-        Assert.Equal(DBNull.Value, Shown(screen, number).Cells("Isavailable").Value)
+        ' a module that does not answer the engine is down; its in queue is the engine's count
+        Assert.Equal("Down", Shown(screen, number).Cells("Isavailable").Value)
         Assert.Equal(1, CInt(Shown(screen, number).Cells("incom").Value))
 
         SelectRow(screen, number)
@@ -69,6 +69,22 @@ Public Class ModulesConfigTests
         WithDialog(Of DeleteList)(AddressOf Confirm, Sub() Click(screen, "DeleteBtn"))
         Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM modules WHERE mnumber = @p0", number)))
         Assert.Null(Shown(screen, number))
+    End Sub
+
+    <Fact>
+    Public Sub ARunningModuleIsUp()
+        LoggedIn.AsUser()
+        Dim number = CInt(ReadBack("SELECT Mnumber FROM Modules WHERE Mtype = 10 AND Deleted = 0"))
+        Dim screen = Open(Of ModulesControl)("ConfigurationTree", "Modules")
+        Dim executor = CommandsTests.StartExecutor()
+        Try
+            ' the console's reload of the module has the engine link it
+            Server.LoadModule(number, Nothing)
+            Assert.Equal("UP", Shown(screen, number).Cells("Isavailable").Value)
+        Finally
+            executor.Kill()
+            executor.WaitForExit()
+        End Try
     End Sub
 
     <Fact>
