@@ -121,9 +121,10 @@ Public Class GridTests
     ReadOnly form As Form
     ReadOnly grid As ParametersGrid
 
-    ' Seven rows: CreateIncident 1..7 named g..a, so the order and the name order are opposite.
+    ' Seven rows: CreateIncident 1..7 named g..a, so the order and the name order are opposite; the names' prefix
+    ' is of digits, so that a search for a description ("d5") can't match it.
     Public Sub New()
-        ParametersGrid.Prefix = "gt" & Guid.NewGuid().ToString("N").Substring(0, 8) & "_"
+        ParametersGrid.Prefix = "gt" & New Random().Next(100000000).ToString("D8") & "_"
         Using con As New SqlConnection(ParametersGrid.Connection)
             con.Open()
             For i As Integer = 1 To 7
