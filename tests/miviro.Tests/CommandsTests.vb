@@ -30,6 +30,10 @@ Public Class CommandsTests
         Dim number = CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))
         Assert.Equal(device, CInt(ReadBack("SELECT DeviceNumber FROM TBL_Commands WHERE Number = @p0", number)))
         Assert.Equal(lines, Shown(number))
+        ' 017 was linked and is stopped: the engine finds its link closed and the run fails at once
+        Dim took = Stopwatch.StartNew()
+        Assert.Equal("Unable to run command", Ran(number))
+        Assert.InRange(took.Elapsed.TotalSeconds, 0, 5)
     End Sub
 
     <Fact>
@@ -42,22 +46,6 @@ Public Class CommandsTests
         Assert.Empty(WithDialog(Fill(name, "WriteFile", host, "Path<Value>" & folder & "<CBCRLF>Value<Value>x"), Sub() Click(screen, "Newbtn")))
         Dim failure = Assert.ThrowsAny(Of Exception)(Sub() IO.File.WriteAllText(folder, "x")).Message
         Assert.Equal(failure, Shown(CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))))
-    End Sub
-
-    <Fact>
-    Public Sub ACommandRunAfterItsExecutorStoppedFailsAtOnce()
-        LoggedIn.AsUser()
-        Dim name = Unique("cmd"), host = Unique("host"), file = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(file, "x")
-        ReadBack("UPDATE Hosts SET IPAddress = '127.0.0.1' WHERE Hnumber = @p0", NewDevice(host))
-        Dim screen = Open(Of CommandsControl)("WorkflowDesignerTree", "Commands")
-        Assert.Empty(WithDialog(Fill(name, "ReadFile", host, "Path<Value>" & file), Sub() Click(screen, "Newbtn")))
-        Dim number = CInt(ReadBack("SELECT Number FROM TBL_Commands WHERE Name = @p0", name))
-        Assert.Equal("x", Shown(number))
-        ' 017 was linked and is stopped: the engine finds its link closed and the run fails at once
-        Dim took = Stopwatch.StartNew()
-        Assert.Equal("Unable to run command", Ran(number))
-        Assert.InRange(took.Elapsed.TotalSeconds, 0, 5)
     End Sub
 
     ''' <summary>
