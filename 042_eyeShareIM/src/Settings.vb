@@ -4,9 +4,9 @@ Public Class Settings
 
     Private Sub ButtonAdv2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonAdv2.Click
 
-        ' Hide keeps this instance, and Load runs only on first show, so edited values stay in the
-        ' controls when the form is shown again.
-        Me.Hide()
+        ' Close ends the dialog and re-enables the window; nothing is written, and the next show loads
+        ' the saved values again.
+        Me.Close()
 
     End Sub
 
@@ -80,7 +80,7 @@ Public Class Settings
         Catch
         End Try
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Settings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

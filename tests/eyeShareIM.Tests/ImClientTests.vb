@@ -96,14 +96,34 @@ Public Class ImClientTests
                 Assert.True(engine.NewIncident("Disk full on SRV7"))
                 Assert.True(engine.AssignTo(incident + 1, 1, 999994, 1, "E-" & (incident + 1), 5, 0))
                 Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV7"))
-                ' with the note popup on, as 042's Settings sets it, the user clicks the first message's row, then the
-                ' first assignment's, and responds with a note; the window is enabled again after the note dialog
-                Dim settings As Type = GetType(eyeShareIM.Form1).Assembly.GetType("eyeShareIM.PublicModule")
-                settings.GetField("acceptpopup").SetValue(Nothing, 1)
-                settings.GetField("declinepopup").SetValue(Nothing, 1)
+                ' the user turns the note popups on in 042's Settings and presses OK: Conf.ini holds them, and the
+                ' window is enabled again
+                Dim buttons As ToolStrip = form.Controls.Find("ToolStripEx1", True)(0)
+                Dialog(Of eyeShareIM.Settings)(Sub(d)
+                                                   Box(d, "CheckBox4").Checked = True
+                                                   Box(d, "CheckBox5").Checked = True
+                                                   DirectCast(d.Controls.Find("ButtonAdv1", True)(0), Button).PerformClick()
+                                               End Sub)
+                buttons.Items("SettingsButton").PerformClick()
+                Dim conf As String = Path.Combine(product.GetValue("InstallationPath"), "eyeShare IM", "Conf.ini")
+                Dim saved As String = File.ReadAllText(conf)
+                Assert.Contains("AcceptPopUP = 1" & vbCrLf & "DeclinePopUP = 1", saved)
+                Assert.True(form.Enabled)
+                ' opened again, it shows them; a change cancelled leaves the file as it was and the window enabled
+                Dim shown As Boolean
+                Dialog(Of eyeShareIM.Settings)(Sub(d)
+                                                   shown = Box(d, "CheckBox4").Checked AndAlso Box(d, "CheckBox5").Checked
+                                                   Box(d, "CheckBox5").Checked = False
+                                                   DirectCast(d.Controls.Find("ButtonAdv2", True)(0), Button).PerformClick()
+                                               End Sub)
+                buttons.Items("SettingsButton").PerformClick()
+                Assert.True(shown)
+                Assert.Equal(saved, File.ReadAllText(conf))
+                Assert.True(form.Enabled)
+                ' the user clicks the first message's row, then the first assignment's, and responds with a note;
+                ' the window is enabled again after the note dialog
                 Click(3)
                 Click(2)
-                Dim buttons As ToolStrip = form.Controls.Find("ToolStripEx1", True)(0)
                 Assert.True(buttons.Items("AcceptButton").Enabled)
                 Note("on my way")
                 buttons.Items("AcceptButton").PerformClick()
@@ -141,16 +161,29 @@ Public Class ImClientTests
     ''' Types the note into the note dialog once it shows, and sends it.
     ''' </summary>
     Private Shared Sub Note(ByVal text As String)
+        Dialog(Of eyeShareIM.Messages)(Sub(d)
+                                           d.Controls.Find("TextBox1", True)(0).Text = text
+                                           DirectCast(d.Controls.Find("ButtonAdv1", True)(0), Button).PerformClick()
+                                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Does what the user does in the dialog of that type once it shows.
+    ''' </summary>
+    Private Shared Sub Dialog(Of T As Form)(ByVal user As Action(Of T))
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   Dim dialog As Form = Application.OpenForms.OfType(Of eyeShareIM.Messages)().FirstOrDefault()
-                                   If dialog Is Nothing Then Return
+                                   Dim shown As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   If shown Is Nothing OrElse Not shown.Visible Then Return
                                    timer.Dispose()
-                                   dialog.Controls.Find("TextBox1", True)(0).Text = text
-                                   DirectCast(dialog.Controls.Find("ButtonAdv1", True)(0), Button).PerformClick()
+                                   user(shown)
                                End Sub
         timer.Start()
     End Sub
+
+    Private Shared Function Box(ByVal dialog As Form, ByVal name As String) As CheckBox
+        Return dialog.Controls.Find(name, True)(0)
+    End Function
 
     Private Sub Click(ByVal row As Integer)
         Dim x As Integer = grid.Width \ 2, r, c As Integer
