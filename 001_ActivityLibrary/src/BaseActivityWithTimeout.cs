@@ -16,9 +16,8 @@ namespace ActivityLibrary
         public BaseActivityWithTimeout()
         {
             InitializeComponent();
-            // Sets only the private field, which no member reads; the Timeout property is
-            // unaffected.
-            timeout = TimeSpan.Parse("00:01:00");
+            // Sets the Timeout property to its one-minute default.
+            Timeout = TimeSpan.Parse("00:01:00");
         }
 
         #endregion
