@@ -66,6 +66,8 @@ namespace ActivityLibrary
               }
             catch (Exception ex)
             {
+                if (isDone) _sender.IsValid = false;
+                isDone = false;
                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
             finally
