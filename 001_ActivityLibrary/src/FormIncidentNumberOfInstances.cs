@@ -291,7 +291,15 @@ namespace ActivityLibrary
                 // This throws when not in default mode and the name or classification is not
                 // positive. The catch then shows the message, and result stays false, so the
                 // activity is left unchanged and the form stays open.
-                result = Validate();
+                bool valid = Validate();
+
+
+
+                // The incident number is resolved from the name and classification values
+                // before any of them are stored on the activity.
+                DAL dal = new DAL(1);
+
+                var incidentNumber = dal.GetIncidentNumber(incidentNameValue, incidentClassificationValue);
 
 
 
@@ -305,14 +313,11 @@ namespace ActivityLibrary
 
 
 
-                // The incident number is resolved from the stored name and classification values.
-                DAL dal = new DAL(1);
-
-                ((IncidentNumberOfInstances)_sender).IncidentNumber = dal.GetIncidentNumber(((IncidentNumberOfInstances)_sender).Number,
-
-                                                                              ((IncidentNumberOfInstances)_sender).Classification);
+                ((IncidentNumberOfInstances)_sender).IncidentNumber = incidentNumber;
 
 
+
+                 result = valid;
 
                  ((IncidentNumberOfInstances)_sender).IsValid = result;
 
