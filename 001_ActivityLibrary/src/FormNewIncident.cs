@@ -91,6 +91,7 @@ namespace ActivityLibrary
             }
             catch (Exception ex)
             {
+                valid = false;
                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error);
             }
             finally
