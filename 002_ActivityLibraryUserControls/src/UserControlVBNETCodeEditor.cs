@@ -63,9 +63,9 @@ namespace ActivityLibraryUserControls
                 // and for the list of assemblies to merge.
                 SetCompilerParameters();
                 CompilerResults result = codeProvider.CompileAssemblyFromSource(CompilerParams, new[] { sbCode.ToString() });
-                // The Errors collection also holds warnings, so a warning alone makes Compile
+                // The Errors collection also holds warnings, so only real errors make Compile
                 // throw.
-                if (result.Errors.Count > 0)
+                if (result.Errors.HasErrors)
                 {
                     for (int i = 0; i < result.Errors.Count; i++)
                     {
