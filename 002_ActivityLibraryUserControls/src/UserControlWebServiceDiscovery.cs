@@ -343,6 +343,10 @@ namespace ActivityLibraryUserControls
 
             // Each service change rebuilds the method list and clears the method selection, so a
             // method from another service cannot stay selected.
+            if (wsProxy == null || cmbServiceName.SelectedItem == null)
+            {
+                return;
+            }
             cmbWebMethod.DataSource = wsProxy.GetMethodList(cmbServiceName.SelectedItem.DisplayText);
             cmbWebMethod.SelectedIndex = -1;
 
@@ -361,6 +365,11 @@ namespace ActivityLibraryUserControls
 
         private void cmbWebMethod_ValueChanged(object sender, EventArgs e)
         {
+            if (wsProxy == null || cmbServiceName.Value == null || cmbWebMethod.Value == null)
+            {
+                FillUpGridWithParams(null);
+                return;
+            }
             List<RunTimeParam> parameters = wsProxy.GetMethodParameters(cmbServiceName.Value.ToString(), cmbWebMethod.Value.ToString());
 
             FillUpGridWithParams(parameters);
