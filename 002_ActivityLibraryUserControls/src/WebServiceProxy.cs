@@ -27,7 +27,8 @@ namespace ActivityLibraryUserControls
         {
             if (!string.IsNullOrEmpty(webServiceAsmxUrl))
             {
-                WebClient client = new WebClient();
+                using (WebClient client = new WebClient())
+                {
                 // Explicit credentials are set only when a user name is given. Otherwise the
                 // client's default credential settings apply.
                 if (!string.IsNullOrEmpty(userName))
@@ -44,8 +45,11 @@ namespace ActivityLibraryUserControls
                 {
                     try
                     {
-                        Stream stream = client.OpenRead(webServiceAsmxUrl);
-                        ServiceDescription sd = ServiceDescription.Read(stream);
+                        ServiceDescription sd;
+                        using (Stream stream = client.OpenRead(webServiceAsmxUrl))
+                        {
+                            sd = ServiceDescription.Read(stream);
+                        }
 
                         ServiceDescriptionImporter converter = new ServiceDescriptionImporter();
                         converter.AddServiceDescription(sd, null, null);
@@ -96,6 +100,7 @@ namespace ActivityLibraryUserControls
                         }
                         webServiceAsmxUrl += "?WSDL";
                     }
+                }
                 }
             }
         }
