@@ -80,7 +80,7 @@ namespace BidiTextHelper
                     if (mode == Mode.Hebrew)
                     {
                         int len = i - last;
-                        if(!chars[i-1].IsHebrewChar())
+                        while(!chars[last + len - 1].IsHebrewChar())
                             len--;
                         Array.Reverse(chars, last, len);
                         mode = Mode.English;
