@@ -32,7 +32,10 @@ namespace CommonInfrastructure.Helpers
                 // each call. A missing key returns null.
                 if (value != null && value.Length > 0)
                 {
-                    valuesCache[key] = value;
+                    lock (valuesCache.SyncRoot)
+                    {
+                        valuesCache[key] = value;
+                    }
                 }
             }
             return value;
@@ -120,7 +123,10 @@ namespace CommonInfrastructure.Helpers
                         // "1" or "true" in any case enables transactions. Any other text gives
                         // false.
                         retValue = CommonUtilities.ParseBoolean(value);
-                        valuesCache[CommonConstants.General.IsTransactions] = retValue;
+                        lock (valuesCache.SyncRoot)
+                        {
+                            valuesCache[CommonConstants.General.IsTransactions] = retValue;
+                        }
                     }
                     catch { retValue = false; }
                 }
