@@ -209,8 +209,8 @@ namespace CommonInfrastructure.Helpers
             storedProcedureRows = dsStoredProcedure.StoredProcedures.Select(filterExpression) as dsStoredProcedureList.StoredProceduresRow[];
             if (storedProcedureRows != null && storedProcedureRows.Length > 0)
             {
-                // A SqlCommand is always created, whatever provider the database uses.
-                dbCommand = new SqlCommand();
+                // The command is created from the database's provider factory.
+                dbCommand = db.DbProviderFactory.CreateCommand();
                 dbCommand.Connection = db.CreateConnection();
                 // Only the first matching row's procedure name is used; every row of that type
                 // contributes parameters.
