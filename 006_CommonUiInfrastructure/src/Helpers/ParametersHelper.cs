@@ -146,8 +146,8 @@ namespace CommonUiInfrastructure.Helpers
             StringBuilder sb = new StringBuilder();
 
             // The names and values arrays must have matching, non-zero lengths, otherwise the
-            // result is null. parametersTypes is not checked and is indexed per name, so it must
-            // be at least as long as names.
+            // result is null. parametersTypes may be null or shorter than names; names without a
+            // type read the element's value property.
             if (parametersNames == null || parametersNames.Length == 0 || parametersValues == null
                 || parametersValues.Length == 0 || parametersNames.Length != parametersValues.Length)
             {
@@ -169,7 +169,7 @@ namespace CommonUiInfrastructure.Helpers
 
                     // Types are matched by full name. Any other type reads the element's value
                     // property.
-                    switch (parametersTypes[i].FullName)
+                    switch (parametersTypes != null && i < parametersTypes.Length ? parametersTypes[i].FullName : null)
                     {
                         case "System.Web.UI.WebControls.RadioButtonList":
                             sb.AppendFormat("'{0}=' + GetValueFromRadioButtonList(docAll['{1}'])", parametersNames[i],parametersValues[i]);                            
