@@ -13,8 +13,8 @@ namespace CommonUiInfrastructure.Helpers
     public class SessionHelper
     {
         /// <summary>
-        /// Overwritten from HttpContext.Current on each access, so the value set by InitSession
-        /// does not last past the next call.
+        /// Not read by the accessors, which take the session from HttpContext.Current, so the value
+        /// set by InitSession does not affect them.
         /// </summary>
         private static HttpSessionState session;
         #region Public Methods
@@ -42,7 +42,7 @@ namespace CommonUiInfrastructure.Helpers
             {
                 return defaultValue;
             }
-            session = HttpContext.Current.Session;
+            HttpSessionState session = HttpContext.Current.Session;
             if (!IsSessionValueNull(key))
             {
                 value = CommonUtilities.ConvertToTemplate<T>(session[key], defaultValue);
@@ -120,7 +120,7 @@ namespace CommonUiInfrastructure.Helpers
 
         public static bool IsSessionValueNull(string key)
         {
-            session = HttpContext.Current.Session;            
+            HttpSessionState session = HttpContext.Current.Session;            
             // Throws when there is no current session, for example in handlers without session
             // state.
             return session.Contents[key] == null;
@@ -133,7 +133,7 @@ namespace CommonUiInfrastructure.Helpers
         {
             if (!IsSessionValueNull(key))
             {
-                session = HttpContext.Current.Session;                
+                HttpSessionState session = HttpContext.Current.Session;                
                 session.Remove(key);
             }
         }
@@ -143,7 +143,7 @@ namespace CommonUiInfrastructure.Helpers
             // The only session method here that tolerates a missing context or session.
             if (HttpContext.Current != null && HttpContext.Current.Session != null)
             {
-                session = HttpContext.Current.Session;
+                HttpSessionState session = HttpContext.Current.Session;
                 session.RemoveAll();
             }
         }
@@ -151,7 +151,7 @@ namespace CommonUiInfrastructure.Helpers
         {
             if (!string.IsNullOrEmpty(key))
             {
-                session = HttpContext.Current.Session;                
+                HttpSessionState session = HttpContext.Current.Session;                
                 session[key] = value;
             }
         }
