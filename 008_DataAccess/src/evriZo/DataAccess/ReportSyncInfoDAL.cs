@@ -63,9 +63,8 @@ namespace evriZo.DataAccess
             database.AddInParameter(insertCommand, "@MetaDataDate", DbType.DateTime, MetaDataDate);
             database.AddInParameter(insertCommand, "@ScriptsDate", DbType.DateTime, ScriptsDate);
             database.AddInParameter(insertCommand, "@ReportDate", DbType.DateTime, ReportDate);
-            // Any insert failure is swallowed on the assumption that the path already has a row,
-            // so an existing row keeps its old dates. A connection or type error is silenced the
-            // same way.
+            // An insert failure is swallowed only when the path already has a row, so an existing
+            // row keeps its old dates. Any other failure is rethrown to the caller.
             try
             {
                 database.ExecuteNonQuery(insertCommand);
@@ -73,6 +72,8 @@ namespace evriZo.DataAccess
             catch (Exception)
             {
                 //this item already exists in the database
+                if (GetReportSyncInfoByFullPath(fullPath) == null)
+                    throw;
             }
 
         }
