@@ -169,10 +169,15 @@ namespace DialogicCaller
             DivaResultCodes result = CallObj.SendVoiceFilesEx(action.WavFilePath, "", out temp, DivaAudioFmt.divaAudioFmtPCM8kHz16bMono, playInf, 0);
 
             // The owner is told playback started only when the call succeeds; a failed send is
-            // neither logged nor reported.
+            // logged and reported to the owner as ended playback.
             if (result == DivaResultCodes.divaResultOK)
             {
                 this.m_Owner.OnVoicePlaying();
+            }
+            else
+            {
+                brilaVik.Logger.TextLogger.Append(brilaVik.Logger.TextLogger.Level.ERROR, String.Format("[Dialogic] Failed Executing PlayAudioAction, Session: {0}, Result: {1}", this.m_CallSession, result.ToString()));
+                this.m_Owner.OnVoicePlayed(0);
             }
         }
 
@@ -205,9 +210,15 @@ namespace DialogicCaller
             // Recording runs synchronously, so this call blocks until the recording stops on max
             // seconds, a stop digit or hang-up, and only then is the owner told it ended.
             CallObj.AsyncMode = DivaCallAsyncTypes.divaCallAsyncNone;
-            // The return code of the recording is not checked.
-            CallObj.RecordVoiceFile(action.RecordFilePath, DivaAudioFmt.divaAudioFmtWAVUlaw8, action.MaxSeconds, 0, action.DigitsToStop);
+            // A failed recording is logged and reported to the owner with its result code.
+            DivaResultCodes result = CallObj.RecordVoiceFile(action.RecordFilePath, DivaAudioFmt.divaAudioFmtWAVUlaw8, action.MaxSeconds, 0, action.DigitsToStop);
             CallObj.AsyncMode = DivaCallAsyncTypes.divaCallAsyncLocal;
+            if (result != DivaResultCodes.divaResultOK)
+            {
+                brilaVik.Logger.TextLogger.Append(brilaVik.Logger.TextLogger.Level.ERROR, String.Format("[Dialogic] Failed Executing RecordVoiceAction, Session: {0}, Result: {1}", this.m_CallSession, result.ToString()));
+                this.m_Owner.OnRecordVoiceEnded(this, String.Format("Sync Record Failed: {0}", result.ToString()));
+                return;
+            }
             this.m_Owner.OnRecordVoiceEnded(this, "Sync Record Completed");
         }
 
