@@ -48,7 +48,7 @@ namespace DialogicNSC
     /// Closes the native caller before deleting it, and frees the callback handles only after that,
     /// so no callback can arrive through a released delegate. Nulling m_umCaller stops a second End
     /// from deleting the caller again. GCHandle.Free throws InvalidOperationException on a handle
-    /// that was never allocated, so every handle must be allocated before End runs.
+    /// that is not allocated, so each handle is freed only while it is still allocated.
     /// </summary>
     unsafe void End()
     {
@@ -60,13 +60,13 @@ namespace DialogicNSC
         m_umCaller = null;
       }
 
-      OnDetectedUserResponseDelegate_handle.Free();
-      OnCallConnectedDelegate_handle.Free();
-      OnCallDisConnectedDelegate_handle.Free();
-      OnVoiceStreamedDelegate_handle.Free();
-      OnRecordVoiceEndedDelegate_handle.Free();
-      OnCallInitiatedErrorDelegate_handle.Free();
-      OnRecognitionCompletedDelegate_handle.Free();
+      if (OnDetectedUserResponseDelegate_handle.IsAllocated) OnDetectedUserResponseDelegate_handle.Free();
+      if (OnCallConnectedDelegate_handle.IsAllocated) OnCallConnectedDelegate_handle.Free();
+      if (OnCallDisConnectedDelegate_handle.IsAllocated) OnCallDisConnectedDelegate_handle.Free();
+      if (OnVoiceStreamedDelegate_handle.IsAllocated) OnVoiceStreamedDelegate_handle.Free();
+      if (OnRecordVoiceEndedDelegate_handle.IsAllocated) OnRecordVoiceEndedDelegate_handle.Free();
+      if (OnCallInitiatedErrorDelegate_handle.IsAllocated) OnCallInitiatedErrorDelegate_handle.Free();
+      if (OnRecognitionCompletedDelegate_handle.IsAllocated) OnRecognitionCompletedDelegate_handle.Free();
     }
 
     public unsafe virtual void ExecuteAction(PrepareRecognitionAction action)
