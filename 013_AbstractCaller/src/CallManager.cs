@@ -228,13 +228,20 @@ namespace AbstractCaller
                 string.Format("Host {0} is now free", host.ID));
 
             //See if there's any pending CallerRequests
-            var cr = GetNextCallSessionRequest();
+            CallSession cr;
+            lock (m_LockQueueCallRequests)
+            {
+                cr = GetNextCallSessionRequest();
+                if (cr == null)
+                {
+                    QueueAvailableHost(host);
+                }
+            }
             if (cr == null)
             {
                 TextLogger.Append(
                     TextLogger.Level.Low,
                     string.Format("Host Id {0} no pending jobs, returning to pool", host.ID));
-                QueueAvailableHost(host);
                 return;
             }
 
@@ -289,7 +296,15 @@ namespace AbstractCaller
         /// </summary>
         public void EnqueueCallRequest(CallSession cr)
         {
-            var availableHost = GetNextAvailableHost();
+            CallHost availableHost;
+            lock (m_LockQueueCallRequests)
+            {
+                availableHost = GetNextAvailableHost();
+                if (availableHost == null)
+                {
+                    QueueCallRequest(cr);
+                }
+            }
             if (availableHost != null)
             {
                 TextLogger.Append(
@@ -302,7 +317,6 @@ namespace AbstractCaller
                 TextLogger.Append(
                     TextLogger.Level.Low,
                     string.Format("No free host to handle new job RequestId {0}", cr.RequestId));
-                QueueCallRequest(cr);
             }
         }
 
