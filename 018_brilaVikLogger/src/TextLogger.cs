@@ -16,6 +16,7 @@ namespace brilaVik.Logger
         private static DirectoryInfo logsDir = null;
         private static string logBaseFileName = null;
         private static DateTime? currentLoggedDay = null;
+        private static readonly object syncRoot = new object();
 
         public enum Level { OFF = 0, LOW = 1, HIGH = 2, VERYHIGH = 3, ERROR = LOW, WARNING = LOW, Low = LOW, INFO = HIGH, DEBUG = VERYHIGH, Debug = VERYHIGH }
 
@@ -65,7 +66,8 @@ namespace brilaVik.Logger
             }
             else
             {
-                logBaseFileName = Path.GetFileNameWithoutExtension(Assembly.GetEntryAssembly().Location);
+                Assembly entryAssembly = Assembly.GetEntryAssembly();
+                logBaseFileName = Path.GetFileNameWithoutExtension(entryAssembly != null ? entryAssembly.Location : location);
             }
         }
 
@@ -119,7 +121,14 @@ namespace brilaVik.Logger
                 // file created 15 days ago is deleted even if written to today.
                 if ((DateTime.Now - file.CreationTime) > backToHoldSpan)
                 {
-                    file.Delete();
+                    try
+                    {
+                        file.Delete();
+                    }
+                    catch
+                    {
+                        // A file that cannot be deleted now is tried again at the next rollover.
+                    }
                 }
             }
 
@@ -147,11 +156,14 @@ namespace brilaVik.Logger
               // If there is no timestamp, this is the first time we have tried to log
               // OR
               // If the day has changed since the last entry, then get a new logfile
-              if ((currentLoggedDay == null) || ((DateTime.Now.Date != ((DateTime) currentLoggedDay).Date)))
+              lock (syncRoot)
               {
-                currentLoggedDay = DateTime.Now.Date;
-                CreateNextLogAndDeleteOld();
-                newDayLog = true;
+                if ((currentLoggedDay == null) || ((DateTime.Now.Date != ((DateTime) currentLoggedDay).Date)))
+                {
+                  currentLoggedDay = DateTime.Now.Date;
+                  CreateNextLogAndDeleteOld();
+                  newDayLog = true;
+                }
               }
 
               // If the file could not be opened, sw is null or closed here; the resulting
