@@ -102,9 +102,9 @@ namespace CommonCaller.CallerObjects
 
             // The recording is read only when a session record path was set, so unrecorded calls
             // skip file access.
-            if (!string.IsNullOrEmpty(AttachedCallSession.SessionRecordPath))
+            if (!string.IsNullOrEmpty(e.CallSessionAttached.SessionRecordPath))
             {
-                AttachedCallSession.ReadRecordingFileToString();
+                e.CallSessionAttached.ReadRecordingFileToString();
             }
 
             var handler = ActionCompleted;
