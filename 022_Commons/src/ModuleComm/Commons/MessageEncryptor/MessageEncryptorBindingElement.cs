@@ -34,7 +34,9 @@ namespace ModuleComm.Commons.MessageEncryptor
         public MessageEncryptorBindingElement(MessageEncodingBindingElement innerBindingElement)
         {
             this._innerBindingElement = innerBindingElement;
-            ((TextMessageEncodingBindingElement)_innerBindingElement).ReaderQuotas.MaxStringContentLength = 2147483647; // Int32.MaxValue
+            TextMessageEncodingBindingElement textBindingElement = _innerBindingElement as TextMessageEncodingBindingElement;
+            if (textBindingElement != null)
+                textBindingElement.ReaderQuotas.MaxStringContentLength = 2147483647; // Int32.MaxValue
         }
 
         /// <summary>
