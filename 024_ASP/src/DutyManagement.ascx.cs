@@ -82,6 +82,8 @@ public partial class DutyManagement : System.Web.UI.UserControl
         lblDutyName.InnerText = dsDutyDT[0].Dname;
         lblDescription.InnerText = dsDutyDT[0].Ddescp;
 
+        if (ViewState["ddlSite"] != null && !string.IsNullOrEmpty(ddlSite.SelectedValue))
+            ViewState["ddlSite"] = ddlSite.SelectedValue;
         ddlSite.DataSource = eyeShareServiceGateway.GetSiteListItem();
         ddlSite.DataValueField = "Number";
         ddlSite.DataTextField = "Name";
