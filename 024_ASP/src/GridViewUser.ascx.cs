@@ -20,17 +20,22 @@ public partial class GridViewUser : System.Web.UI.UserControl
     //Constructor that assigns the users to be shown in the grid when initialized
     public GridViewUser(object GridDataSource)
     {
-        // A null source leaves the grid unbound.
-        if (GridDataSource != null)
-        {
-            gvUser.DataMember = "Accounts";
-            gvUser.DataSource = GridDataSource;
-            gvUser.DataBind();
-        }
+        // The grid is bound on load, once its child controls exist.
+        m_GridDataSource = GridDataSource;
     }
+
+    private object m_GridDataSource;
 
     protected void Page_Load(object sender, EventArgs e)
     {
+        // A null source leaves the grid unbound.
+        if (m_GridDataSource != null)
+        {
+            gvUser.DataMember = "Accounts";
+            gvUser.DataSource = m_GridDataSource;
+            gvUser.DataBind();
+        }
+
         SetUserGridAttributes();
 
         int OldSelectedIndex = UserSelectedIndex;
