@@ -699,16 +699,15 @@ public partial class Main : BasePage
     #region Ajax Events
 
     /// <summary>
-    /// helps us to see the Exception thrown from the server to the client in Ajax instead memory is collapsed
+    /// sends a general error text to the client in Ajax when the server throws during an async postback
     /// </summary>
     /// <param name="sender"></param>
     /// <param name="e"></param>
     protected void ScriptManager1_AsyncPostBackError(object sender, AsyncPostBackErrorEventArgs e)
     {
-        // The exception message and stack trace are joined and sent to the client as the async
-        // error text.
-        ScriptManager1.AsyncPostBackErrorMessage = e.Exception.Message +
-        e.Exception.StackTrace;
+        // A general message is sent to the client as the async error text, without exception
+        // details.
+        ScriptManager1.AsyncPostBackErrorMessage = "An error occurred while processing the request.";
     }
     #endregion
 
