@@ -286,9 +286,9 @@ public partial class ShiftAssignment : System.Web.UI.UserControl
                                                       checkedDaysIdx.Select(dayIdx => dayIdx).Contains(CommonUiUtilities.ConvertToClientLocalTime(s.StartTime).DayOfWeek)
                                                 select s;
 
-            // This is a snapshot of existing details in the whole period, loaded once before any
-            // change. Conflicts for every selected shift are looked up in it, so rows added or
-            // deleted in the loops below are not reflected in it.
+            // This is a snapshot of existing details in the whole period, loaded before any
+            // change. Conflicts for every selected shift are looked up in it. It is reloaded after
+            // each shift is added, but rows deleted in the removal loop are not reflected in it.
             dsDutyData.DutyDetailsDataTable tempConflictRowsTable = new dsDutyData.DutyDetailsDataTable();
             (DutyManager.Instance.GetDutyDetails(startTime, endTimeLastSecond, dutyId, levelSel, true)).CopyToDataTable(tempConflictRowsTable, LoadOption.PreserveChanges);
 
@@ -316,6 +316,9 @@ public partial class ShiftAssignment : System.Web.UI.UserControl
                     {
                         DutyManager.Instance.AddDutyDetailsRow(dutyId, levelSel, ns.StartTime, ns.EndTime, usrSel);
                     }
+
+                    tempConflictRowsTable.Clear();
+                    (DutyManager.Instance.GetDutyDetails(startTime, endTimeLastSecond, dutyId, levelSel, true)).CopyToDataTable(tempConflictRowsTable, LoadOption.PreserveChanges);
 
                 }
             }
