@@ -145,6 +145,7 @@ public partial class ShiftScheduling : System.Web.UI.UserControl
             RadCalendar1.SelectedDates.Add(new RadDate(visibleStart));
             visibleStart = visibleStart.AddDays(1);
         }
+        RadScheduler1.ReadOnly = userPermissionLevel != PermissionLevel.Manager;
         if (RadScheduler1.SelectedView == SchedulerViewType.MonthView)
         {
             lnkNextPeriod.ToolTip = "Go to next month";
@@ -410,7 +411,7 @@ public partial class ShiftScheduling : System.Web.UI.UserControl
             ShiftAssignmentInfo saInfo = _owner._saList[id];
 
             Label label = new Label();
-            label.Text = saInfo.UserFullname;
+            label.Text = HttpUtility.HtmlEncode(saInfo.UserFullname);
             panel.Controls.Add(label);
 
             ((Panel)panel.FindControl("leftColor")).ControlStyle.BackColor = saInfo.UserColor;
