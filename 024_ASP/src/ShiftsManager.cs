@@ -75,7 +75,7 @@ public class ShiftsManager
 
             // After trimming, any entry of the same user still overlapping the shift rejects it
             // with null.
-            var intersectings = before.Where(dd => dd.UserId == userId && ((shift[0].StartTime >= dd.StartTime && shift[0].StartTime < dd.EndTime) || (shift[0].EndTime > dd.StartTime && shift[0].EndTime <= dd.EndTime)));
+            var intersectings = before.Where(dd => dd.UserId == userId && shift[0].StartTime < dd.EndTime && shift[0].EndTime > dd.StartTime);
             var count = intersectings.ToArray().Length;
             if (count > 0)
                 return null;
@@ -102,6 +102,7 @@ public class ShiftsManager
         // the previous day, so building starts one day back.
         if (timeFrames[0].TimeOfDay > _start.TimeOfDay)
             tmpStart = _start.AddDays(-1);
+        DateTime rangeStart = _start;
 
         while (DateTime.Compare(_start, _end) <= 0)
         {
@@ -112,9 +113,9 @@ public class ShiftsManager
                 TimeSpan span = (timeFrames[i + 1] - timeFrames[i]);
                 DateTime thsStart = new DateTime(tmpStart.Year, tmpStart.Month, tmpStart.Day, timeFrames[i].Hour, timeFrames[i].Minute, timeFrames[i].Second);
                 DateTime thsEnd = thsStart + span;
-                // Keeps slots that end after _start and begin no later than _end, so a slot ending
-                // exactly at _start is left out.
-                if (DateTime.Compare(thsEnd, _start) > 0 && DateTime.Compare(_end, thsStart) >= 0)
+                // Keeps slots that end after the range start and begin no later than _end, so a slot
+                // ending exactly at the range start is left out.
+                if (DateTime.Compare(thsEnd, rangeStart) > 0 && DateTime.Compare(_end, thsStart) >= 0)
                     shifts.Add(new Shift(thsStart, thsEnd, i));
 
                 // Carries the slot end forward so a frame crossing midnight moves later slots onto
@@ -169,25 +170,22 @@ public class ShiftsManager
 
         List<DateTime> newTimeList = new List<DateTime>();
 
-        Shift firstShift = conflictingShifts.First();
-        Shift lastShift = conflictingShifts.Last();
-
-        if (!firstShift.IsOverlappingTime(newShiftStart))
-        {
-            newTimeList.Add(newShiftStart);
-        }
-
-        if (!lastShift.IsOverlappingTime(newShiftEnd))
-        {
-            newTimeList.Add(newShiftEnd);
-        }
-
+        DateTime cursor = newShiftStart;
         foreach (Shift conflict in conflictingShifts)
         {
-            if (conflict.StartTime > newShiftStart)
-                newTimeList.Add(conflict.StartTime);
-            if (conflict.EndTime < newShiftEnd)
-                newTimeList.Add(conflict.EndTime);
+            if (conflict.StartTime > cursor && cursor < newShiftEnd)
+            {
+                newTimeList.Add(cursor);
+                newTimeList.Add(conflict.StartTime < newShiftEnd ? conflict.StartTime : newShiftEnd);
+            }
+            if (conflict.EndTime > cursor)
+                cursor = conflict.EndTime;
+        }
+
+        if (cursor < newShiftEnd)
+        {
+            newTimeList.Add(cursor);
+            newTimeList.Add(newShiftEnd);
         }
 
         newTimeList.Sort();
