@@ -165,7 +165,7 @@ public partial class SummaryDutyView : ApplicationUserControl
             EnableControl(this.pnlPaging, false);
 
             //Get the data for the current page
-            this.DutyPager = this.GlobalExecuter.SearchDutyContacts(Convert.ToDateTime(ViewState["startDate"]), Convert.ToDateTime(ViewState["endDate"]), currentPage, 0, MaximumNoOfDutyRetrieve);
+            this.DutyPager = this.GlobalExecuter.SearchDutyContacts(Convert.ToDateTime(ViewState["startDate"]).ToUniversalTime(), Convert.ToDateTime(ViewState["endDate"]).ToUniversalTime(), currentPage, 0, MaximumNoOfDutyRetrieve);
 
             if (this.DutyPager != null)
             {
