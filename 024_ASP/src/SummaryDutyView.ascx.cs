@@ -330,12 +330,18 @@ public class SummaryDutyView : System.Web.UI.UserControl
     /// </summary>
     protected void lnkPrev_Click(object sender, EventArgs e)
     {
+        dsDutySummaryView ds = SessionHelper.GetValueFromSession<dsDutySummaryView>("dsDutySummary");
+        if (ds == null)
+            return;
         CurrentPage -= 1;
-        SetUpPagedRepeaterDataBinding(SessionHelper.GetValueFromSession<dsDutySummaryView>("dsDutySummary"));
+        SetUpPagedRepeaterDataBinding(ds);
     }
     protected void lnkNext_Click(object sender, EventArgs e)
     {
+        dsDutySummaryView ds = SessionHelper.GetValueFromSession<dsDutySummaryView>("dsDutySummary");
+        if (ds == null)
+            return;
         CurrentPage += 1;
-        SetUpPagedRepeaterDataBinding(SessionHelper.GetValueFromSession<dsDutySummaryView>("dsDutySummary"));
+        SetUpPagedRepeaterDataBinding(ds);
     }
 }
