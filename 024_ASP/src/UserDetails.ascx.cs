@@ -166,10 +166,9 @@ public partial class UserDetails : System.Web.UI.UserControl
         SetControlsMode(false);
         // User detail
         dsAccount.AccountsRow currUser = basePage.loggedInUserState.UserAccountRow;
-        // The result is dereferenced below without a null check, so a session with no stored list
-        // fails here once currUser is set.
+        // The result is null when the session holds no stored list, so it is checked below.
         dsAccount dsAccount = GetSupervisorUsersAccountDataSet();
-        if (currUser != null)
+        if (currUser != null && dsAccount != null)
         {
             // With one account there is no one else to choose, so the selector row is hidden.
             if (dsAccount.Accounts.Count == 1)
