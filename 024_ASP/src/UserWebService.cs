@@ -51,6 +51,10 @@ public class UserWebService : System.Web.Services.WebService {
         if (dsLoggedInUser != null)
         {
             dsAccount.AccountsRow accountRowData = dsLoggedInUser.Accounts.FindByUnumber(userNumber);
+            if (accountRowData == null)
+            {
+                return null;
+            }
             accountRowData.Pnumber1 = phoneNumber;
             accountRowData.Pnumber2 = mobileNumber;
             accountRowData.HomePhoneNumber = homeNumber;
