@@ -32,9 +32,8 @@ namespace ralroVik
             if (!IsPostBack)
             {
                 PopulateUsers();
+                InitUserDetailsPageState();
             }
-
-            InitUserDetailsPageState();
         }
 
         protected void btnOk_Click(object sender, EventArgs e)
@@ -102,7 +101,7 @@ namespace ralroVik
 
                 default:
                     btnOk.Text = eyeShareEnvironment.GetResource("APPLY");
-                    LoadUserEntryPage(null, false);
+                    LoadUserEntryPage(null, true);
                     btnCancel.Visible = false;
                     SelectUserRow.Visible = false;
                     break;
@@ -284,7 +283,8 @@ namespace ralroVik
             else
                 user.SkypeName = txtSkypeName.Text;
 
-            user.BackgroundColor = Color.FromArgb(unchecked((int)0xffffffff)).ToArgb();
+            if (wasAdded)
+                user.BackgroundColor = Color.FromArgb(unchecked((int)0xffffffff)).ToArgb();
 
             user.UserTypeID = (ddlRole.SelectedIndex + 1);
 
