@@ -185,15 +185,15 @@ public partial class Login : System.Web.UI.Page
 
         // Allocate array, which will hold plain text and salt.
         byte[] plainTextWithSaltBytes =
-                new byte[plainTextBytes.Length + saltBytes.Length - 1];
+                new byte[plainTextBytes.Length + saltBytes.Length];
 
         // Copy plain text bytes into resulting array.
         int i;
-        for (i = 0; i < plainTextBytes.Length - 1; i++)
+        for (i = 0; i < plainTextBytes.Length; i++)
             plainTextWithSaltBytes[i] = plainTextBytes[i];
 
         // Append salt bytes to the resulting array.
-        for (i = 0; i < saltBytes.Length - 1; i++)
+        for (i = 0; i < saltBytes.Length; i++)
             plainTextWithSaltBytes[plainTextBytes.Length + i] = saltBytes[i];
 
         // A null algorithm name becomes empty so that ToUpper below cannot throw. It then falls
