@@ -102,8 +102,8 @@ namespace eyeShareUiInfrastructure.Managers
                     try
                     {
                         dutyLog.Add(dutyId, TryingToLogInUserData);
-                        // Overwrites any earlier duty of this user, so if the user holds two
-                        // duties only the newest is released by ClearSupervisorEntries.
+                        // Overwrites any earlier duty of this user; ClearSupervisorEntries still
+                        // releases every duty the user holds in dutyLog.
                         supervisorLog[TryingToLogInUserData.UserId] = dutyId;
                         OKtoViewDuty = true;
                     }
@@ -124,7 +124,7 @@ namespace eyeShareUiInfrastructure.Managers
             return OKtoViewDuty;
         }
         /// <summary>
-        /// Releases the duty held by userId. Returns false when the user holds none.
+        /// Releases the duties held by userId. Returns false when the user holds none.
         /// </summary>
         public bool ClearSupervisorEntries(int userId)
         {
@@ -142,6 +142,8 @@ namespace eyeShareUiInfrastructure.Managers
                     dutyLog.Remove(dutyId);
                     result = true;
                 }
+                foreach (int heldDutyId in dutyLog.Where(e => e.Value.UserId == userId).Select(e => e.Key).ToList())
+                    dutyLog.Remove(heldDutyId);
             }
             finally
             {
