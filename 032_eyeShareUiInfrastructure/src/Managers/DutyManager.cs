@@ -121,10 +121,9 @@ namespace eyeShareUiInfrastructure.Managers
 
         public dsDutyData.DutyDetailsRow GetSpecificDutyDetails(DateTime month, int appId, int dutyId, int userLevel, bool includeChanges)
         {
-            // Only the first instant of the month is queried, so a shift is found only if it
-            // overlaps that moment.
+            // The whole month is queried, so any shift overlapping it is found.
             var tStart = new DateTime(month.Year, month.Month, 1);
-            var dutyDetails = GetDutyDetails(tStart, tStart, dutyId, userLevel, includeChanges);
+            var dutyDetails = GetDutyDetails(tStart, tStart.AddMonths(1).AddTicks(-1), dutyId, userLevel, includeChanges);
             // Throws if more than one row has this id.
             var row = dutyDetails.SingleOrDefault(dd => dd.ID == appId);
             return row;
@@ -280,10 +279,10 @@ namespace eyeShareUiInfrastructure.Managers
         /// <returns></returns>
         public DutyEntry GetDutyEntry(int dutyId)
         {
-            // A read lock is held while loading and inserting; two threads may both miss and both
-            // load, and the second insert replaces the first.
+            // A write lock is held while loading and inserting, so only one thread loads a
+            // missing entry and others then find it in the cache.
             ReaderWriterLockSlim dutyLock = GetLock(dutyId);
-            dutyLock.EnterReadLock();
+            dutyLock.EnterWriteLock();
             DutyEntry dutyEntry;
             try
             {
@@ -305,7 +304,7 @@ namespace eyeShareUiInfrastructure.Managers
             }
             finally
             {
-                dutyLock.ExitReadLock();
+                dutyLock.ExitWriteLock();
             }
             return dutyEntry;
         }
@@ -329,7 +328,10 @@ namespace eyeShareUiInfrastructure.Managers
         /// </summary>
         public void RemovedDutyFromCacheCallback(string k, object v, System.Web.Caching.CacheItemRemovedReason r)
         {
-            dutyEntryLocks.Remove(k);
+            lock (dutyEntryLocks)
+            {
+                dutyEntryLocks.Remove(k);
+            }
         }
 
 
@@ -465,18 +467,21 @@ namespace eyeShareUiInfrastructure.Managers
         }
 
         /// <summary>
-        /// Hashtable allows one writer with many readers, but two first calls for the same key may
-        /// each create a lock.
+        /// Lookup and creation run under a lock on the table, so all callers get the same lock for
+        /// a key.
         /// </summary>
         private ReaderWriterLockSlim GetLock(string dutyKey)
         {
-            ReaderWriterLockSlim rwl = dutyEntryLocks[dutyKey] as ReaderWriterLockSlim;
-            if (rwl == null)
+            lock (dutyEntryLocks)
             {
-                rwl = new ReaderWriterLockSlim();
-                dutyEntryLocks[dutyKey] = rwl;
+                ReaderWriterLockSlim rwl = dutyEntryLocks[dutyKey] as ReaderWriterLockSlim;
+                if (rwl == null)
+                {
+                    rwl = new ReaderWriterLockSlim();
+                    dutyEntryLocks[dutyKey] = rwl;
+                }
+                return rwl;
             }
-            return rwl;
         }
         #endregion 
     }
@@ -566,19 +571,22 @@ namespace eyeShareUiInfrastructure.Managers
         /// </summary>
         public dsDutyData.DutyDetailsDataTable GetMonthYearDetails(DateTime monthYear, int level)
         {
-            Dictionary<DateTime, dsDutyData.DutyDetailsDataTable> byLevelTable;
-            if (!partialDetailsTable.TryGetValue(level, out byLevelTable))
+            lock (partialDetailsTable)
             {
-                byLevelTable = new Dictionary<DateTime, dsDutyData.DutyDetailsDataTable>();
-                partialDetailsTable.Add(level, byLevelTable);
+                Dictionary<DateTime, dsDutyData.DutyDetailsDataTable> byLevelTable;
+                if (!partialDetailsTable.TryGetValue(level, out byLevelTable))
+                {
+                    byLevelTable = new Dictionary<DateTime, dsDutyData.DutyDetailsDataTable>();
+                    partialDetailsTable.Add(level, byLevelTable);
+                }
+                dsDutyData.DutyDetailsDataTable detailTable;
+                if (!byLevelTable.TryGetValue(monthYear, out detailTable))
+                {
+                    detailTable=DutyManager.GetPartialDutyDetailsFromDb(monthYear, dutyId, level);
+                    byLevelTable.Add(monthYear, detailTable);
+                }
+                return detailTable;
             }
-            dsDutyData.DutyDetailsDataTable detailTable;
-            if (!byLevelTable.TryGetValue(monthYear, out detailTable))
-            {
-                detailTable=DutyManager.GetPartialDutyDetailsFromDb(monthYear, dutyId, level);
-                byLevelTable.Add(monthYear, detailTable);
-            }
-            return detailTable;
         }
         #region Dirty Member Constructors
 
@@ -601,7 +609,10 @@ namespace eyeShareUiInfrastructure.Managers
 
         internal void ClearCachedDetails()
         {
-            partialDetailsTable.Clear();
+            lock (partialDetailsTable)
+            {
+                partialDetailsTable.Clear();
+            }
         }
     }
 
