@@ -18,8 +18,8 @@ namespace eyeShareUiInfrastructure.Structs
         #region Constructors
 
         /// <summary>
-        /// When the check is skipped, the fields are set directly; otherwise a throwaway Shift only
-        /// validates the range and this instance keeps the defaults.
+        /// When the check is skipped, the fields are set directly; otherwise the values go through
+        /// the validating setters.
         /// </summary>
         public Shift(DateTime start, DateTime end, bool overrideRangeCheck)
         {
@@ -30,7 +30,8 @@ namespace eyeShareUiInfrastructure.Structs
             }
             else
             {
-                var tmpShift = new Shift(start, end);
+                StartTime = start;
+                EndTime = end;
             }
         }
 
