@@ -38,7 +38,10 @@ namespace eyeShareCMD
         {
 
             GetInstallationPath();
-            System.IO.Directory.SetCurrentDirectory(InstallationPath);
+            if (!string.IsNullOrEmpty(InstallationPath))
+            {
+                System.IO.Directory.SetCurrentDirectory(InstallationPath);
+            }
 
             writelog(2, "Version " + BuildNumber);
 
@@ -92,9 +95,10 @@ namespace eyeShareCMD
              
                 }
 
-                // Everything after the first "-o" in the raw command line, quotes and spacing
-                // included, becomes the HTML body. The scan starts from the beginning, so "-o"
-                // appearing inside an earlier quoted value is taken as the switch.
+                // Everything after the first "-o" outside quotes in the raw command line, quotes and
+                // spacing included, becomes the HTML body. The scan starts from the beginning and
+                // skips "-o" appearing inside an earlier quoted value.
+                bool in_quotes = false;
                 for (int i = 0; i < CommandLine.Length; i++)
                 {
                     if (valid_html)
@@ -103,7 +107,12 @@ namespace eyeShareCMD
                         break;
                     }
 
-                    if (i + 2 <= CommandLine.Length && CommandLine.Substring(i, 2) == "-o")
+                    if (CommandLine[i] == '"')
+                    {
+                        in_quotes = !in_quotes;
+                    }
+
+                    if (!in_quotes && i + 2 <= CommandLine.Length && CommandLine.Substring(i, 2) == "-o")
                     {
                         valid_html = true;
                         // Skips the "o" so the next pass starts right after the switch and takes
@@ -118,9 +127,9 @@ namespace eyeShareCMD
             {
                 Console.WriteLine("Usage: -p \"IPAddress\" -r \"Port\" -s \"Source\" -d \"Destination\" -j \"Subject\" -b \"Body\" -o Html Body");
                 writelog(2, "Missing Arguments");
-                // EndApp ends the process with no return to Main, so the code that follows never
+                // Returning here ends the run with an error code, so the code that follows never
                 // runs with missing arguments.
-                Microsoft.VisualBasic.CompilerServices.ProjectData.EndApp();
+                return 1;
             }
 
             // Only the address, source and body are required. Destination, subject and HTML body
@@ -130,7 +139,7 @@ namespace eyeShareCMD
 
                 Console.WriteLine("Usage: -p \"IPAddress\" -r \"Port\" -s \"Source\" -d \"Destination\" -j \"Subject\" -b \"Body\" -o Html Body");
                 writelog(2, "Missing Arguments");
-            Microsoft.VisualBasic.CompilerServices.ProjectData.EndApp();
+                return 1;
             }
 
         
@@ -240,11 +249,11 @@ namespace eyeShareCMD
             {
                 Microsoft.Win32.RegistryKey key;
 
-                // The key is opened for writing (second argument true), even though it is only
+                // The key is opened for reading only (second argument false), as it is only
                 // read here.
-                key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(System.IO.Path.Combine(@"SOFTWARE", "eyeShare"), true);
+                key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(System.IO.Path.Combine(@"SOFTWARE", "eyeShare"), false);
 
-                InstallationPath = key.GetValue("InstallationPath") + @"\eyeShare CMD\";
+                InstallationPath = key.GetValue("InstallationPath").ToString() + @"\eyeShare CMD\";
 
             }
             catch (Exception ex)
