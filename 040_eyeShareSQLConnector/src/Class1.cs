@@ -295,6 +295,10 @@ namespace eyeShareSQLConnector
             eyeShare_Encr eshEnc = new eyeShare_Encr();
             connstr = "";
             RegistryKey CurrentReg = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\eyeShare", true);
+            if (CurrentReg == null)
+            {
+                return connstr;
+            }
             connstr = Conversions.ToString(CurrentReg.GetValue("ConnectionString"));
             CurrentReg.Close();
             connstr = eshEnc.Deco(connstr, 0);
