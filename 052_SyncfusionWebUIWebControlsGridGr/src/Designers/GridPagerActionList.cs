@@ -164,8 +164,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping.Designers
 
 					items.Add(new DesignerActionPropertyItem("PageSize","Page Size","GridPagerItem","Size of the Page."));
 					// Reading the action items as a side effect sets PagingControlID to the
-					// container that was found.
-					if (Controls[0]!=null)
+					// container that was found, when no PagingControlID is set yet.
+					if (Controls[0]!=null && String.IsNullOrEmpty(PagingControlID))
 			 	PagingControlID=Controls[0];
 					items.Add(new DesignerActionPropertyItem("PagingControlID", "PagingControl ID", "GridPagerItem", "ID of the PagingControl."));
 					items.Add(new DesignerActionPropertyItem("Skin", "Skin", "GridPagerItem", "AutoFormat Skin."));
