@@ -29,6 +29,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         bool _isNested;
         bool _isMultiRow;
         internal IWorkbook _workbook;
+        IWorksheet _sheet;
         int rmaxleft, j, maxleft;
         ArrayList rleft = new ArrayList();
         ArrayList left = new ArrayList();
@@ -125,6 +126,10 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         {
             get
             {
+                if (_sheet != null)
+                {
+                    return _sheet;
+                }
                 if (_workbook == null)
                 {
                     return null;
@@ -134,7 +139,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             }
             set
             {
-                Sheet = value;
+                _sheet = value;
             }
         }
         #endregion
