@@ -195,11 +195,10 @@ using Syncfusion.Web.UI.WebControls.Shared.Common;
                             }
                         default:
                             {
-                                // The element read first is skipped and only the next one is
-                                // exported. For 2 rows per record this exports one element out of
-                                // each pair.
-                                elements.MoveNext();
-                                rowElem = (Element)elements.Current;
+                                // A record takes RowsPerRecord elements; the ones read first are
+                                // skipped and only the last one read is exported.
+                                for (int r = 1; r < GridGroupingControl.TableDescriptor.RowsPerRecord && elements.MoveNext(); r++)
+                                    rowElem = (Element)elements.Current;
                                 IterateItems((GridTable)childTable.ParentTable, rowElem, rowIdx, ref index, ref groupIdx);
                             }
                             break;
@@ -457,23 +456,22 @@ using Syncfusion.Web.UI.WebControls.Shared.Common;
             GridTableDescriptor tDesc = summaryRowElem.ParentTableDescriptor;
             GridSummaryRowDescriptor summaryDesc = summaryRowElem.SummaryRowDescriptor;
 
-            // Summary rows write on index itself, not index + 1, which differs from captions and
-            // records.
+            // Summary rows write on index + 1, the same offset captions and records use.
             index = index + 1;
 
-            ExportRecordRow(index, groupIdx, summaryDesc.Title);
-            this.CopyStyles(summaryDesc.Appearance.SummaryTitleCell, CellStyleInfoType.SummaryRow, index, groupIdx);
+            ExportRecordRow(index + 1, groupIdx, summaryDesc.Title);
+            this.CopyStyles(summaryDesc.Appearance.SummaryTitleCell, CellStyleInfoType.SummaryRow, index + 1, groupIdx);
             // The empty-cell style is applied to the same cell as the title, after the title
             // style.
-            this.CopyStyles(summaryDesc.Appearance.SummaryEmptyCell, CellStyleInfoType.SummaryRow, index, groupIdx);
+            this.CopyStyles(summaryDesc.Appearance.SummaryEmptyCell, CellStyleInfoType.SummaryRow, index + 1, groupIdx);
             SetTableOptions(TableOptions.RecordRowHeight, index, table.TableOptions.RecordRowHeight);
             // render SummaryFields
             for (int i = 0; i < summaryDesc.SummaryColumns.Count; i++)
             {
                 GridSummaryColumnDescriptor colDesc = summaryDesc.SummaryColumns[i];
-                // Summary columns start at column 0 and are not shifted by the group depth.
-                ExportRecordRow(index, i, colDesc.GetDisplayText(summaryRowElem.ParentGroup));
-                this.CopyStyles(table.Appearance.SummaryFieldCell, CellStyleInfoType.SummaryRow, index, i);
+                // Summary columns start after the title cell and are shifted by the group depth.
+                ExportRecordRow(index + 1, groupIdx + i + 1, colDesc.GetDisplayText(summaryRowElem.ParentGroup));
+                this.CopyStyles(table.Appearance.SummaryFieldCell, CellStyleInfoType.SummaryRow, index + 1, groupIdx + i + 1);
             }
         }
         /// <summary>
