@@ -1123,7 +1123,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
             }
             set
             {
-                if (value)
+                if (!value)
                     ViewState["HotTrackButtons"] = value;
                 else
                     ViewState["HotTrackButtons"] = null;
