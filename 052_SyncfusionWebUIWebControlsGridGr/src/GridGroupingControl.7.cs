@@ -156,7 +156,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                     break;
                 case DataSourceCachingMode.Session:
                     SourceListSet.TableSource = (Hashtable)Page.Session[ClientID + "SLTableSource"];
-                    srcListSet = Page.Session[ClientID + "SourceListSet"] as object[,];
+                    srcListSet = Page.Session[ClientID + "SourceListSet"] as object[,] ?? new object[0, 0];
                     break;
             }
 
