@@ -223,6 +223,7 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                             // with 2 caption rows starting at index 10, it ends at 11 and the
                             // caller moves it to 12.
                             curDisplayElementIndex = curDisplayElementIndex + (captionRowCount - 1);
+                            pic.EndGroup(group);
                             return;
                         }
                         else
