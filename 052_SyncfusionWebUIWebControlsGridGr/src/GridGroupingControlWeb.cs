@@ -77,7 +77,11 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                         if (tableInsert.TableDescriptor.GroupedColumns.IndexOf(columnInsert.MappingName) != -1)
                         {
                             groupDescriptor.SortDirection = tableInsert.TableDescriptor.GroupedColumns[columnInsert.MappingName].SortDirection;
+                            // the old position is removed first, so a destination after it moves back by one
+                            if (tableInsert.TableDescriptor.GroupedColumns.IndexOf(columnInsert.MappingName) < index)
+                                index--;
                             tableInsert.TableDescriptor.GroupedColumns.Remove(groupDescriptor.Name);
+                            tableInsert.TableDescriptor.GroupedColumns.Insert(index, groupDescriptor);
                         }
                         else
                         {
@@ -625,8 +629,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 				}
 
 				newdesc.Conditions.Add(fco,sConditions[++i]);
-				gcd.TableDescriptor.RecordFilters.Add(newdesc);
 			}
+			gcd.TableDescriptor.RecordFilters.Add(newdesc);
 		}
 
         private void ResizeColumn(string activeElement, string assistElement)
