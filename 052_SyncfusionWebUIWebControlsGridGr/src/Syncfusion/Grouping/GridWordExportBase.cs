@@ -189,7 +189,7 @@ namespace Syncfusion.Grouping
 			int cnt = tblElements.Count;
 			
 			// With more than one row per record, every element other than a caption or empty
-			// section is consumed in pairs, and only the second element of each pair reaches
+			// section is consumed RowsPerRecord at a time, and only the last one read reaches
 			// IterateItems.
 			if(_gridGroupingControl.TableDescriptor.RowsPerRecord > 1)
 			{
@@ -204,8 +204,8 @@ namespace Syncfusion.Grouping
                             IterateItems((GridTable)childTable.ParentTable, recordElement, rowIdx, ref index, ref groupIdx);
                             break;
                         default:
-                            e.MoveNext();
-                            recordElement = (Element)e.Current;
+                            for (int r = 1; r < _gridGroupingControl.TableDescriptor.RowsPerRecord && e.MoveNext(); r++)
+                                recordElement = (Element)e.Current;
                             IterateItems((GridTable)childTable.ParentTable, recordElement, rowIdx, ref index, ref groupIdx);
                             break;
                     }
@@ -469,17 +469,17 @@ namespace Syncfusion.Grouping
 			GridSummaryRowDescriptor summaryRowDescriptor = summaryRowElem.SummaryRowDescriptor;
 			index++;
 			// Value insertion
-			ExportRecordRow(index,	groupIdx, (string)summaryRowDescriptor.Title);
+			ExportRecordRow(index+1,	groupIdx, (string)summaryRowDescriptor.Title);
 			// Summary column values
 			for(int i = 0; i < summaryRowDescriptor.SummaryColumns.Count; i++)
 			{
 				GridSummaryColumnDescriptor summaryColumnDescriptor =
 					summaryRowDescriptor.SummaryColumns[i];
-				// Summary column values use their list position i directly as the column, without
-				// the groupIdx offset.
+				// Summary column values use their list position i, offset by groupIdx like the
+				// record columns; the first one is added below the title in the title's cell.
 				ExportRecordRow(
-					index,
-					i,
+					index+1,
+					groupIdx + i,
 					(string) summaryColumnDescriptor.GetDisplayText(
 						summaryRowElem.ParentGroup));
 			}
