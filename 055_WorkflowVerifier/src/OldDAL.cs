@@ -73,7 +73,7 @@ namespace WorkflowVerifier
         }
 
         /// <summary>
-        /// Any failure is swallowed after closing, so callers cannot tell whether the statement
+        /// Any failure is rethrown after closing, so callers can tell whether the statement
         /// ran.
         /// </summary>
         public void RunNonQuery(string sqlQuery)
@@ -89,6 +89,7 @@ namespace WorkflowVerifier
             {
                 // If the close itself throws, that exception escapes from this catch block.
                 CloseConnection();
+                throw;
             }
         }
 
