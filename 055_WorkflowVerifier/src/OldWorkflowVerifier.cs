@@ -569,9 +569,8 @@ namespace WorkflowVerifier
 
                     case CommunicateVerificationType.Template:
                         // This index is read outside the try block, so an entry with fewer than
-                        // ten fields throws. The exception propagates to the caller, which drops
-                        // the whole workflow.
-                        if (innerData[9] == "Template")
+                        // ten fields is skipped by the length test.
+                        if (innerData.Length > 9 && innerData[9] == "Template")
                         {
                             try
                             {
