@@ -86,6 +86,7 @@ namespace WorkflowDesigner
             catch (Exception ex)
             {
                 DAL._sqlQueryStatus = "Error - " + ex.ToString();
+                throw;
             }
         }
 
