@@ -62,8 +62,8 @@ namespace ActivityLibraryUserControls
                 SetCompilerParameters();
 
                 CompilerResults result = codeProvider.CompileAssemblyFromSource(CompilerParams, new[] { sbCode.ToString() });
-                // Warnings are counted in Errors too, so any warning fails the compile.
-                if (result.Errors.Count > 0)
+                // Warnings are counted in Errors too, so only real errors fail the compile.
+                if (result.Errors.HasErrors)
                 {
                     for (int i = 0; i < result.Errors.Count; i++)
                     {
