@@ -48,7 +48,7 @@ Public Class DotNetCompiler
 
             Results = CodeDomProvider.CompileAssemblyFromSource(CompilerParameters, SourceCode)
 
-            If (Results.Errors.Count <> 0) Then
+            If (Results.Errors.HasErrors) Then
                 For i = 0 To Results.Errors.Count - 1
                     dt.Rows.Add(Results.Errors.Item(i).ErrorText)
                 Next
