@@ -53,18 +53,23 @@ namespace ActivityLibrary.Classes
             // An empty or null URL leaves the proxy without an assembly instead of throwing.
             if (!String.IsNullOrEmpty(webServiceAsmxUrl)) 
             {
-            WebClient webClient = new WebClient();
+            ServiceDescription serviceDescription;
+            using (WebClient webClient = new WebClient())
+            {
             // Credentials are attached only when a user name is given, so anonymous access is used
             // otherwise.
             if (!string.IsNullOrEmpty(userName))
                 webClient.Credentials = new NetworkCredential(userName, password);
            
             //Setup a http/soap stream to the webservice web-page 
-            Stream stream = webClient.OpenRead(webServiceAsmxUrl + "?wsdl");
+            using (Stream stream = webClient.OpenRead(webServiceAsmxUrl + "?wsdl"))
+            {
             
                 
             //Create and setup a service description importer to read the web page description 
-            ServiceDescription serviceDescription = ServiceDescription.Read(stream);
+            serviceDescription = ServiceDescription.Read(stream);
+            }
+            }
             ServiceDescriptionImporter serviceDescriptionImporter = new ServiceDescriptionImporter();
             // Only SOAP 1.2 bindings are imported. A WSDL that offers just SOAP 1.1 produces
             // warnings and therefore no assembly.
