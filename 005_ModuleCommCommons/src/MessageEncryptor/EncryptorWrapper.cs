@@ -155,7 +155,9 @@ namespace ModuleComm.Commons.MessageEncryptor
         public MessageEncryptorBindingElement(MessageEncodingBindingElement innerBindingElement)
         {
             _innerBindingElement = innerBindingElement;
-            ((TextMessageEncodingBindingElement)_innerBindingElement).ReaderQuotas.MaxStringContentLength = Int32.MaxValue;
+            TextMessageEncodingBindingElement textBindingElement = _innerBindingElement as TextMessageEncodingBindingElement;
+            if (textBindingElement != null)
+                textBindingElement.ReaderQuotas.MaxStringContentLength = Int32.MaxValue;
         }
 
         /// <summary>
