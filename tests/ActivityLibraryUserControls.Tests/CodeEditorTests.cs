@@ -44,6 +44,13 @@ public class Doubler : BaseCodeExecuter
         Assert.StartsWith("Compilation Errors", error.Message);
     }
 
+    [Fact]
+    public void CodeWithOnlyWarningsCompiles()
+    {
+        // An unused local draws a warning, not an error.
+        Assert.NotNull(new UserControlCSharpCodeEditor { AssemblyList = "System.dll", Code = UserCode.Replace("int count", "int unused; int count") }.Compile());
+    }
+
     const string VBUserCode = @"Public Class Doubler
     Inherits BaseCodeExecuter
     Public Overrides Function Execute() As Dictionary(Of String, Object)

@@ -11,6 +11,13 @@ public class HebrewHelperTests
     }
 
     [Fact]
+    public void OnlyTheHebrewWordIsMirroredBeforeANumber()
+    {
+        // "שלום, 123": the comma and the space keep their place after the word.
+        Assert.Equal("\u05DD\u05D5\u05DC\u05E9, 123", HebrewHelper.FixHebrewChars("\u05E9\u05DC\u05D5\u05DD, 123".ToCharArray()));
+    }
+
+    [Fact]
     public void TextWithoutHebrewIsUnchanged()
     {
         Assert.Equal("abc\r\n\r\nxyz", HebrewHelper.FixHebrewOnly("abc\r\n\r\nxyz".ToCharArray()));

@@ -65,7 +65,9 @@ namespace eyeShareCMD.Tests
             string subject = "No body " + Guid.NewGuid().ToString("N");
             int exitCode;
             Assert.Contains("Usage:", Run("-p '\"127.0.0.1\"' -s \"cmd line\" -j \"" + subject + "\"", out exitCode));
+            Assert.Equal(1, exitCode);
             Assert.Contains("Usage:", Run("-s \"cmd line\" -b \"a body\" -p", out exitCode));
+            Assert.Equal(1, exitCode);
             Assert.Null(Recorded(subject, "Number"));
         }
     }
