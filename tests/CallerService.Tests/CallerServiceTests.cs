@@ -140,6 +140,23 @@ namespace CallerService.Tests
         }
 
         [Fact]
+        public void PromptThatCannotBePlayedEndsWithoutWaitingForTheTimeout()
+        {
+            var engine = InitEngine();
+            engine.Caller.MakeCall(Dial("5550100", 81, 19));
+            var session = engine.WaitFor(Of<DialActionResult>(81)).AttachedCallSession;
+            engine.Caller.AddCallerActions(new List<CallerAction>
+            {
+                new PlayAudioAction(session, Prompt + ".missing", false, true, TimeSpan.FromSeconds(10)),
+                new DisconnectAction(session, TimeSpan.FromSeconds(10)),
+            });
+            engine.WaitFor(Of<DisconnectActionResult>(81), 5);
+            Assert.Contains("completed PlayAudioActionResult", engine.Snapshot());
+            // Ends this engine's session, as the service holds only a few at a time.
+            ((ICommunicationObject)engine.Caller).Abort();
+        }
+
+        [Fact]
         public void SecondCallWaitsForTheBusyLine()
         {
             var engine = InitEngine();
