@@ -9,6 +9,7 @@ using CommonInfrastructure.Enums;
 using eyeShareService.DataEntities;
 using eyeShareUiInfrastructure.Managers;
 using eyeShareUiInfrastructure.State;
+using eyeShareUiInfrastructure.Structs;
 using eyeShareUiInfrastructure.Structs.FunctionParameters;
 using ServicesGateway;
 using Xunit;
@@ -53,17 +54,23 @@ public class SiteTests
         int first = GsmDatabase.AddUser(GsmDatabase.Unique("sup"));
         int second = GsmDatabase.AddUser(GsmDatabase.Unique("sup"));
         int duty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), first);
+        int otherDuty = GsmDatabase.AddDuty(GsmDatabase.Unique("Duty "), first);
         GsmDatabase.Scalar("INSERT INTO dbo.Duty_Users (DutyId, UserId, PermissionId, Deleted) VALUES (@p0, @p1, 1, 0)", duty, second);
         LoggedInUserState firstState = LogIn(first);
         LoggedInUserState holder;
 
         Assert.Equal(PermissionLevel.Manager, PermissionManager.GetCurrentUserPermissionOnDuty(duty));
         Assert.True(ConcurrentSupervisorsManager.Instance.TryViewDutyAsSupervisor(duty, firstState, out holder));
+        Assert.True(ConcurrentSupervisorsManager.Instance.TryViewDutyAsSupervisor(otherDuty, firstState, out holder));
 
         LoggedInUserState secondState = LogIn(second);
         Assert.False(ConcurrentSupervisorsManager.Instance.TryViewDutyAsSupervisor(duty, secondState, out holder));
         Assert.Equal(first, holder.UserId);
         ConcurrentSupervisorsManager.Instance.ClearSupervisorEntries(first);
+
+        // Signing out releases every duty the first supervisor held, not only the last opened.
+        Assert.True(ConcurrentSupervisorsManager.Instance.TryViewDutyAsSupervisor(duty, secondState, out holder));
+        ConcurrentSupervisorsManager.Instance.ClearSupervisorEntries(second);
     }
 
     [Fact]
@@ -106,6 +113,13 @@ public class SiteTests
         Assert.Equal(new DateTime(2033, 1, 2, 0, 0, 0), shift.EndTime);
         Assert.Single(ShiftsManager.GetConflictingRows(new DateTime(2033, 1, 1, 8, 0, 0), new DateTime(2033, 1, 1, 11, 0, 0), 7, 1, 1, int.MaxValue, details));
         Assert.Empty(ShiftsManager.GetConflictingRows(new DateTime(2033, 1, 1, 8, 0, 0), new DateTime(2033, 1, 1, 11, 0, 0), 8, 1, 1, int.MaxValue, details));
+        // A click inside the user's own entry is refused.
+        Assert.Null(ShiftsManager.AddShiftInTime(new DateTime(2033, 1, 1, 9, 30, 0), 1, 7, 1, details, frames));
+
+        // Only the time after the longer of two nested conflicts is free.
+        var conflicts = new[] { new Shift(new DateTime(2033, 1, 1, 8, 0, 0), new DateTime(2033, 1, 1, 15, 0, 0)), new Shift(new DateTime(2033, 1, 1, 10, 0, 0), new DateTime(2033, 1, 1, 11, 0, 0)) };
+        var free = ShiftsManager.ResolveConflict(new Shift(new DateTime(2033, 1, 1, 8, 0, 0), new DateTime(2033, 1, 1, 16, 0, 0)), conflicts.OrderBy(c => c.StartTime)).Single();
+        Assert.Equal(new DateTime(2033, 1, 1, 15, 0, 0), free.StartTime);
     }
 
     [Fact]
