@@ -160,6 +160,20 @@ public class ReportsTests
         Assert.Equal(uploaded, File.GetLastWriteTimeUtc(stored));
         Assert.Equal(1, Convert.ToInt32(GsmDatabase.Scalar("SELECT COUNT(*) FROM dbo.TBL_ReportSyncInfo WHERE ReportFullPath = @p0", local.FullPath)));
     }
+
+    [Fact]
+    public void KeepsTheSyncDatesOfAKnownPathAndPassesOnAnInsertThatFailsOtherwise()
+    {
+        string path = "/Duties/" + Guid.NewGuid();
+        DateTime day = new DateTime(2030, 1, 1);
+        evriZo.DataAccess.ReportSyncInfoDAL.AddReportSyncInfo(path, day, day, day);
+
+        evriZo.DataAccess.ReportSyncInfoDAL.AddReportSyncInfo(path, day.AddDays(1), day, day);
+        Assert.Equal(day, Convert.ToDateTime(GsmDatabase.Scalar("SELECT MetaDataDate FROM dbo.TBL_ReportSyncInfo WHERE ReportFullPath = @p0", path)));
+        // A date before the database's first one is refused, and the caller learns it.
+        Assert.ThrowsAny<Exception>(() => evriZo.DataAccess.ReportSyncInfoDAL.AddReportSyncInfo(path + "/new", DateTime.MinValue, day, day));
+        GsmDatabase.Scalar("DELETE FROM dbo.TBL_ReportSyncInfo WHERE ReportFullPath LIKE @p0", path + "%");
+    }
 }
 
 internal static class ReportsPageExtensions
