@@ -1,10 +1,17 @@
 <%@ Page Language="C#" %>
 <%@ Register TagPrefix="sf" Namespace="Syncfusion.Web.UI.WebControls.Grid.Grouping" Assembly="Syncfusion.Grid.Grouping.Web" %>
-<%-- Test page: the example's grid, grouped by value, sent as an Excel sheet (?as=xls) or a Word document (?as=doc). --%>
+<%-- Test page: the example's grid, grouped by value, sent as an Excel sheet (?as=xls) or a Word document (?as=doc);
+     with ?summary each group ends in a summary row titled Names that counts them. --%>
 <script runat="server">
     void Page_Load(object sender, EventArgs e)
     {
         Grid.TableDescriptor.GroupedColumns.Add("Value");
+        if (Request.QueryString["summary"] != null)
+        {
+            var names = new GridSummaryRowDescriptor("Count", "Names");
+            names.SummaryColumns.Add(new GridSummaryColumnDescriptor("NameCount", SummaryType.Count, "Name", "{0}"));
+            Grid.TableDescriptor.SummaryRows.Add(names);
+        }
         Grid.DataBind();
         Grid.Table.TopLevelGroup.ExpandAllGroups();
     }

@@ -210,6 +210,31 @@ public class GridPageTests
     }
 
     [Fact]
+    public void EachGroupsSummaryRowIsExportedOnARowOfItsOwnBelowItsRecords()
+    {
+        var settings = Settings();
+        GC.KeepAlive(Site.Value);
+        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
+            foreach (string kind in new[] { "xls", "doc" })
+            {
+                var file = new MemoryStream(client.GetByteArrayAsync(Prefix + "Export.aspx?summary=1&as=" + kind).Result);
+                var texts = new List<string>();
+                if (kind == "xls")
+                {
+                    var sheet = new NPOI.HSSF.UserModel.HSSFWorkbook(file).GetSheetAt(0);
+                    for (int r = sheet.FirstRowNum; r <= sheet.LastRowNum; r++)
+                        if (sheet.GetRow(r) != null) texts.AddRange(sheet.GetRow(r).Cells.Select(c => c.ToString()));
+                }
+                else
+                    texts.AddRange(new NPOI.XWPF.UserModel.XWPFDocument(file).Tables.SelectMany(t => t.Rows).SelectMany(r => r.GetTableCells()).Select(c => c.GetText()));
+
+                // The last record of each group keeps its cells, and the summary's title starts a cell of its own.
+                Assert.All(settings, s => Assert.Contains(s.Key, texts));
+                Assert.Contains(texts, t => t.StartsWith("Names"));
+            }
+    }
+
+    [Fact]
     public void TheLicenceCheckRefusesAGridMadeWithFullRights()
     {
         Assert.Throws<LicenseException>(() => new GridGroupingControl());
