@@ -125,6 +125,16 @@ public class GridPageTests
     }
 
     [Fact]
+    public void DraggingTheGroupedColumnWithinTheGroupDropAreaKeepsItGrouped()
+    {
+        var settings = Settings();
+        string first = settings.OrderBy(s => s.Value, StringComparer.CurrentCultureIgnoreCase).First().Value;
+        string moved = PostBack(Get("Default.aspx"), "GROUP:CH:CH_DefaultView_Value:0");
+
+        Assert.Contains("Value: " + first + " - " + settings.Count(s => s.Value == first) + " Items", moved);
+    }
+
+    [Fact]
     public void AFilterBarChoiceShowsOnlyTheRecordsOfThatValue()
     {
         var settings = Settings();
