@@ -219,9 +219,9 @@ namespace WorkflowDesigner
             return workflowFound ?? -1;
         }
 
-        private int GetMaxWorkflowId()
+        private int GetInsertedWorkflowId()
         {
-            string sqlQuery = Queries.GetMaxWorkflowId;
+            string sqlQuery = Queries.GetInsertedWorkflowId;
             DataTable dataSet = this.RunQuery(sqlQuery);
             if (dataSet == null || dataSet.Rows.Count != 1)
             {
@@ -319,7 +319,7 @@ namespace WorkflowDesigner
         {
             string sqlQuery = string.Format(Queries.SaveNewWorkflow, Escape(name), Escape(description), xoml, status, Escape(details), creationDate, creationDate, CreatedUserId, CreatedUserId, (int)wfType, categoryId);
             this.RunNonQuery(sqlQuery);
-            return GetMaxWorkflowId();
+            return GetInsertedWorkflowId();
         }
 
         public void SaveExistingWorkflow(string name, string description, string xoml, int pnumber, int status, string details, int modifiedUserId, string modificationDate)

@@ -37,7 +37,7 @@ namespace WorkflowDesigner
 
         internal static string GetWorkflowByNameAndType { get { return ResourceManager.GetString("GetWorkflowByNameAndType"); } }
 
-        internal static string GetMaxWorkflowId { get { return ResourceManager.GetString("GetMaxWorkflowId"); } }
+        internal static string GetInsertedWorkflowId { get { return ResourceManager.GetString("GetInsertedWorkflowId"); } }
 
         internal static string DeleteCodeActivity { get { return ResourceManager.GetString("DeleteCodeActivity"); } }
 
