@@ -53,8 +53,8 @@ namespace ActivityLibrary
         {
             this.InitializeComponent();
 
-            // -1 marks that no severity has been chosen yet, so a valid number must be set before
-            // the value means anything.
+            // -1 is the designer's "Increase severity" choice (-2 "Decrease severity"); a new
+            // activity starts with it.
             SeverityNumber = -1;
             // TypeName holds the runtime class name, so subclasses report their own name rather
             // than this one.
