@@ -36,7 +36,7 @@ namespace ModuleComm.Commons.MessageEncryptor
             this._innerBindingElement = innerBindingElement;
             TextMessageEncodingBindingElement textBindingElement = _innerBindingElement as TextMessageEncodingBindingElement;
             if (textBindingElement != null)
-                textBindingElement.ReaderQuotas.MaxStringContentLength = 2147483647; // Int32.MaxValue
+                textBindingElement.ReaderQuotas.MaxStringContentLength = Int32.MaxValue;
         }
 
         /// <summary>
