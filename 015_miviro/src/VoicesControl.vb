@@ -54,7 +54,7 @@ Public Class VoicesControl
 
         List.Add(SetColumn("ID", "Number", GetType(Int32), 0, 0, False, False, False, False))
         List.Add(SetColumn("Name", "Name", GetType(String), 180, 2147483646, True, True, False, True))
-        List.Add(SetColumn("Description", "Description", GetType(String), 200, 2147483647, True, True, False, True))
+        List.Add(SetColumn("Description", "Description", GetType(String), 200, Integer.MaxValue, True, True, False, True))
 
         Return List
     End Function
