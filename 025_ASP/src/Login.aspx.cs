@@ -233,14 +233,14 @@ public partial class Login : System.Web.UI.Page
         byte[] hashBytes = hash.ComputeHash(plainTextWithSaltBytes);
 
         // Create array which will hold hash and original salt bytes.
-        byte[] hashWithSaltBytes = new byte[hashBytes.Length + saltBytes.Length - 1];
+        byte[] hashWithSaltBytes = new byte[hashBytes.Length + saltBytes.Length];
 
         // Copy hash bytes into resulting array.
-        for (i = 0; i < hashBytes.Length - 1; i++)
+        for (i = 0; i < hashBytes.Length; i++)
             hashWithSaltBytes[i] = hashBytes[i];
 
         // Append salt bytes to the result.
-        for (i = 0; i < saltBytes.Length - 1; i++)
+        for (i = 0; i < saltBytes.Length; i++)
             hashWithSaltBytes[hashBytes.Length + i] = saltBytes[i];
 
         // Convert result into a base64-encoded string.
@@ -301,11 +301,11 @@ public partial class Login : System.Web.UI.Page
         if (hashWithSaltBytes.Length < hashSizeInBytes)
             result = false;
         // Allocate array to hold original salt bytes retrieved from hash.
-        byte[] saltBytes = new byte[hashWithSaltBytes.Length - hashSizeInBytes - 1];
+        byte[] saltBytes = new byte[hashWithSaltBytes.Length - hashSizeInBytes];
 
         // Copy salt from the end of the hash to the new array.
         int i;
-        for (i = 0; i < saltBytes.Length - 1; i++)
+        for (i = 0; i < saltBytes.Length; i++)
             saltBytes[i] = hashWithSaltBytes[hashSizeInBytes + i];
 
         // Compute a new hash string.
