@@ -184,19 +184,31 @@ public class GridPageTests
         }
     }
 
+    // The cell texts of Export.aspx's grid exported as kind: "xls" read as an Excel sheet, "doc" as Word tables.
+    static List<string> ExportedTexts(string kind, string query = "")
+    {
+        byte[] file;
+        GC.KeepAlive(Site.Value);
+        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
+            file = client.GetByteArrayAsync(Prefix + "Export.aspx?" + query + "as=" + kind).Result;
+        var texts = new List<string>();
+        if (kind == "xls")
+        {
+            var sheet = new NPOI.HSSF.UserModel.HSSFWorkbook(new MemoryStream(file)).GetSheetAt(0);
+            for (int r = sheet.FirstRowNum; r <= sheet.LastRowNum; r++)
+                if (sheet.GetRow(r) != null)
+                    foreach (var cell in sheet.GetRow(r).Cells) texts.Add(cell.ToString());
+        }
+        else
+            texts.AddRange(new NPOI.XWPF.UserModel.XWPFDocument(new MemoryStream(file)).Tables.SelectMany(t => t.Rows).SelectMany(r => r.GetTableCells()).Select(c => c.GetText()));
+        return texts;
+    }
+
     [Fact]
     public void TheGroupedGridIsExportedToExcelWithItsCaptionsAndRecords()
     {
         var settings = Settings();
-        byte[] xls;
-        GC.KeepAlive(Site.Value);
-        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
-            xls = client.GetByteArrayAsync(Prefix + "Export.aspx?as=xls").Result;
-        var sheet = new NPOI.HSSF.UserModel.HSSFWorkbook(new MemoryStream(xls)).GetSheetAt(0);
-        var texts = new List<string>();
-        for (int r = sheet.FirstRowNum; r <= sheet.LastRowNum; r++)
-            if (sheet.GetRow(r) != null)
-                foreach (var cell in sheet.GetRow(r).Cells) texts.Add(cell.ToString());
+        var texts = ExportedTexts("xls");
 
         Assert.All(settings, s => Assert.Contains(s.Key, texts));
         string value = settings[0].Value;
@@ -207,12 +219,7 @@ public class GridPageTests
     public void TheGroupedGridIsExportedToWordWithItsCaptionsAndRecords()
     {
         var settings = Settings();
-        byte[] doc;
-        GC.KeepAlive(Site.Value);
-        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
-            doc = client.GetByteArrayAsync(Prefix + "Export.aspx?as=doc").Result;
-        var document = new NPOI.XWPF.UserModel.XWPFDocument(new MemoryStream(doc));
-        var texts = document.Tables.SelectMany(t => t.Rows).SelectMany(r => r.GetTableCells()).Select(c => c.GetText()).ToList();
+        var texts = ExportedTexts("doc");
 
         Assert.All(settings, s => Assert.Contains(s.Key, texts));
         string value = settings[0].Value;
@@ -223,25 +230,14 @@ public class GridPageTests
     public void EachGroupsSummaryRowIsExportedOnARowOfItsOwnBelowItsRecords()
     {
         var settings = Settings();
-        GC.KeepAlive(Site.Value);
-        using (var client = new HttpClient { Timeout = TimeSpan.FromMinutes(2) })
-            foreach (string kind in new[] { "xls", "doc" })
-            {
-                var file = new MemoryStream(client.GetByteArrayAsync(Prefix + "Export.aspx?summary=1&as=" + kind).Result);
-                var texts = new List<string>();
-                if (kind == "xls")
-                {
-                    var sheet = new NPOI.HSSF.UserModel.HSSFWorkbook(file).GetSheetAt(0);
-                    for (int r = sheet.FirstRowNum; r <= sheet.LastRowNum; r++)
-                        if (sheet.GetRow(r) != null) texts.AddRange(sheet.GetRow(r).Cells.Select(c => c.ToString()));
-                }
-                else
-                    texts.AddRange(new NPOI.XWPF.UserModel.XWPFDocument(file).Tables.SelectMany(t => t.Rows).SelectMany(r => r.GetTableCells()).Select(c => c.GetText()));
+        foreach (string kind in new[] { "xls", "doc" })
+        {
+            var texts = ExportedTexts(kind, "summary=1&");
 
-                // The last record of each group keeps its cells, and the summary's title starts a cell of its own.
-                Assert.All(settings, s => Assert.Contains(s.Key, texts));
-                Assert.Contains(texts, t => t.StartsWith("Names"));
-            }
+            // The last record of each group keeps its cells, and the summary's title starts a cell of its own.
+            Assert.All(settings, s => Assert.Contains(s.Key, texts));
+            Assert.Contains(texts, t => t.StartsWith("Names"));
+        }
     }
 
     [Fact]
