@@ -140,7 +140,7 @@ Public Class AccountsControl
     End Function
 
     Protected Overrides Sub HandleAdd(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim p As New Accounts(0, False)
+        Using p As New Accounts(0, False)
         ' The dialog opens only when LicenseAddUser allows another user.
         If LicenseAddUser(Me.ParentForm) Then
             Dim res = p.ShowDialog(Me)
@@ -152,6 +152,7 @@ Public Class AccountsControl
                 ReloadUsersAndGroupsNames(Me.ParentForm)
             End If
         End If
+        End Using
 
     End Sub
 
@@ -356,6 +357,7 @@ Public Class AccountsControl
             Me.ReloadData("")
             writelog(2, "Account copy error " & Err.Description)
         End Try
+        Return id
 
     End Function
 
