@@ -40,6 +40,7 @@ Public Class AssignSite
             End While
             tables.Close()
         End If
+        sConString.Dispose()
         ' If nothing was listed, the text stays empty, and OK then reports the missing site name.
         If UltraComboEditor1.Items.Count > 0 Then
             UltraComboEditor1.SelectedIndex = 0
