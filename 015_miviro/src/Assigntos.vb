@@ -103,11 +103,13 @@ Public Class Assigntos
                 'check identification validity
                 If UltraComboEditor1.Text = "" Then
                     local_n.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "User name is missing", Notification.DialogModeEnum.ShowDialog, Me)
+                    closedb(cn)
                     Exit Sub
 
                 End If
                 If UltraComboEditor2.Text = "" Then
                     local_n.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Communication is missing", Notification.DialogModeEnum.ShowDialog, Me)
+                    closedb(cn)
                     Exit Sub
 
                 End If
