@@ -175,12 +175,13 @@ Public Class Codes
             End If
 
             ' OK is returned only after the save has finished. Any exception before this point is
-            ' only logged, and the dialog stays open.
+            ' logged and shown to the user, and the dialog stays open.
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
 
         Catch ex As Exception
             writelog(2, "Unable to save code " & Err.Description)
+            MsgBox("Unable to save code " & ex.Message, MsgBoxStyle.Critical, Me.Text)
         End Try
 
 
