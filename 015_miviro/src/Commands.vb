@@ -111,10 +111,10 @@ Public Class Commands
 #End Region
 #Region " Public Members "
     Public Function Save(ByVal TP As Integer) As Boolean
+        Dim connection As SqlConnection = New SqlConnection(connectionstring)
         Try
             Dim SQLcmd As SqlCommand
             Dim DataReaderMember As SqlDataReader
-            Dim connection As SqlConnection = New SqlConnection(connectionstring)
             Dim OutputM As Integer
             Dim MyNotification As New Notification
             Dim UNC As Integer = 0
@@ -193,6 +193,9 @@ Public Class Commands
 
         Catch
             writelog(2, "Unable to save command " & Err.Description)
+            Return True
+        Finally
+            If connection IsNot Nothing Then closedb(connection)
         End Try
     End Function
 
@@ -262,9 +265,9 @@ Public Class Commands
             MyNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Device doesn't exists", Notification.DialogModeEnum.ShowDialog, Me)
             Exit Sub
         End If
-        ' Save returns True only when a validation message stopped the save. A completed save, or
-        ' one that failed inside its Catch, falls through and returns False, so the command still
-        ' runs in that case.
+        ' Save returns True when a validation message stopped the save or when the save failed
+        ' inside its Catch. Only a completed save falls through and returns False, so the command
+        ' runs only in that case.
         If Me.Save(1) = True Then Exit Sub
 
         Dim stamp As String
