@@ -94,10 +94,11 @@ Public Class CommandsControl
     End Function
 
     Protected Overrides Sub HandleAdd(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim comm As Commands = New Commands(0, False)
-        If comm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            ReloadData("")
-        End If
+        Using comm As Commands = New Commands(0, False)
+            If comm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ReloadData("")
+            End If
+        End Using
 
     End Sub
 
@@ -207,16 +208,17 @@ Public Class CommandsControl
 
             ' Only the first selected row is edited; with no selection, rows(0) throws and the
             ' Catch below handles it.
-            Dim com As Commands = New Commands(CInt(rows(0).GetCellData("Number")), True)
-            If com.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Me.ReloadData("")
+            Using com As Commands = New Commands(CInt(rows(0).GetCellData("Number")), True)
+                If com.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    Me.ReloadData("")
 
-                ' Selection is read again after the reload, and those rows are repainted to show
-                ' the edited values.
-                For Each row As MyDataRow In Me.GetSelectedRowsData()
-                    row.InvalidateRow()
-                Next
-            End If
+                    ' Selection is read again after the reload, and those rows are repainted to show
+                    ' the edited values.
+                    For Each row As MyDataRow In Me.GetSelectedRowsData()
+                        row.InvalidateRow()
+                    Next
+                End If
+            End Using
         Catch
             ReloadData("")
             writelog(2, "Command update error " & Err.Description)
