@@ -478,10 +478,10 @@ Public Class Conditions
     End Sub
 
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim connection As New SqlConnection(connectionstring)
         Try
 
             Dim reader As SqlDataReader
-            Dim connection As New SqlConnection(connectionstring)
             Dim cmd1 As SqlCommand
             Dim ObjectNumber As Integer = 0
             Dim i As Integer = 0
@@ -539,6 +539,7 @@ Public Class Conditions
                                     RuleEvaluator.RuleEvaluator.Instance.BuildAllConditions()
                                 Catch
                                     msg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Condition check error", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
+                                    closedb(connection)
                                     Exit Sub
                                 End Try
                             End If
@@ -550,10 +551,12 @@ Public Class Conditions
                                 ' here blocks the save with "Condition check error".
                                 If (RuleEvaluator.RuleEvaluator.Instance.TestConditionsCyclic(ConditionNumber, conditionId)) Then
                                     msg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Condition loop error", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
+                                    closedb(connection)
                                     Exit Sub
                                 End If
                             Catch
                                 msg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Condition check error", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
+                                closedb(connection)
                                 Exit Sub
                             End Try
                         End If
@@ -609,8 +612,11 @@ Public Class Conditions
             connection = Nothing
 
         Catch
-            ' Errors are only logged; the dialog stays open and the user sees no message.
+            ' Errors are logged and shown to the user; the dialog stays open.
             writelog(2, "Unable to save Condition " + Err.Description)
+            closedb(connection)
+            Dim errMsg As New Notification
+            errMsg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save Condition", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
         End Try
     End Sub
 
@@ -723,6 +729,9 @@ Public Class Conditions
 
 
         Catch
+            writelog(2, "Unable to add condition criterion " + Err.Description)
+            Dim errMsg As New Notification
+            errMsg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to add criterion", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
 
         End Try
 
@@ -743,10 +752,10 @@ Public Class Conditions
         Next
         If RadioButton1.Checked = True Then
             TypeID = GetObjectTypeIDByName(ObjectTypeName)
-            ValueID = GetInfo.get_object_number_global(ValueText, TypeID)
-            ' A standard value must name an existing object; a result of 0 means the name was not
-            ' found.
-            If ValueID = 0 Then
+            If OperatorName <> "Regex" Then ValueID = GetInfo.get_object_number_global(ValueText, TypeID)
+            ' A standard value other than a Regex pattern must name an existing object; a result
+            ' of 0 means the name was not found.
+            If ValueID = 0 AndAlso OperatorName <> "Regex" Then
                 msg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Object does not exist", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                 Exit Sub
             End If
