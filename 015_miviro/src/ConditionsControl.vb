@@ -252,6 +252,10 @@ Public Class ConditionsControl
                             MydashBoardDB.TBL_Parameters_Sources.DeleteAllOnSubmit(ParametersUsed)
                         End If
 
+                        ConditionTags = From Itemtosearch In MydashBoardDB.Conditions_Arrays
+                                Where Itemtosearch.Object = itemtoD.Index And Itemtosearch.Type = 11
+                        MydashBoardDB.Conditions_Arrays.DeleteAllOnSubmit(ConditionTags)
+
                         ' Single throws unless exactly one condition has this Number; the Catch
                         ' then reloads the grid and logs the error.
                         Dim ConditionTodelete2 = MydashBoardDB.Conditions.Single(Function(Itemtodelete) Itemtodelete.Number = itemtoD.Index)
