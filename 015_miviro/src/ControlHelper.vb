@@ -40,18 +40,16 @@ Public Module ControlHelper
 
             ' Drawing reads from this copy while g writes into img itself, so img is changed in
             ' place.
-            Dim bm As Bitmap = New Bitmap(img)
-            Dim g As Graphics
-            Dim ia As ImageAttributes = New ImageAttributes()
-            Dim rect As Rectangle
+            Using bm As Bitmap = New Bitmap(img), ia As ImageAttributes = New ImageAttributes()
+                Dim rect As Rectangle
 
-            rect = New Rectangle(0, 0, img.Width, img.Height)
-            g = Graphics.FromImage(img)
-            ia.SetColorMatrix(cm)
+                rect = New Rectangle(0, 0, img.Width, img.Height)
+                Using g As Graphics = Graphics.FromImage(img)
+                    ia.SetColorMatrix(cm)
 
-            g.DrawImage(bm, rect, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
-
-            g.Dispose()
+                    g.DrawImage(bm, rect, 0, 0, img.Width, img.Height, GraphicsUnit.Pixel, ia)
+                End Using
+            End Using
             Return (True)
 
         Catch
