@@ -775,14 +775,11 @@ Public Class DashboardGrid
                         notifi.LoadNotification(Notification.IsOKCancelEnum.OKAndCancel, Notification.MessageTypeEnum.MessageQuestion, "Reset incident " & get_incident_Name(IncidentList(0).GetCellData("Number")) & "?", Notification.DialogModeEnum.ShowDialog, ParentForm)
                         If Public_Subs.NotificationResult = 2 Then
                             ResetIncidentList.Add(IncidentList(0).GetCellData("Number"))
-                            Server.ResetIncident(ResetIncidentList, Public_Subs.LoggedInUserNumber, ParentForm)
                         End If
                     Case 10
                         notifi.LoadNotification(Notification.IsOKCancelEnum.OKAndCancel, Notification.MessageTypeEnum.MessageQuestion, "Reset problem " & get_problem_name_by_incident(IncidentList(0).GetCellData("Number")) & " - " & get_problem_description_by_incident(IncidentList(0).GetCellData("Number")) & "?", Notification.DialogModeEnum.ShowDialog, ParentForm)
                         If Public_Subs.NotificationResult = 2 Then
                             ResetProblemList.Add(IncidentList(0).GetCellData("Number"))
-
-                            Server.ResetProblem(ResetProblemList, Public_Subs.LoggedInUserNumber, ParentForm)
                         End If
 
                 End Select
