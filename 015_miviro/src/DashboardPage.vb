@@ -229,6 +229,7 @@ Public Class DashboardPage
             End If
 
         Catch
+            writelog(2, "Unable to build workforce chart " + Err.Description)
             'create the buckets
             For j = 1 To 5
                 Dim ALPHAs As Infragistics.UltraChart.Resources.Appearance.NumericSeries
@@ -603,6 +604,7 @@ ByVal e As System.EventArgs) Handles Timer2.Tick
         Dim TempInformationFORM As New Information
         TempInformationFORM.VersionLbl.Text = "Version " + BuildNumber
         TempInformationFORM.ShowDialog(Me)
+        TempInformationFORM.Dispose()
     End Sub
 
     Private Sub BtnSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSettings.Click
@@ -617,6 +619,7 @@ ByVal e As System.EventArgs) Handles Timer2.Tick
     Private Sub BtnNewIncident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnNewIncident.Click
         Dim TempIncidentForm As New Newincidents
         TempIncidentForm.ShowDialog(Me)
+        TempIncidentForm.Dispose()
     End Sub
 
 End Class
