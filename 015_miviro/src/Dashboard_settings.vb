@@ -747,10 +747,14 @@ checkname:
             End Select
 
             ' A new column is appended with width 120, visible, and with filter and sort on.
-            AddLine(GetNextAvailableSpot(), Form.NameTxt.Text, 120, 0, 1, DBFIeld, 1, True, Form.CustomRecordNumber)
-            Me.Removebtn.Enabled = True
+            Dim Spot As Integer = GetNextAvailableSpot()
+            If Spot > 0 Then
+                AddLine(Spot, Form.NameTxt.Text, 120, 0, 1, DBFIeld, 1, True, Form.CustomRecordNumber)
+                Me.Removebtn.Enabled = True
+            End If
 
         End If
+        Form.Dispose()
 
         ' Twenty rows matches the 1 to 20 range searched by GetNextAvailableSpot. Removing a row
         ' re-enables Add.
