@@ -21,6 +21,8 @@ Module Database
                 Catch ex2 As Exception
                     writelog(2, "Error 116 " & Err.Description)
                 End Try
+                closedb(conn)
+                Throw
             End Try
         End If
         cmd = Nothing
