@@ -409,10 +409,10 @@ Public Class Duties
     ''' after all of them pass are the removal prompts shown and data written.
     ''' </summary>
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim MyConnection As New SqlClient.SqlConnection(connectionstring)
+        Dim MyDR As SqlClient.SqlDataReader = Nothing
         Try
-            Dim MyConnection As New SqlClient.SqlConnection(connectionstring)
             Dim MyCommand As SqlClient.SqlCommand
-            Dim MyDR As SqlClient.SqlDataReader
 
             If opendb(MyConnection) = 1 Then
                 Dim DefaultUserType As Integer
@@ -537,6 +537,7 @@ Public Class Duties
                     ' If the contact text can't be resolved to a number, the save stops and the
                     ' dialog stays open.
                     If tMyString = "" Or DefaultUser = 0 Then
+                        closedb(MyConnection)
                         Select Case DefaultUserType
                             Case 1
                                 Dim MyNotify As New Notification
@@ -567,7 +568,7 @@ Public Class Duties
                         If NotificationResult = 2 Then
                             ExecuteSQLStmt("delete from dutydetails where dutyid =  " & DutyNumber & " and userid = " & UserNum & " and starttime > '" & GetTime(Now, "yyyy-MM-dd HH:mm:ss") & "'")
                         Else
-                            ExecuteSQLStmt("update Duty_Users set PermissionId = 2 where dutyid = " & DutyNumber & " and userid = " & LoggedInUserNumber)
+                            ExecuteSQLStmt("update Duty_Users set PermissionId = 2 where dutyid = " & DutyNumber & " and userid = " & UserNum)
                         End If
                     Next
                 End If
@@ -590,6 +591,8 @@ Public Class Duties
 
                     Catch
                         writelog(2, "Unable to save new duty " & Err.Description)
+                        closedb(MyConnection)
+                        Exit Sub
                     End Try
                 End If
 
@@ -605,6 +608,8 @@ Public Class Duties
                         ExecuteSQLStmt("update duty set DefaultUserType = '" & DefaultUserType & "' , ObjectNumber = '" & DefaultUser & "' , UseWhenShiftMissing = '" & ToStoreTrue & "'  , AlwaysUseThisContact = '" & ToStoreFalse & "' where dnumber = " & DutyNumber)
                     Catch
                         writelog(2, "Unable to update duty " & Err.Description)
+                        closedb(MyConnection)
+                        Exit Sub
                     End Try
                 End If
 
@@ -652,6 +657,10 @@ Public Class Duties
 
         Catch
             writelog(2, "Unable to save duty " & Err.Description)
+            If MyDR IsNot Nothing AndAlso Not MyDR.IsClosed Then
+                MyDR.Close()
+            End If
+            closedb(MyConnection)
         End Try
 
     End Sub
