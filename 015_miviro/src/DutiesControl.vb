@@ -101,11 +101,12 @@ Public Class DutiesControl
     Protected Overrides Sub HandleAdd(sender As Object, e As System.EventArgs)
 
         ' 0 with False opens the form for a new duty. Edit passes the selected Dnumber with True.
-        Dim CFD As New Duties(0, False)
-        ' The grid reloads only when the dialog returns OK.
-        If CFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            ReloadData("")
-        End If
+        Using CFD As New Duties(0, False)
+            ' The grid reloads only when the dialog returns OK.
+            If CFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ReloadData("")
+            End If
+        End Using
     End Sub
 
     Protected Overrides Sub HandleDelete(sender As Object, e As System.EventArgs)
@@ -182,16 +183,17 @@ Public Class DutiesControl
             Dim theMyDataRows As List(Of eyeShareGrid.MyDataRow) = GetSelectedRowsData()
             ' Only the first selected row is edited. With no selection the error is caught and
             ' logged.
-            Dim cfu As New Duties(theMyDataRows(0).GetCellData("Dnumber"), True)
-            If cfu.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                ReloadData("")
-                ' Selected rows are invalidated after the reload so they redraw with the edited
-                ' values.
-                For Each theMyDataRow As eyeShareGrid.MyDataRow In GetSelectedRowsData()
-                    theMyDataRow.InvalidateRow()
-                Next
+            Using cfu As New Duties(theMyDataRows(0).GetCellData("Dnumber"), True)
+                If cfu.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    ReloadData("")
+                    ' Selected rows are invalidated after the reload so they redraw with the edited
+                    ' values.
+                    For Each theMyDataRow As eyeShareGrid.MyDataRow In GetSelectedRowsData()
+                        theMyDataRow.InvalidateRow()
+                    Next
 
-            End If
+                End If
+            End Using
         Catch
             ReloadData("")
             writelog(2, "Duty update error " & Err.Description)
