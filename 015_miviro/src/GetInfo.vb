@@ -1635,7 +1635,7 @@ Module GetInfo
             If objrd.Read Then
                 ' Returns the stored zone ID as text, and Nothing when no time frame has that
                 ' number.
-                Return objrd("timezone")
+                Get_TimeFrame_TimeZone = objrd("timezone")
             End If
         End If
         objrd = Nothing
@@ -1737,6 +1737,7 @@ Module GetInfo
                     If objrd.Read Then
                         objrd.Close()
                         KnowledgeBase_Exist = True
+                        closedb(connection)
                         Exit Function
                     Else
                         objrd.Close()
@@ -2718,7 +2719,7 @@ Module GetInfo
                     ' FromArgb throws for a part outside 0 to 255. That error, like any other, is
                     ' logged, and the function then returns an empty Color.
                     retunc = Color.FromArgb(R, G, B)
-                    Return retunc
+                    get_user_colorRGB = retunc
                 End If
             End If
         Catch ex As Exception
@@ -2864,7 +2865,7 @@ Module GetInfo
                     ' True only when dashboardmode is 1. Any other value, no row or an error gives
                     ' False.
                     If objrd("dashboardmode") = 1 Then
-                        Return True
+                        get_Dashboard_Mode = True
                     End If
                 End If
             End If
@@ -3632,7 +3633,6 @@ Module GetInfo
 
     Public Function GetWorkflowID(ByVal WorkflowName As String) As Integer
         Try
-            GlobalParameters.Clear()
             Using connection As New SqlClient.SqlConnection(connectionstring)
                 ' When several plans share a name, the highest Pnumber is returned. No match gives
                 ' 0.
