@@ -80,9 +80,10 @@ Public Class Hosts
 
                 Catch
 
-                    ' A read failure is only logged. The dialog still opens with the default site
+                    ' A read failure is logged and saving is disabled. The dialog still opens with the default site
                     ' and OS.
                     writelog(2, "Unable to open hosts for updates " & Err.Description)
+                    OKBtn.Enabled = False
                 End Try
             End If
 
@@ -148,7 +149,7 @@ Public Class Hosts
                 End Select
 
 
-                ' Insert errors are only logged. The dialog still closes with OK below.
+                ' Insert errors are logged and the dialog stays open.
                 If UpdateData = False Then
                     Try
                         cmd = New SqlCommand("insert into hosts (hname,hdescription,AdminU,AdminP,Deleted,DeviceType,Site,IPAddress,Platform) VALUES ( @hname, @hdescription, @adminu, @adminp, @deleted, @devicetype, @site, @ipaddress, @platform)", connection)
@@ -164,6 +165,9 @@ Public Class Hosts
                         cmd.ExecuteNonQuery()
                     Catch
                         writelog(2, "Unable to save new device " & Err.Description)
+                        Notification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save device", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(connection)
+                        Exit Sub
                     End Try
 
                 End If
@@ -195,13 +199,16 @@ Public Class Hosts
                         ReLoadAllModules(Me.ParentForm)
                     Catch
                         writelog(2, "Unable to update device " & Err.Description)
+                        Notification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to update device", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(connection)
+                        Exit Sub
                     End Try
 
                 End If
 
 
-                ' This is set on every successful open, whether the path inserted or updated.
-                NewObjectName = TextBox1.Text
+                ' This is set after a successful insert or update.
+                NewObjectName = Trim(TextBox1.Text)
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
