@@ -54,6 +54,7 @@ Public Class ImportWorkflows
                 Dim PlanExists As Boolean = False
                 Dim newplan As String
                 Dim k As Integer = 0
+                WorkflowName = IO.Path.GetFileNameWithoutExtension(TextBox1.Text)
                 newplan = WorkflowName
                 While PlanExists = False
 
@@ -87,11 +88,13 @@ Public Class ImportWorkflows
 
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.Filter = "XML Files|*.xml"
-        OpenFileDialog1.ShowDialog(Me)
+        If OpenFileDialog1.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
         TextBox1.Text = OpenFileDialog1.FileName
         WorkflowName = OpenFileDialog1.SafeFileName
         If Not WorkflowName Is Nothing AndAlso WorkflowName <> "" AndAlso WorkflowName.Contains(".") Then
-            WorkflowName = WorkflowName.Substring(0, WorkflowName.IndexOf("."))
+            WorkflowName = WorkflowName.Substring(0, WorkflowName.LastIndexOf("."))
         End If
     End Sub
 End Class
