@@ -88,18 +88,19 @@ Public Class IncidentProperties
                 cmdSQL = New SqlCommand("SELECT AlertMax FROM incidents where number = " & CStr(IncidentNumber), cnSql)
                 sqlreader = cmdSQL.ExecuteReader()
                 If sqlreader.Read() Then
-                    ' Only AlertMax = 1 ticks the box; any other value, or no incident row, leaves
-                    ' it unticked.
-                    If sqlreader("AlertMax") = 1 Then
+                    ' Only AlertMax = 1 ticks the box; any other value, NULL or no incident row,
+                    ' leaves it unticked.
+                    If Not sqlreader("AlertMax") Is System.DBNull.Value AndAlso sqlreader("AlertMax") = 1 Then
                         CheckBox1.Checked = True
                     End If
                 End If
                 ' Close the Sql Reader
                 sqlreader.Close()
             Catch
-                ' A failure is only logged, and the dialog still opens with whatever was loaded
-                ' before the error.
+                ' A failure is logged and OK is disabled, so partly loaded values cannot be saved
+                ' over the incident.
                 writelog(StatusEnum.ErrorStatus, "Unable to open incident for update " & Err.Description)
+                OKBtn.Enabled = False
             End Try
 
         End If
@@ -119,6 +120,7 @@ Public Class IncidentProperties
             Dim hostnumber As Integer
             Dim Conditionnumber As Integer = 0
             Dim sqlreader As SqlDataReader
+            Dim saved As Boolean = False
 
 
             ' Getting Classification Number and host number
@@ -174,10 +176,12 @@ Public Class IncidentProperties
                         sqlreader.Close()
                         ' Send update command to the server
                         AddUpdateIncidents(Me.ParentForm, IncidentNumber)
+                        saved = True
 
                     End If
                 Catch
                     writelog(StatusEnum.ErrorStatus, "Unable to update incident " & Err.Description)
+                    MyNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to update incident", Notification.DialogModeEnum.ShowDialog, Me)
 
                 End Try
 
@@ -189,9 +193,11 @@ Public Class IncidentProperties
             closedb(cnSql)
             cnSql = Nothing
 
-            ' Reached also when the database did not open or the update failed.
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
-            Me.Close()
+            ' Only a completed update returns OK and closes the dialog.
+            If saved Then
+                Me.DialogResult = System.Windows.Forms.DialogResult.OK
+                Me.Close()
+            End If
 
         Catch
             writelog(StatusEnum.ErrorStatus, "Unable to save classification assignment " & Err.Description)
