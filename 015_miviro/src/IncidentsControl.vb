@@ -324,9 +324,6 @@ Public Class IncidentsControl
                         itemToDelete.Checked = False
 
                         For Each serviceItem As eyeShareDAL.TBL_Problems_Array In service
-                            ' Single throws unless exactly one row matches. That abandons the
-                            ' whole delete through the Catch before anything is submitted.
-                            Dim problem As eyeShareDAL.TBL_Problems_Array = m_dashboard_db.TBL_Problems_Arrays.Single(Function(Itemtosearch As eyeShareDAL.TBL_Problems_Array) Itemtosearch.Pnumber = serviceItem.Pnumber)
                             str = str & "<font color=""darkblue"">Service " & GetProblemName(CInt(serviceItem.Pnumber)) & "</font><BR/>"
                         Next
                         If canDelete = False Then
