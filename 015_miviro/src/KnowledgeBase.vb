@@ -417,6 +417,8 @@ Public Class KnowledgeBase
 
         Catch
             writelog(2, "Unable to save solution " & Err.Description)
+            msg.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save solution", Notification.DialogModeEnum.ShowDialog, Me)
+            Exit Sub
         End Try
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
@@ -564,8 +566,13 @@ Public Class KnowledgeBase
         Dim selectedRows As ArrayList = Me.get_selected_rows
         ' Rows are removed from the bottom up. Removing a lower row first would shift the indices
         ' of the rows after it.
-        selectedRows.Reverse()
-        For Each row As Integer In selectedRows
+        Dim rowNumbers As New List(Of Integer)
+        For Each selected As Object In selectedRows
+            rowNumbers.Add(CInt(selected))
+        Next
+        rowNumbers.Sort()
+        rowNumbers.Reverse()
+        For Each row As Integer In rowNumbers
             ' RemoveRange takes a start and an end row, so passing the same row twice removes
             ' exactly that row.
             Me.GridControl1.Rows.RemoveRange(row, row)
