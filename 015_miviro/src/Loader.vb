@@ -11,8 +11,8 @@ Public Class Loader
 #Region "Members"
     Public Declare Function ShowScrollBar Lib "user32" (ByVal hwnd As IntPtr, ByVal wBar As Integer, ByVal bShow As Integer) As Integer
     Private Declare Function SetWindowText Lib "user32" Alias "SetWindowTextA" (ByVal hWnd As IntPtr, ByVal lpString As String) As Boolean
-    Public Declare Auto Function GetWindowLong Lib "user32" (ByVal hWnd As IntPtr, ByVal nIndex As Integer) As Long
-    Public Declare Auto Function SetWindowLong Lib "user32" (ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Long) As Long
+    Public Declare Auto Function GetWindowLong Lib "user32" (ByVal hWnd As IntPtr, ByVal nIndex As Integer) As Integer
+    Public Declare Auto Function SetWindowLong Lib "user32" (ByVal hWnd As IntPtr, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
     Private Const GWL_EXSTYLE As Integer = -20
     Private Const WS_EX_CLIENTEDGE As Integer = &H200
     Public Const WM_HOTKEY As Integer = &H312
@@ -121,9 +121,10 @@ Public Class Loader
         Dim lic As String = ""
         Dim res As New SerializableDictionary
         Dim Conn As New SqlClient.SqlConnection
+        Dim EngService As EngineServiceProxy = Nothing
         Try
             eyeShareServerIP = "127.0.0.1"
-            Dim EngService As EngineServiceProxy = EngineProxy.EngineProxy.GetEngineService(eyeShareServerIP, "11000")
+            EngService = EngineProxy.EngineProxy.GetEngineService(eyeShareServerIP, "11000")
             EngService.Open()
             'Set license
             lic = EngService.LicenseMode
@@ -156,6 +157,8 @@ Public Class Loader
             ' Any failure falls back to the login page. Globals assigned before the failure, such
             ' as eyeShareServerIP or connectionstring, keep their values.
             Return False
+        Finally
+            If EngService IsNot Nothing Then EngService.Close()
         End Try
         Return True
     End Function
@@ -263,7 +266,7 @@ Public Class Loader
     Private Sub SetMdiClientBorder(ByVal showBorder As Boolean)
         For Each ctrl As Control In Me.Controls
             If TypeOf ctrl Is MdiClient Then
-                Dim value As Long = GetWindowLong(ctrl.Handle, GWL_EXSTYLE)
+                Dim value As Integer = GetWindowLong(ctrl.Handle, GWL_EXSTYLE)
                 If showBorder Then
                     value = value Or WS_EX_CLIENTEDGE
                 Else
