@@ -30,6 +30,7 @@ Public Class LoginPage
             If MaxSessions = 0 Then
                 MaxSessions = 1
             End If
+            key.Close()
             key = Nothing
         Catch
             writelog(2, "Unable to get registry user/ipaddress " & Err.Description)
@@ -115,10 +116,12 @@ Public Class LoginPage
             If ss = "Online" Then
             ElseIf ss = "StillLoading" Then
                 m.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "brilaVik server is still loading, please wait.", Notification.DialogModeEnum.ShowDialog, Me)
+                Proxy.Close()
                 Exit Sub
             ElseIf ss = "ServerDown" Then
                 m.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to open connection to brilaVik Server", Notification.DialogModeEnum.ShowDialog, Me)
                 writelog(1, "Unable to open connection to brilaVik Server")
+                Proxy.Close()
 
                 Exit Sub
 
@@ -143,15 +146,16 @@ Public Class LoginPage
                 Proxy.Close()
                 Exit Sub
             End If
-        Catch
+        Catch ex As Exception
             m.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to connect to brilaVik Server", Notification.DialogModeEnum.ShowDialog, Me)
 
-            writelog(1, failed)
+            writelog(1, failed & " " & ex.Message)
 
             Proxy.Close()
             Exit Sub
 
         End Try
+        Proxy.Close()
 
         UpdateRecentList(My.Settings.RecenlyUsedServerIP, brilaVikServerIP, 5)
 
@@ -260,6 +264,7 @@ Public Class LoginPage
                         m.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Incorrect user name or bad password", Notification.DialogModeEnum.ShowDialog, Me)
                         UltraTextEditor2.Text = ""
                         sqlr.Close()
+                        closedb(conn)
                         Exit Sub
 
                     End If
@@ -268,6 +273,7 @@ Public Class LoginPage
                     m.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Incorrect user name or bad password", Notification.DialogModeEnum.ShowDialog, Me)
                     UltraTextEditor2.Text = ""
                     sqlr.Close()
+                    closedb(conn)
                     Exit Sub
                 End If
                 sqlr.Close()
