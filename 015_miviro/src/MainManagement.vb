@@ -906,6 +906,7 @@ Public Class MainManagement
     ''' Nothing and the exception is swallowed with no message.
     ''' </summary>
     Private Sub Add_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Add.Click
+        Dim NewFolderNode As New UltraTreeNode
         Try
 
             Dim NewKey = New UltraTreeNode
@@ -913,7 +914,6 @@ Public Class MainManagement
             Dim Count = 0
             Dim StringNumber = ""
 
-            Dim NewFolderNode As New UltraTreeNode
             Dim SelectedNode As UltraTreeNode = Nothing
             Dim CurrentTree As UltraTree = Nothing
 
@@ -983,6 +983,16 @@ Public Class MainManagement
             ' stores the chosen name through ValidateLabelEdit.
             NewFolderNode.BeginEdit()
         Catch ex As Exception
+            If Not NewFolderNode.Parent Is Nothing Then
+                writelog(2, "Unable to add folder " & ex.Message)
+                If NewFolderNode.Tag Is Nothing Then
+                    Dim ParentNode As UltraTreeNode = NewFolderNode.Parent
+                    NewFolderNode.Remove()
+                    ParentNode.Selected = True
+                End If
+                Dim notify As New Notification
+                notify.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to add folder", Notification.DialogModeEnum.ShowDialog, Me)
+            End If
         End Try
 
     End Sub
@@ -1022,9 +1032,15 @@ Public Class MainManagement
 
             If EmpRole = "Workflows" Then
                 Dim FolderID As Integer = WorkflowFoldersBack(SelectedNode.FullPath)
-                ' A folder that still holds workflows is refused outright, with no confirmation
-                ' prompt.
-                If GetInfo.GetWorkflowFolderItemsCount(FolderID) > 0 Then
+                Dim HasWorkflows As Boolean = GetInfo.GetWorkflowFolderItemsCount(FolderID) > 0
+                For Each Key In NodeKeyList
+                    If Not Key = SelectedNode.FullPath AndAlso GetInfo.GetWorkflowFolderItemsCount(WorkflowFoldersBack(Key)) > 0 Then
+                        HasWorkflows = True
+                    End If
+                Next
+                ' A folder whose branch still holds workflows is refused outright, with no
+                ' confirmation prompt.
+                If HasWorkflows Then
                     Delete_Notification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "This folder contains workflows and therefore cannot be deleted", Notification.DialogModeEnum.ShowDialog, Me)
                     Exit Sub
                 Else
@@ -1038,12 +1054,12 @@ Public Class MainManagement
                     For Each Key In NodeKeyList
                         If EmpRole = "Active Logs" Then
 
-                            Database.ExecuteSQLStmt("Delete from TBL_LogsCategories where KeyPath LIKE '" & cont(Key) & "'")
+                            Database.ExecuteSQLStmt("Delete from TBL_LogsCategories where KeyPath = '" & cont(Key) & "'")
                         End If
 
                         If EmpRole = "Workflows" Then
 
-                            Database.ExecuteSQLStmt("Delete from TBL_WorkflowFolders where KeyPath LIKE '" & cont(Key) & "'")
+                            Database.ExecuteSQLStmt("Delete from TBL_WorkflowFolders where KeyPath = '" & cont(Key) & "'")
                         End If
 
                     Next
@@ -1062,7 +1078,9 @@ Public Class MainManagement
                         CreateWorkflowTemplateTree(WorkflowDesignerTree)
                     End If
                 Catch ex As Exception
-
+                    writelog(2, "Unable to delete " & SelectedNode.Text & " " & ex.Message)
+                    Dim ErrorNotification As New Notification
+                    ErrorNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to delete " & SelectedNode.Text, Notification.DialogModeEnum.ShowDialog, Me)
                 End Try
 
                 ' The removed node was the selection, so the root is reselected. The catch below
@@ -1103,6 +1121,20 @@ Public Class MainManagement
             GetNodesKey(Parent)
         Next
     End Function
+
+    Private Sub RenameChildKeys(ByVal Node As UltraTreeNode, ByVal OldPath As String, ByVal NewPath As String, ByVal Table As String)
+        For Each Child As UltraTreeNode In Node.Nodes
+            Dim ChildKey As String = NewPath & Child.FullPath.Substring(OldPath.Length)
+            Child.Key = ChildKey
+            Using conn As New SqlConnection(connectionstring), cmd As New SqlCommand("update " & Table & " set KeyPath = @NewPath where KeyPath = @OldPath", conn)
+                cmd.Parameters.AddWithValue("@NewPath", ChildKey)
+                cmd.Parameters.AddWithValue("@OldPath", Child.FullPath)
+                conn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            RenameChildKeys(Child, OldPath, NewPath, Table)
+        Next
+    End Sub
 
 
     Private Sub Rename_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Rename.Click
@@ -1174,6 +1206,7 @@ Public Class MainManagement
             If e.Node.RootNode.Key = "Workflows" Then
 
                 Database.ExecuteSQLStmt("update  TBL_WorkflowFolders set Name = '" & cont(e.LabelEditText) & "', KeyPath = '" & cont(e.Node.Key) & "' where KeyPath = '" & cont(e.Node.FullPath) & "'")
+                RenameChildKeys(e.Node, e.Node.FullPath, e.Node.Key, "TBL_WorkflowFolders")
 
             End If
 
@@ -1212,6 +1245,7 @@ Public Class MainManagement
             If e.Node.RootNode.Key = "Active Logs" Then
 
                 Database.ExecuteSQLStmt("update  TBL_LogsCategories set Name = '" & cont(e.LabelEditText) & "', KeyPath = '" & cont(e.Node.Key) & "' where KeyPath = '" & cont(e.Node.FullPath) & "'")
+                RenameChildKeys(e.Node, e.Node.FullPath, e.Node.Key, "TBL_LogsCategories")
 
             End If
 
