@@ -120,9 +120,9 @@ Public Class MessageObjectsControl
                 Dim numtodelete As Integer = 0
                 For Each r In GetSelectedRowsData()
                     Dim iNumber = CType(r.GetCellData("Onumber"), Integer)
-                    ' Every row is looked up with the message object type, so only conditions of
-                    ' that type count as references.
-                    Dim iType As Integer = Objecttype.Messageobject
+                    ' Each row is looked up with its stored Otype, the type code conditions use
+                    ' for it, so only conditions of that type count as references.
+                    Dim iType As Integer = r.GetCellData("Otype")
                     numtodelete += 1
                     delitem = New DeleteItem
                     delitem.Index = iNumber
