@@ -153,7 +153,7 @@ Partial Public Class Modules
     Private Sub lastcombo2()
         Dim cmd As SqlCommand
         Dim con As New SqlConnection(connectionstring)
-        Dim dr As SqlDataReader
+        Dim dr As SqlDataReader = Nothing
         Dim othercards As String
         Dim PhysicalAddress As String
 
@@ -206,6 +206,9 @@ Partial Public Class Modules
 
             Catch
                 writelog(2, "Error 8 " & Err.Description)
+            Finally
+                If dr IsNot Nothing Then dr.Close()
+                If con IsNot Nothing Then closedb(con)
             End Try
         End If
 
