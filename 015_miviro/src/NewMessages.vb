@@ -94,31 +94,35 @@ Public Class NewMessages
         Dim conn As New SqlConnection(connectionstring)
         ObjectCb.Text = ""
         Dim enableObject As Boolean = False
-        Dim sdr As SqlDataReader
+        Dim sdr As SqlDataReader = Nothing
 
         ' Only a return of 1 counts as open; otherwise nothing is loaded and the controls below
         ' are disabled.
-        If opendb(conn) = 1 Then
-            mycom = New SqlCommand("select unumber , uname , lname , fname from accounts where deleted = 0 ", conn)
-            sdr = mycom.ExecuteReader
-            Do While sdr.Read
+        Try
+            If opendb(conn) = 1 Then
+                mycom = New SqlCommand("select unumber , uname , lname , fname from accounts where deleted = 0 ", conn)
+                sdr = mycom.ExecuteReader
+                Do While sdr.Read
 
-                ' Dictionary.Add throws if the same unumber is read twice.
-                users.Add(sdr("Unumber"), sdr("Fname") + " " + sdr("Lname") + " (" + sdr("uname") + ")")
+                    ' Dictionary.Add throws if the same unumber is read twice.
+                    users.Add(sdr("Unumber"), sdr("Fname") + " " + sdr("Lname") + " (" + sdr("uname") + ")")
 
-                ObjectCb.Items.Add(sdr("Fname") + " " + sdr("Lname") + " (" + sdr("uname") + ")")
-                enableObject = True
-            Loop
-            sdr.Close()
+                    ObjectCb.Items.Add(sdr("Fname") + " " + sdr("Lname") + " (" + sdr("uname") + ")")
+                    enableObject = True
+                Loop
+                sdr.Close()
 
-            If ObjectCb.Items.Count > 0 Then ObjectCb.SelectedIndex = 0
+                If ObjectCb.Items.Count > 0 Then ObjectCb.SelectedIndex = 0
 
 
-        End If
-        sdr = Nothing
-        mycom = Nothing
-        closedb(conn)
-        conn = Nothing
+            End If
+        Finally
+            If sdr IsNot Nothing Then sdr.Close()
+            sdr = Nothing
+            mycom = Nothing
+            closedb(conn)
+            conn = Nothing
+        End Try
 
         ' With no recipients, the channel box and OK are disabled as well, so nothing can be sent.
         If enableObject = False Then
@@ -317,6 +321,7 @@ Public Class NewMessages
 
         Catch
             writelog(2, "Unable to save new message " & Err.Description)
+            notifier.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to send the message", Notification.DialogModeEnum.ShowDialog, Me)
         End Try
 
     End Sub
@@ -379,6 +384,7 @@ Public Class NewMessages
             SubjectTb.Enabled = False
             BodyTb.Enabled = False
             TemplateCb.Enabled = True
+            If TemplateCb.Items.Count = 0 Then LoadTemplates()
             TemplateCb.SelectedIndex = 0
         Else
             SubjectTb.Enabled = True
