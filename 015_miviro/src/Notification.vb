@@ -106,13 +106,13 @@ Handles MyBase.Load
         If Owner Is Nothing = False Then
             Select Case DialogMode
                 Case DialogModeEnum.Show
-                    Me.Show()
+                    Me.Show(Owner)
                 Case DialogModeEnum.ShowDialog
-                    Me.ShowDialog()
+                    Me.ShowDialog(Owner)
                 Case DialogModeEnum.DataRetriver
                     ' The timer must start before ShowDialog, which blocks until the form closes.
                     Me.Timer1.Enabled = True
-                    Me.ShowDialog()
+                    Me.ShowDialog(Owner)
             End Select
         Else
             Select Case DialogMode
