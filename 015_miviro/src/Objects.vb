@@ -74,6 +74,10 @@ Public Class Objects
                     TextBox4.Text = myReader(15)
                     TextBox1.Text = myReader(2)
                     TextBox2.Text = myReader(3)
+                    menabled = Val(myReader("enabled").ToString)
+                    ct = Val(myReader("corlt").ToString)
+                    mtype = Val(myReader("mtype").ToString)
+                    ctype1 = Val(myReader("ctype").ToString)
                 End If
                 myReader.Close()
             End If
@@ -90,10 +94,10 @@ Public Class Objects
     ''' closes with OK.
     ''' </summary>
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim myConnection As New SqlConnection(connectionstring)
         Try
             Dim cmd As SqlCommand
             Dim myReader As SqlDataReader
-            Dim myConnection As New SqlConnection(connectionstring)
             Dim objNotification As New Notification
             ' Only an empty string is rejected here.
             If TextBox4.Text = "" Then
@@ -118,7 +122,7 @@ Public Class Objects
                         ObjectType = 6
                 End Select
                 cmd = New SqlCommand("SELECT * FROM objects where tname  =  @tname and otype  =  " & ObjectType, myConnection)
-                cmd.Parameters.AddWithValue("@tname", TextBox4.Text)
+                cmd.Parameters.AddWithValue("@tname", Trim(TextBox4.Text))
                 myReader = cmd.ExecuteReader
                 While myReader.Read
                     ' A match with the same onumber is the record being edited, so saving it
@@ -193,8 +197,13 @@ Public Class Objects
             closedb(myConnection)
             myConnection = Nothing
         Catch ex As Exception
-            ' On any error the dialog stays open and the error is only logged.
+            ' On any error the dialog stays open, the error is logged and the user is told.
             writelog(2, "Unable to save object source, destination, subject, body " & Err.Description)
+            If myConnection IsNot Nothing Then
+                closedb(myConnection)
+            End If
+            Dim errNotification As New Notification
+            errNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save object", Notification.DialogModeEnum.ShowDialog, ParentForm)
         End Try
 
     End Sub
