@@ -45,8 +45,13 @@ Public Class Problems
                     DBReader = Command.ExecuteReader
                     Do While DBReader.Read
 
-                        IncidentListLoader.TryGetValue(CInt(DBReader("Incident_Number")), Incident)
-                        Me.AddLine(Incident.Type, Incident.Name, Incident.Classification, Incident.Number, CInt(DBReader("State")))
+                        Dim IncidentKey As Integer = CInt(DBReader("Incident_Number"))
+                        IncidentListLock.EnterReadLock()
+                        Dim Found As Boolean = IncidentListLoader.TryGetValue(IncidentKey, Incident)
+                        IncidentListLock.ExitReadLock()
+                        If Found Then
+                            Me.AddLine(Incident.Type, Incident.Name, Incident.Classification, Incident.Number, CInt(DBReader("State")))
+                        End If
                     Loop
                     DBReader.Close()
                 Catch
@@ -136,9 +141,9 @@ Public Class Problems
         End If
     End Sub
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim DBConnection As New SqlConnection(connectionstring)
         Try
             Dim Command As SqlCommand
-            Dim DBConnection As New SqlConnection(connectionstring)
             Dim DBReader As SqlDataReader
             Dim NotificationWindow As New Notification
             If TextBox1.Text = "" Then
@@ -190,6 +195,7 @@ Public Class Problems
                         If DBReader.Read Then
                             NotificationWindow.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Problem name already exists", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                             DBReader.Close()
+                            closedb(DBConnection)
                             Exit Sub
                         End If
                         DBReader.Close()
@@ -206,13 +212,26 @@ Public Class Problems
                         DBReader.Close()
                     Catch
                         writelog(2, "Unable to save Problem " & Err.Description)
+                        closedb(DBConnection)
+                        Exit Sub
                     End Try
                 End If
                 If UpdateData = True Then
+                    Command = New SqlCommand("SELECT * FROM TBL_Problems where Name = @Name and pnumber <> @pnumber", DBConnection)
+                    Command.Parameters.AddWithValue("@Name", Trim(TextBox1.Text))
+                    Command.Parameters.AddWithValue("@pnumber", ProblemNumber)
+                    DBReader = Command.ExecuteReader
+                    If DBReader.Read Then
+                        NotificationWindow.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Problem name already exists", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
+                        DBReader.Close()
+                        closedb(DBConnection)
+                        Exit Sub
+                    End If
+                    DBReader.Close()
                     ExecuteSQLStmt("update TBL_Problems set Name = '" & cont(Trim(TextBox1.Text)) & "' where pnumber = " & ProblemNumber)
                     ExecuteSQLStmt("update incidents set object_name = '" & cont(Trim(TextBox1.Text)) & "' where object_name = '" & cont(original_problem_name) & "' and isproblem > 0 and object_type = 10")
                     ExecuteSQLStmt("update TBL_Problems set Description = '" & cont(Trim(TextBox2.Text)) & "' where pnumber = " & ProblemNumber)
-                    ExecuteSQLStmt("update incidents set class_name = '" & cont(Trim(TextBox2.Text)) & "' where class_name = '" & cont(original_class_name) & "' and isproblem > 0 and object_type = 10")
+                    ExecuteSQLStmt("update incidents set class_name = '" & cont(Trim(TextBox2.Text)) & "' where class_name = '" & cont(original_class_name) & "' and isproblem = " & ProblemNumber & " and object_type = 10")
                     ExecuteSQLStmt("update TBL_Problems set CriticalMessage = '" & cont(TextBox3.Text) & "' where pnumber = " & ProblemNumber)
                     ExecuteSQLStmt("update TBL_Problems set WarningMessage = '' where pnumber = " & ProblemNumber)
                     ExecuteSQLStmt("update TBL_Problems set RecoveryMessage = '" & cont(TextBox5.Text) & "' where pnumber = " & ProblemNumber)
@@ -231,6 +250,8 @@ Public Class Problems
                 Next
                 Server.ReloadProblems(Me.ParentForm)
                 Public_Subs.ReloadIncidents()
+            Else
+                Exit Sub
             End If
             DBReader = Nothing
             Command = Nothing
@@ -242,6 +263,7 @@ Public Class Problems
 
         Catch
             writelog(2, "Unable to save Problem " & Err.Description)
+            If DBConnection IsNot Nothing Then closedb(DBConnection)
         End Try
     End Sub
 
