@@ -355,6 +355,10 @@ Public Class ProblemsControl
                     For Each deletea In delItems
                         If deletea.Checked Then
 
+                            Conditions_Arrays = From Itemtosearch In _
+                                       .Conditions_Arrays Where (Itemtosearch.Object = deletea.Index And Itemtosearch.Type = 10)
+                            incidentSolution = From Itemtosearch In _
+                                       .TBL_Incidents_Solutions Where (Itemtosearch.ObjectNumber = deletea.Index And Itemtosearch.Type = 10)
                             .Conditions_Arrays.DeleteAllOnSubmit(Conditions_Arrays)
                             .TBL_Incidents_Solutions.DeleteAllOnSubmit(incidentSolution)
                             ' Assignments are queued for deletion before the incidents they point
