@@ -428,7 +428,6 @@ Public Class Rules
         ' Cleared so that a name left from an earlier dialog is not taken as newly created.
         NewObjectName = ""
         Dim myform As Conditions = New Conditions(0, False, 0)
-        UpdateData = False
         myform.ShowDialog(Me)
         ' An empty name means the dialog created nothing, so the list is left as it was.
         If NewObjectName = "" Then Exit Sub
@@ -631,7 +630,6 @@ Public Class Rules
         bb = 0
         If (CStr(WorkflowCB.Text) <> "" And tp = 1) Or (tp = 2 And GridControl1.RowCount > 0) Then
             r = get_selected_row()
-            UpdateData = True
 
             Select Case tp
                 Case 1
@@ -1066,8 +1064,9 @@ Public Class Rules
     ''' only logged, and the dialog stays open.
     ''' </summary>
     Private Sub UltraButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim sqlConnection1 As SqlConnection = Nothing
         Try
-            Dim sqlConnection1 As New SqlConnection(connectionstring)
+            sqlConnection1 = New SqlConnection(connectionstring)
             Dim cmd As SqlCommand
             Dim reader As SqlDataReader
             Dim rule, ccont As Integer
@@ -1227,6 +1226,7 @@ Public Class Rules
             sqlConnection1 = Nothing
         Catch
             writelog(2, "Unable to save rule " + Err.Description)
+            If sqlConnection1 IsNot Nothing Then closedb(sqlConnection1)
 
         End Try
     End Sub
