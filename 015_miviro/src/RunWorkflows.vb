@@ -61,12 +61,9 @@ Public Class RunWorkflows
                         cmd.Parameters.AddWithValue("@name", UltraComboEditor1.Text)
                         sqlconn.Open()
                         Using dr As SqlDataReader = cmd.ExecuteReader()
-                            ' If several plans share the name, only the first row is used. The
-                            ' event is flagged runworkflow = 1 before the workflow starts, so the
-                            ' flag stays set if starting fails.
+                            ' If several plans share the name, only the first row is used.
                             If dr.Read = True Then
                                 planNumber = dr.Item("pnumber")
-                                Database.ExecuteSQLStmt("Update incidents_logs set runworkflow = 1 where eventnumber = '" & Replace(Eventnumber, "'", "''") & "'")
                             End If
                         End Using
                     End Using
@@ -82,7 +79,11 @@ Public Class RunWorkflows
                 Exit Sub
             End If
 
-            Server.RunWorkflow(IncidentNumber, planNumber, Eventnumber, Me.ParentForm)
+            ' The event is flagged runworkflow = 1 only once the server has started the workflow;
+            ' a refusal has already been shown by Server.RunWorkflow.
+            If Server.RunWorkflow(IncidentNumber, planNumber, Eventnumber, Me.ParentForm) <> "" Then
+                Database.ExecuteSQLStmt("Update incidents_logs set runworkflow = 1 where eventnumber = '" & Replace(Eventnumber, "'", "''") & "'")
+            End If
             Me.Close()
         Catch
             ' Errors are logged only, and the dialog stays open.
