@@ -181,11 +181,13 @@ Public Class ScheduleWFs
                         Dim CList As New ArrayList
 
                         cmd2 = New SqlCommand("SELECT * FROM TBL_ScheduleCategories_Relation where ScheduleNumber = " & datar.Item("Number"), con)
+                        datar.Close()
                         datar2 = cmd2.ExecuteReader
 
                         While datar2.Read()
                             CList.Add(datar2.Item("CategoryID"))
                         End While
+                        datar2.Close()
 
 
                         CheckTree(CList)
@@ -207,7 +209,11 @@ Public Class ScheduleWFs
         Catch
 
             writelog(LOG_LEVEL.MESSAGE_ERROR, "Unable to edit scheduler " & Err.Description)
-
+            If UpdateData Then
+                OKBtn.Enabled = False
+            End If
+        Finally
+            closedb(con)
         End Try
 
     End Sub
@@ -440,10 +446,10 @@ Public Class ScheduleWFs
 
     Private Sub UltraButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
 
+        Dim con As New SqlConnection(connectionstring)
         Try
 
 
-            Dim con As New SqlConnection(connectionstring)
             Dim tp As String = ""
             Dim perform As Integer = 0
             Dim dl As Integer = 0
@@ -490,6 +496,7 @@ Public Class ScheduleWFs
                 Dim Pnumber As Integer = GetInfo.get_plan_number(WorkflowCB.Text)
                 If Pnumber = 0 Then
                     NotificationMessage.LoadNotification(NotificationMessage.IsOKCancelEnum.OKOnly, NotificationMessage.MessageTypeEnum.MessageError, "Workflow does not exist", NotificationMessage.DialogModeEnum.ShowDialog, Me)
+                    closedb(con)
                     Exit Sub
                 End If
 
@@ -578,7 +585,7 @@ Public Class ScheduleWFs
 
                 If CheckBox14.Checked Then
                     std = 1
-                    expiredTime = DateAdd(DateInterval.Minute, NumericUpDown4.Value * 60 + NumericUpDown5.Value, DateTime.Parse(GetInfo.GetTime(startActionDT, TimeZoneLocal, "")))
+                    expiredTime = DateAdd(DateInterval.Minute, NumericUpDown4.Value * 60 + NumericUpDown5.Value, DateTime.Parse(GetInfo.GetTime(If(startActionDT > starT, startActionDT, New DateTime(starT.Year, starT.Month, starT.Day, startActionDT.Hour, startActionDT.Minute, 0)), TimeZoneLocal, "")))
                 End If
 
                 col = New SqlCommand("SELECT * FROM SchedulePlans where name  =  '" & cont(NameText.Text) & "'", con)
@@ -698,6 +705,11 @@ Public Class ScheduleWFs
 
         Catch
             writelog(LOG_LEVEL.MESSAGE_ERROR, "Unable to save schedule action " & Err.Description)
+            Dim SaveErrorMessage As New Notification
+            SaveErrorMessage.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save schedule action", Notification.DialogModeEnum.ShowDialog, Me)
+            If con IsNot Nothing Then
+                closedb(con)
+            End If
         End Try
 
     End Sub
