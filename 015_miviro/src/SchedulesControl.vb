@@ -174,7 +174,7 @@ Partial Public Class SchedulesControl
                 If GetCellValue(RowIndex, "Enabled") = 0 Then
                     Return "Never"
                 ElseIf GetCellValue(RowIndex, "PerformType") = 7 _
-                AndAlso ColumnData < Date.UtcNow Then
+                AndAlso ColumnData IsNot DBNull.Value AndAlso ColumnData < Date.UtcNow Then
                     ' For PerformType 7, a next run time already in the past shows as "Always"
                     ' rather than as a stale date.
                     Return "Always"
