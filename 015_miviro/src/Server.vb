@@ -1220,6 +1220,7 @@ Partial Public Class Server
                     ErrorMessage = "Unable to assign user"
                     Throw New Exception()
                 End If
+                Return IsOkToAssign
             End If
         Catch
             engineInstance = Nothing
@@ -1246,6 +1247,7 @@ Partial Public Class Server
                     ErrorMessage = "Unable to take ownership"
                     Throw New Exception()
                 End If
+                Return TookOwnerShip
             End If
         Catch
             engineInstance = Nothing
@@ -1407,6 +1409,7 @@ Partial Public Class Server
         Try
             If ServerCommunicateion(Owner, False) Then
                 engineInstance.GetCounters(SiteNumber)
+                Return True
             End If
         Catch
             engineInstance = Nothing
