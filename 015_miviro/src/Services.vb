@@ -72,9 +72,9 @@ Public Class Services
     End Sub
 
     Private Sub OKBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim SQLcnn As SqlConnection = New SqlConnection(connectionstring)
         Try
             Dim SQLcmd1 As SqlCommand
-            Dim SQLcnn As SqlConnection = New SqlConnection(connectionstring)
             Dim notification As Notification = New Notification()
             Dim found As Integer = 0
             Dim sdr As SqlDataReader
@@ -128,11 +128,15 @@ Public Class Services
                         SQLcmd1.ExecuteNonQuery()
                     Catch
                         writelog(2, "Unable to save new service " & Err.Description)
+                        notification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save new service", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(SQLcnn)
+                        Exit Sub
                     End Try
                 End If
                 If UpdateData = True Then 'Update Data
+                    Dim tran As SqlTransaction = SQLcnn.BeginTransaction()
                     Try
-                        SQLcmd1 = New SqlCommand("update hosts set hname = @hname , hdescription = @hdescription , site = @site where hnumber = @hnumber", SQLcnn)
+                        SQLcmd1 = New SqlCommand("update hosts set hname = @hname , hdescription = @hdescription , site = @site where hnumber = @hnumber", SQLcnn, tran)
                         SQLcmd1.Parameters.AddWithValue("@hname", Trim(NameTxt.Text))
                         SQLcmd1.Parameters.AddWithValue("@hdescription", DescriptionTxt.Text)
                         SQLcmd1.Parameters.AddWithValue("@site", ss)
@@ -140,15 +144,20 @@ Public Class Services
                         SQLcmd1.ExecuteNonQuery()
                         ' Incidents still carry the name loaded at open, so they are renamed from
                         ' original_service_name. An exception in the host update skips this step.
-                        SQLcmd1 = New SqlCommand("update incidents set object_name = @newname where object_name = @oldname and isproblem = 0 and object_type = 1", SQLcnn)
+                        SQLcmd1 = New SqlCommand("update incidents set object_name = @newname where object_name = @oldname and isproblem = 0 and object_type = 1", SQLcnn, tran)
                         SQLcmd1.Parameters.AddWithValue("@newname", Trim(NameTxt.Text))
                         SQLcmd1.Parameters.AddWithValue("@oldname", original_service_name)
                         SQLcmd1.ExecuteNonQuery()
+                        tran.Commit()
                     Catch
                         writelog(2, "Unable to update service " & Err.Description)
+                        tran.Rollback()
+                        notification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to update service", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(SQLcnn)
+                        Exit Sub
                     End Try
                 End If
-                ' Reached even when the insert or update above failed and was only logged.
+                ' Reached only when the insert or update above succeeded.
                 ReloadDevicesServices(Me.ParentForm, "services")
                 NewObjectName = NameTxt.Text
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -162,6 +171,7 @@ Public Class Services
             SQLcnn = Nothing
         Catch
             writelog(2, "Unable to save service " & Err.Description)
+            If SQLcnn IsNot Nothing Then SQLcnn.Close()
         End Try
     End Sub
 End Class
