@@ -50,28 +50,34 @@ Partial Public Class SettingsControl
         If opendb(objConnection) = 1 Then
             objCommand = New SqlCommand("SELECT * FROM settings where Settings_level = 1", objConnection)
             objDataReader = objCommand.ExecuteReader()
-            If objDataReader.Read Then
+            Try
+                If objDataReader.Read Then
 
-                If objDataReader.Item("Enable_sut_logs") = 1 Then
-                    CheckBox11.Checked = True
-                Else
-                    CheckBox11.Checked = False
-                End If
+                    If objDataReader.Item("Enable_sut_logs") = 1 Then
+                        CheckBox11.Checked = True
+                    Else
+                        CheckBox11.Checked = False
+                    End If
 
-                ' Column 46 is read by position, not by name, so reordering the settings table's
-                ' columns changes which value drives CheckBox7.
-                If objDataReader.Item(46) = 1 Then
-                    CheckBox7.Checked = True
-                Else
-                    CheckBox7.Checked = False
-                End If
+                    ' Column 46 is read by position, not by name, so reordering the settings table's
+                    ' columns changes which value drives CheckBox7.
+                    If objDataReader.Item(46) = 1 Then
+                        CheckBox7.Checked = True
+                    Else
+                        CheckBox7.Checked = False
+                    End If
 
-                If objDataReader.Item("Services") = 1 Then
-                    CheckBox23.Checked = True
-                Else
-                    CheckBox23.Checked = False
+                    If objDataReader.Item("Services") = 1 Then
+                        CheckBox23.Checked = True
+                    Else
+                        CheckBox23.Checked = False
+                    End If
                 End If
-            End If
+            Catch
+                objDataReader.Close()
+                closedb(objConnection)
+                Throw
+            End Try
         End If
 
         UpTimeCmb.Text = eyeShareSettings._ModuleUpTime
@@ -153,6 +159,7 @@ Partial Public Class SettingsControl
         'Voice Control
         If eyeShareSettings._VoiceList <> "" Then
             Dim Splt_Words As Array
+            ComboBoxAdv1.Items.Clear()
             ' Voices are stored as one string split on the literal "<CBCRLF>" marker, e.g.
             ' "A<CBCRLF>B" gives two entries.
             Splt_Words = Split(eyeShareSettings._VoiceList, "<CBCRLF>")
