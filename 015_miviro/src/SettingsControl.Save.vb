@@ -15,6 +15,10 @@ Partial Public Class SettingsControl
                 NotificationObj.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Synchronize users period equals to 0", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                 Exit Sub
             End If
+            If Not IsNumeric(UpTimeCmb.Text) Or Not IsNumeric(UpTimeCmb2.Text) Then
+                NotificationObj.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Uptime value must be a number", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
+                Exit Sub
+            End If
             ' The schema field name is required only while CheckBox24 is checked.
             If CheckBox24.Checked = True And TextBox15.Text = "" Then
                 NotificationObj.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Employee number active directory schema field name is missing", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
@@ -248,8 +252,9 @@ Partial Public Class SettingsControl
             End If
         Catch
             ' Any exception ends the save at that statement, later rows are not written, the error
-            ' is only logged, and no "Settings Saved" message appears.
+            ' is logged and shown, and no "Settings Saved" message appears.
             writelog(2, "Unable to save settings " + Err.Description)
+            NotificationObj.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save settings", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
         End Try
 
     End Sub
@@ -368,7 +373,7 @@ Partial Public Class SettingsControl
     End Sub
 
     Private Sub RemoveBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveBtn.Click
-        If ListBox2.Items.Count > 0 Then
+        If ListBox2.Items.Count > 0 And ListBox2.SelectedIndex >= 0 Then
             ' The removed name goes back to both the combo items and objectslist, so AddBtn
             ' accepts it again.
             UltraComboEditor1.Items.Add(ListBox2.Text)
