@@ -72,6 +72,8 @@ Partial Public Class SettingsControl
         End If
     End Sub
 
+    Private getlistFailed As Boolean
+
     Private Sub refreshlist()
         Try
             UltraComboEditor1.Items.Clear()
@@ -84,6 +86,7 @@ Partial Public Class SettingsControl
             Me.Enabled = False
             Dim g As New Thread(New ThreadStart(AddressOf getlist))
 
+            getlistFailed = False
             g.Start()
             ' Polls the worker and pumps messages so the wait notification can repaint, show
             ' ThreadCounter and take a Cancel. OUList is read only after this loop sees the thread
@@ -103,6 +106,9 @@ Partial Public Class SettingsControl
             Loop
             n.Close()
             Me.Enabled = True
+            If getlistFailed Then
+                Throw New Exception("Unable to read active directory list")
+            End If
 
             ' Items already in ListBox2 are left out of the pick list, so a chosen OU or group
             ' never shows twice. Only an exact match counts as already chosen.
@@ -137,8 +143,8 @@ Partial Public Class SettingsControl
 
     ''' <summary>
     ''' Runs on the worker thread started by refreshlist and reads the mode set before that thread
-    ''' started. Any error is swallowed, so OUList keeps whatever it held before and refreshlist
-    ''' lists those entries.
+    ''' started. Any error is recorded in getlistFailed, so refreshlist shows an error instead of
+    ''' listing the entries OUList held before.
     ''' </summary>
     Public Function getlist()
         Try
@@ -152,8 +158,10 @@ Partial Public Class SettingsControl
                         OUList = ActiveDirectoryConnection.GetGroupList(eyeShareSettings._ActiveDirectoryDomain, eyeShareSettings._ActiveDirectoryAdministrator, Recover_ENCR.Deco(eyeShareSettings._ActiveDirectoryPassword, 0), eyeShareSettings._ActiveDirectoryServerIP)
                     End If
             End Select
-        Catch
+        Catch ex As ThreadAbortException
 
+        Catch
+            getlistFailed = True
         End Try
     End Function
 
