@@ -1192,7 +1192,7 @@ Partial Class SettingsControl
         '
         Me.ReportServerPassword.BackColor = System.Drawing.Color.White
         Me.ReportServerPassword.Location = New System.Drawing.Point(152, 215)
-        Me.ReportServerPassword.MaxLength = 15
+        Me.ReportServerPassword.MaxLength = 1000
         Me.ReportServerPassword.Name = "ReportServerPassword"
         Me.ReportServerPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.ReportServerPassword.Size = New System.Drawing.Size(183, 20)
