@@ -98,6 +98,7 @@ Public Class Sites
 
                 Catch
                     writelog(2, "Unable to open site settings " & Err.Description)
+                    OKBtn.Enabled = False
                 End Try
             End If
         End If
@@ -118,11 +119,11 @@ Public Class Sites
     End Sub
 
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim Connection As SqlConnection
+        Connection = New SqlConnection(connectionstring)
+        Dim Reader As SqlDataReader = Nothing
         Try
-            Dim Connection As SqlConnection
-            Connection = New SqlConnection(connectionstring)
             Dim Command As SqlCommand
-            Dim Reader As SqlDataReader
             Dim BadDead As New Notification
             Dim RecordNumber, i As Integer
 
@@ -168,6 +169,7 @@ Public Class Sites
                         SiteNumber = CInt(Command.ExecuteScalar())
                     Catch
                         writelog(2, "Unable to save new site " & Err.Description)
+                        Throw
                     End Try
 
                 End If
@@ -185,6 +187,7 @@ Public Class Sites
 
                     Catch
                         writelog(2, "Unable to update site " & Err.Description)
+                        Throw
                     End Try
 
                 End If
@@ -220,6 +223,8 @@ Public Class Sites
 
         Catch
             writelog(2, "Unable to save site " & Err.Description)
+            If Reader IsNot Nothing Then Reader.Close()
+            If Connection IsNot Nothing Then closedb(Connection)
         End Try
     End Sub
 
