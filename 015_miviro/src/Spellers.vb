@@ -38,10 +38,11 @@ Public Class Spellers
         con = Nothing
     End Sub
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim con As SqlClient.SqlConnection = Nothing
+        Dim rdr As SqlClient.SqlDataReader = Nothing
         Try
-            Dim con As New SqlClient.SqlConnection(Public_Subs.connectionstring)
+            con = New SqlClient.SqlConnection(Public_Subs.connectionstring)
             Dim cmd As SqlClient.SqlCommand
-            Dim rdr As SqlClient.SqlDataReader
             Dim Noti As New Notification()
             ' Only an exactly empty field is rejected; a field of spaces passes.
             If Me.TextBox1.Text = "" Then
@@ -89,8 +90,10 @@ Public Class Spellers
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
-            ' On any exception the error is only logged, and the dialog stays open.
+            ' On any exception the error is logged, the connection is closed, and the dialog stays open.
             Public_Subs.writelog(2, "Unable to save pronounce " & Err.Description)
+            If rdr IsNot Nothing Then rdr.Close()
+            If con IsNot Nothing Then con.Close()
         End Try
     End Sub
     Private Sub CancelBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelBtn.Click
