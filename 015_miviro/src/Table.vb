@@ -89,7 +89,7 @@ Public Class Table
                     If sb.Length > 0 Then
                         sb.AppendFormat(" {0} ", logicConn)
                     End If
-                    sb.AppendFormat("{0} like '%{1}%'", ds.Tables(0).Columns(j).ColumnName, value)
+                    sb.AppendFormat("{0} like '%{1}%'", ds.Tables(0).Columns(j).ColumnName, value.Replace("'", "''"))
 
                 Case "System.Int32"
                     If sb.Length > 0 Then
@@ -102,7 +102,6 @@ Public Class Table
 
             End Select
 
-            j += 1
         Next
         ' Other column types add no condition; with none added the filter is empty and every row
         ' shows.
