@@ -427,6 +427,7 @@ Public Class Tags
 
             Dim process1 As Boolean = False
             Dim state As Boolean = False
+            Dim stateValue As String = ""
 
             For Each kvp As KeyValuePair(Of String, String) In grules
                 If kvp.Value.ToString <> "" Then
@@ -443,6 +444,7 @@ Public Class Tags
                     End If
                     If LCase(kvp.Key.ToString) = "state" Then
                         state = True
+                        stateValue = kvp.Value.ToString
                     End If
                 End If
 
@@ -468,7 +470,7 @@ Public Class Tags
                 CodeValidity = 1
             End If
             If state = True Then
-                If LCase(grules("state")) <> "down" And LCase(grules("state")) <> "up" And LCase(grules("state")) <> "warning" Then
+                If LCase(stateValue) <> "down" And LCase(stateValue) <> "up" And LCase(stateValue) <> "warning" Then
                     UserNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "State must return down, warning or up", Notification.DialogModeEnum.ShowDialog, Me)
                     CodeValidity = 1
                 End If
@@ -536,6 +538,7 @@ Public Class Tags
                         If reader3.Read Then
                             UserNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Tag name already exists", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                             reader3.Close()
+                            closedb(connection)
                             Exit Sub
                         Else
                             reader3.Close()
@@ -547,9 +550,14 @@ Public Class Tags
                         TagNumber = ExecuteSQLStmt2("insert into parameters (name,Description,onumber,PDownValue,PWarningValue,PUpValue,indicator,template,CreateIncident,TestSubject,TestMessage,Status,Language) VALUES ( '" & cont(TextBox1.Text) & "','" & cont(TextBox3.Text) & "','" & once & "','" & cont(pvaluedown) & "','" & cont(pvaluewarning) & "','" & cont(pvalueup) & "','" & "','" & cont(codeEditor.Text) & "','" & TagOrder & "','" & cont(TextBox2.Text) & "','" & cont(TextBox4.Text) & "','" & CodeValidity & "','" & UltraComboEditor1.Text & "')")
 
                         Server.RecalcLicense(Me.ParentForm)
+                        ' ExecuteSQLStmt2 logs a failed insert and gives 0.
+                        If TagNumber = 0 Then Throw New Exception("Insert failed")
 
                     Catch ex As Exception
                         writelog(2, "Unable to save new Tags " & Err.Description)
+                        UserNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save tag", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(connection)
+                        Exit Sub
                     End Try
                 End If
 
@@ -560,6 +568,7 @@ Public Class Tags
                         If reader3.Read Then
                             UserNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Tag name already exists", Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
                             reader3.Close()
+                            closedb(connection)
                             Exit Sub
                         Else
                             reader3.Close()
@@ -575,6 +584,9 @@ Public Class Tags
                         ExecuteSQLStmt("update parameters set Language = '" & UltraComboEditor1.Text & "' where pnumber = " & TagNumber)
                     Catch ex As Exception
                         writelog(2, "Unable to update Tags " & Err.Description)
+                        UserNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save tag", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(connection)
+                        Exit Sub
                     End Try
 
                 End If
