@@ -99,6 +99,7 @@ Public Class TimeFrames
                     End If
                 End If
                 reader.Close()
+                closedb(connection)
                 If ReadOnlyMode = True Then
                     PropBox.Enabled = False
                     ValidityBox.Enabled = False
@@ -150,8 +151,8 @@ Public Class TimeFrames
         Dim TimeNow As New Date
         TimeNow = DateTime.Now
         ' This body is repeated in the three handlers below. Keep all four in step. When start and
-        ' end date equal the current moment, times earlier than now are raised to now.
-        If SVDate.Value = EVDate.Value And SVDate.Value = TimeNow Then
+        ' end date are both today, times earlier than now are raised to now.
+        If SVDate.Value.Date = EVDate.Value.Date And SVDate.Value.Date = TimeNow.Date Then
             If Format(EVTime.Value, "HH:mm") < Format(TimeNow, "HH:mm") Then
                 EVTime.Value = TimeNow
             End If
@@ -164,7 +165,7 @@ Public Class TimeFrames
     Private Sub EVDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EVDate.ValueChanged
         Dim TimeNow As New Date
         TimeNow = DateTime.Now
-        If SVDate.Value = EVDate.Value And SVDate.Value = TimeNow Then
+        If SVDate.Value.Date = EVDate.Value.Date And SVDate.Value.Date = TimeNow.Date Then
             If Format(EVTime.Value, "HH:mm") < Format(TimeNow, "HH:mm") Then
                 EVTime.Value = TimeNow
             End If
@@ -177,7 +178,7 @@ Public Class TimeFrames
     Private Sub SVDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SVDate.ValueChanged
         Dim TimeNow As New Date
         TimeNow = DateTime.Now
-        If SVDate.Value = EVDate.Value And SVDate.Value = TimeNow Then
+        If SVDate.Value.Date = EVDate.Value.Date And SVDate.Value.Date = TimeNow.Date Then
             If Format(EVTime.Value, "HH:mm") < Format(TimeNow, "HH:mm") Then
                 EVTime.Value = TimeNow
             End If
@@ -190,7 +191,7 @@ Public Class TimeFrames
     Private Sub SVTime_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SVTime.ValueChanged
         Dim TimeNow As New Date
         TimeNow = DateTime.Now
-        If SVDate.Value = EVDate.Value And SVDate.Value = TimeNow Then
+        If SVDate.Value.Date = EVDate.Value.Date And SVDate.Value.Date = TimeNow.Date Then
             If Format(EVTime.Value, "HH:mm") < Format(TimeNow, "HH:mm") Then
                 EVTime.Value = TimeNow
             End If
@@ -206,10 +207,10 @@ Public Class TimeFrames
     ''' </summary>
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
 
+        Dim connection As New SqlConnection(connectionstring)
+        Dim reader As SqlDataReader = Nothing
         Try
             Dim command As SqlCommand
-            Dim connection As New SqlConnection(connectionstring)
-            Dim reader As SqlDataReader
             Dim DateTmp As String
 
             ' A missing selection throws here. The Catch logs it and the dialog stays open.
@@ -316,15 +317,17 @@ Public Class TimeFrames
                 command = Nothing
                 closedb(connection)
                 connection = Nothing
+                NewObjectName = NameText.Text
+                Me.DialogResult = Windows.Forms.DialogResult.OK
+                Me.Close()
             End If
-            NewObjectName = NameText.Text
-            Me.DialogResult = Windows.Forms.DialogResult.OK
-            Me.Close()
         Catch
 
             ' Any failure is written to the log only, with no message to the user, and the dialog
             ' stays open.
             writelog(2, "Unable to save time frame " & Err.Description)
+            If reader IsNot Nothing Then reader.Close()
+            If connection IsNot Nothing Then closedb(connection)
 
 
         End Try
