@@ -176,8 +176,12 @@ Public Class UsersGroups
                         cmd.Parameters.AddWithValue("@ugdescp", TextBox2.Text)
                         cmd.Parameters.AddWithValue("@site", LoggedInUserSiteNumber)
                         GroupNumber = cmd.ExecuteScalar()
+                        UpdateData = True
                     Catch
                         writelog(2, "Unable to insert new users group " + Err().Description)
+                        ntf.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save users group", Notification.DialogModeEnum.ShowDialog, Me)
+                        closedb(con)
+                        Exit Sub
                     End Try
                 End If
 
@@ -206,6 +210,9 @@ Public Class UsersGroups
                     cmd.ExecuteNonQuery()
                 Catch
                     writelog(2, "Unable to save user group changes " + Err().Description)
+                    ntf.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save users group", Notification.DialogModeEnum.ShowDialog, Me)
+                    closedb(con)
+                    Exit Sub
                 End Try
                 ' The dialog closes only when opendb returned 1; otherwise it stays open.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -236,7 +243,7 @@ Public Class UsersGroups
             Exit Sub
         End If
         ListBox1.Items.Add(UsersCB.Text)
-        UsersCB.Items.RemoveAt(UsersCB.SelectedIndex)
+        UsersCB.Items.RemoveAt(UsersCB.FindStringExact(UsersCB.Text))
         UsersCB.Text = ""
         AddBtn.Enabled = UsersCB.Items.Count <> 0
         RemoveBtn.Enabled = ListBox1.Items.Count <> 0
