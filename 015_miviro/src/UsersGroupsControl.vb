@@ -119,13 +119,14 @@ Public Class UsersGroupsControl
 #Region "Event - Edit New Delete - SHOULD BE OVERRIDDEN BY THE DASHBOARD IMPLEMENTING THIS CONTROL"
 
     Protected Overrides Sub HandleAdd(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim UsrGrp As New UsersGroups(0, False)
-        If UsrGrp.ShowDialog(Me) = DialogResult.OK Then
-            ReloadData("")
-            ' After a group is added, the grid is reloaded and the server's cached user and group
-            ' names are refreshed for the parent form.
-            Server.ReloadUsersAndGroupsNames(ParentForm)
-        End If
+        Using UsrGrp As New UsersGroups(0, False)
+            If UsrGrp.ShowDialog(Me) = DialogResult.OK Then
+                ReloadData("")
+                ' After a group is added, the grid is reloaded and the server's cached user and group
+                ' names are refreshed for the parent form.
+                Server.ReloadUsersAndGroupsNames(ParentForm)
+            End If
+        End Using
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -211,16 +212,17 @@ Public Class UsersGroupsControl
             ' Catch below handles it.
             Dim Data As List(Of MyDataRow) = GetSelectedRowsData()
 
-            Dim UsrGrp As New UsersGroups(CInt(Data(0).GetCellData("Ugnumber")), True)
-            If UsrGrp.ShowDialog(Me) = DialogResult.OK Then
-                ReloadData("")
-                ' The selected rows are repainted so the edited values show after the reload.
-                For Each row As MyDataRow In GetSelectedRowsData()
-                    row.InvalidateRow()
-                Next
-                Server.ReloadUsersAndGroupsNames(ParentForm)
-                Public_Subs.DashboardForm.DashboardGridControl.ReloadDashboardAssignments()
-            End If
+            Using UsrGrp As New UsersGroups(CInt(Data(0).GetCellData("Ugnumber")), True)
+                If UsrGrp.ShowDialog(Me) = DialogResult.OK Then
+                    ReloadData("")
+                    ' The selected rows are repainted so the edited values show after the reload.
+                    For Each row As MyDataRow In GetSelectedRowsData()
+                        row.InvalidateRow()
+                    Next
+                    Server.ReloadUsersAndGroupsNames(ParentForm)
+                    Public_Subs.DashboardForm.DashboardGridControl.ReloadDashboardAssignments()
+                End If
+            End Using
         Catch
             ReloadData("")
             writelog(Public_Subs.Log_Level.User_Errors, "Users group update error " + Err.Description)
