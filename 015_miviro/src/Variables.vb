@@ -111,13 +111,17 @@ Public Class Variables
                     End Using
                 End Using
             Catch
-
+                writelog(2, "Unable to check variable name " & Err.Description)
+                n.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to check variable name", Notification.DialogModeEnum.ShowDialog, Me)
+                Exit Sub
             End Try
 
             Try
                 ExecuteSQLStmt("insert into TBL_Global_Parameters (Name,Type) VALUES ( '" & cont(TextBox1.Text) & "','" & UsageCmb.SelectedIndex & "')")
             Catch
                 writelog(2, "Unable to save new variable " & Err.Description)
+                n.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save new variable", Notification.DialogModeEnum.ShowDialog, Me)
+                Exit Sub
             End Try
 
         End If
