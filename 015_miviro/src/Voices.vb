@@ -107,9 +107,11 @@ Public Class Voices
             If opendb(connection) = 1 Then
                 If Me.NameText.Text = "" Then
                     notifyForm.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Recording name is missing", Notification.DialogModeEnum.ShowDialog, Me)
+                    closedb(connection)
                     Exit Sub
                 ElseIf InStr(Me.NameText.Text, "'") Or InStr(Me.NameText.Text, "%") Then
                     notifyForm.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Recording name contains invalid characters", Notification.DialogModeEnum.ShowDialog, Me)
+                    closedb(connection)
                     Exit Sub
                 Else
                     Dim command As New SqlCommand("SELECT ID FROM TBL_wavfile where name  =  @name", connection)
@@ -130,6 +132,7 @@ Public Class Voices
                         End If
                     End While
                     reader.Close()
+                    closedb(connection)
                     ' The file has to be read into the database before the working file is deleted
                     ' below.
                     PrepareWavFile()
@@ -243,6 +246,8 @@ Public Class Voices
         Try
             cmdWaveFile.ExecuteNonQuery()
         Catch ex As Exception
+            cmdWaveFile.Connection.Close()
+            Throw
         End Try
 
         cmdWaveFile.Connection.Close()
@@ -272,6 +277,8 @@ Public Class Voices
         Try
             cmdWaveFile.ExecuteNonQuery()
         Catch ex As Exception
+            cmdWaveFile.Connection.Close()
+            Throw
         End Try
 
         cmdWaveFile.Connection.Close()
@@ -318,6 +325,7 @@ Public Class Voices
         WaveTime = TimeCounter
 
         StopBtn.Enabled = False
+        LoadBtn.Enabled = True
         ' Start and Play are re-enabled only when a device exists, which is the same rule
         ' Voices_Load applies.
         If CBInputs.Items.Count > 0 Then
@@ -342,9 +350,8 @@ Public Class Voices
             UltraProgressBar1.Maximum = 30
         End If
         UltraProgressBar1.Maximum = 30
-        ' The maximum is 30 here, so the bar only advances while the last recording was shorter
-        ' than 30 seconds.
-        If UltraProgressBar1.Maximum > WaveTime Then
+        ' The maximum is 30 here, so the bar advances until it reaches 30.
+        If UltraProgressBar1.Value < UltraProgressBar1.Maximum Then
             UltraProgressBar1.Value = UltraProgressBar1.Value + 1
         End If
         ' Each tick is one second (the interval is 1000 ms), so recording stops on its own after
