@@ -71,6 +71,7 @@ Public Class VoicesControl
         If VoiceDlg.ShowDialog(Me) = DialogResult.OK Then
             ReloadData("")
         End If
+        VoiceDlg.Dispose()
     End Sub
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
@@ -141,6 +142,7 @@ Public Class VoicesControl
                     Row.InvalidateRow()
                 Next
             End If
+            VoicesDlg.Dispose()
         Catch
             ReloadData("")
             writelog(2, "Recording update error " & Err.Description)
