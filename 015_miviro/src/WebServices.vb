@@ -36,7 +36,7 @@ Public Class WebServices
             DialogResult = Windows.Forms.DialogResult.OK
             Close()
         Catch ex As Exception
-            notif.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, ex.InnerException.Message, Notification.DialogModeEnum.ShowDialog, Me)
+            notif.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message), Notification.DialogModeEnum.ShowDialog, Me)
         End Try
 
     End Sub
