@@ -59,8 +59,8 @@ Public Class classifications
     End Sub
 
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
+        Dim conn As New SqlConnection(Public_Subs.connectionstring)
         Try
-            Dim conn As New SqlConnection(Public_Subs.connectionstring)
             Dim com As SqlCommand
             Dim mynotification As New Notification
             Dim alreadyexists As Integer = 0
@@ -110,39 +110,51 @@ Public Class classifications
                         com.ExecuteNonQuery()
                     Catch
                         writelog(2, "Unable to save new classification " & Err.Description)
+                        com = Nothing
+                        closedb(conn)
+                        conn = Nothing
+                        Exit Sub
                     End Try
                 End If
-                ' All four statements share one Try. If one fails, the later ones are skipped, and
-                ' the earlier ones stay applied.
+                ' All four statements share one transaction. If one fails, all of them are rolled
+                ' back and the dialog stays open.
                 If UpdateData = True Then
+                    Dim trans As SqlTransaction = conn.BeginTransaction()
                     Try
-                        com = New SqlCommand("update Classifications_type set cname = @cname where cnumber = @cnumber", conn)
+                        com = New SqlCommand("update Classifications_type set cname = @cname where cnumber = @cnumber", conn, trans)
                         com.Parameters.AddWithValue("@cname", Trim(NameTxt.Text))
                         com.Parameters.AddWithValue("@cnumber", ClassificationNumber)
                         com.ExecuteNonQuery()
                         ' Open incidents (isproblem = 0) are matched on the name read at load, not
                         ' on the new name. This keeps incident rows in step with the renamed
                         ' classification.
-                        com = New SqlCommand("update incidents set class_name = @cname where class_name = @original_name and isproblem = 0 ", conn)
+                        com = New SqlCommand("update incidents set class_name = @cname where class_name = @original_name and isproblem = 0 ", conn, trans)
                         com.Parameters.AddWithValue("@cname", Trim(NameTxt.Text))
                         com.Parameters.AddWithValue("@original_name", original_class_name)
                         com.ExecuteNonQuery()
-                        com = New SqlCommand("update Classifications_type set description = @description where cnumber = @cnumber", conn)
+                        com = New SqlCommand("update Classifications_type set description = @description where cnumber = @cnumber", conn, trans)
                         com.Parameters.AddWithValue("@description", DescriptionTxt.Text)
                         com.Parameters.AddWithValue("@cnumber", ClassificationNumber)
                         com.ExecuteNonQuery()
                         ' Each edit resets severity to 0. This matches the value given to new
                         ' rows.
-                        ExecuteSQLStmt("update Classifications_type set severity = " & 0 & " where cnumber = " & ClassificationNumber)
+                        com = New SqlCommand("update Classifications_type set severity = " & 0 & " where cnumber = " & ClassificationNumber, conn, trans)
+                        com.ExecuteNonQuery()
+                        trans.Commit()
 
                     Catch
                         writelog(2, "Unable to update Classification " & Err.Description)
+                        trans.Rollback()
+                        com = Nothing
+                        closedb(conn)
+                        conn = Nothing
+                        Exit Sub
                     End Try
                 End If
-                ' This runs even when the save above failed, because those errors are only logged.
+                ' This runs only when the save above succeeded.
                 NewObjectName = NameTxt.Text
 
-                ' OK tells the caller a save was attempted. Closing by Cancel leaves the result as
+                ' OK tells the caller the save succeeded. Closing by Cancel leaves the result as
                 ' Cancel.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
@@ -155,6 +167,7 @@ Public Class classifications
             conn = Nothing
         Catch
             writelog(2, "Unable to save classification " & Err.Description)
+            If conn IsNot Nothing Then closedb(conn)
 
 
         End Try
