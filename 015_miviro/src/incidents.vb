@@ -4,8 +4,7 @@ Public Class incidents
     Private UpdateData As Integer
     Private IncidentNumber As Integer
     ''' <summary>
-    ''' RecordNumber seeds IncidentNumber, which is passed to AddUpdateIncidents if no new row is
-    ''' inserted.
+    ''' RecordNumber seeds IncidentNumber until a new row is inserted.
     ''' </summary>
     Public Sub New(Optional ByVal RecordNumber As Integer = 0, Optional ByVal UpdateData As Boolean = False)
         MyBase.New()
@@ -120,6 +119,7 @@ Public Class incidents
 
             Dim drErrorMail1 As SqlDataReader
             Dim runonevery As Integer
+            Dim Saved As Boolean = False
             runonevery = 0
             If CheckBox1.Checked = True Then runonevery = 1
             If opendb(cnErrorMail) = 1 Then
@@ -199,6 +199,7 @@ Public Class incidents
                                                           0 & "','" & _
                                                           0 & "','" & _
                                                           "" & "')")
+                        Saved = IncidentNumber <> 0
                     End If
                     drErrorMail1.Close()
                 Catch
@@ -209,12 +210,14 @@ Public Class incidents
             cmdErrorMail = Nothing
             closedb(cnErrorMail)
             cnErrorMail = Nothing
+            If Not Saved Then
+                n.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save incident", Notification.DialogModeEnum.ShowDialog, Me)
+                Exit Sub
+            End If
             ' The format is the name, a spaced hyphen, then the classification, for example "web01
             ' - CPU".
             NewObjectName = NameCB.Text & " - " & ClassCB.Text
-            ' These lines run even when the database could not be opened, the settings row was
-            ' missing or the insert raised an error, because the inner Catch only logs. The dialog
-            ' then still closes with OK.
+            ' These lines run only once the insert has completed. The dialog then closes with OK.
             AddUpdateIncidents(Me.ParentForm, IncidentNumber)
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
