@@ -18,13 +18,13 @@ Imports brilaVik.brilaVikDataAccessLayer
 Partial Public Class Modules
     Inherits System.Windows.Forms.Form
     Private Sub save()
+        Dim conn As New SqlClient.SqlConnection(connectionstring)
+        Dim dr As SqlClient.SqlDataReader = Nothing
         Try
 
-            Dim conn As New SqlClient.SqlConnection(connectionstring)
             Dim Qrystr As String
             Dim cmd As SqlClient.SqlCommand
 
-            Dim dr As SqlClient.SqlDataReader
 
             Dim cm, ct As Integer
             Dim IsActive As String = "0"
@@ -353,6 +353,10 @@ Partial Public Class Modules
             closedb(conn)
             conn = Nothing
         Catch : writelog(2, "Unable to save module " & Err.Description)
+            If dr IsNot Nothing Then dr.Close()
+            closedb(conn)
+            Dim EN As New Notification
+            EN.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save module", Notification.DialogModeEnum.ShowDialog, Me)
         End Try
     End Sub
 End Class
