@@ -291,8 +291,8 @@ Module renveLix
                                         "multipart",
                                         "alternative")
 
-            themessage.Body = mailbody
-            themessage.HtmlBody = mailbody
+            If ishtml <> 1 Then themessage.Body = mailbody
+            If ishtml = 1 Then themessage.HtmlBody = mailbody
 
             ' Method 0 uses System.Net.Mail with the POP3 credentials, no SSL and a 20-second
             ' timeout (20000 ms). Any other value uses the Independentsoft client.
@@ -305,26 +305,33 @@ Module renveLix
                     .Timeout = 20000
                 End With
                 If ishtml = 1 Then MailM.IsBodyHtml = True
-                smtpcli.Send(MailM)
-                MailM.Dispose()
+                Try
+                    smtpcli.Send(MailM)
+                Finally
+                    MailM.Dispose()
+                    smtpcli.Dispose()
+                End Try
             Else
                 SClient = New Independentsoft.Email.Smtp.SmtpClient(ModuleInfoDictionary("ModuleSMTP"), CInt(Val(smtpport)))
                 SClient.Connect()
-                ' A value outside 1 to 5 skips Login and still sends over the connection.
-                Select Case Val(SMTPAuthenticationMethod)
-                    Case 1
-                        SClient.Login(Independentsoft.Email.AuthenticationType.CramMd5, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
-                    Case 2
-                        SClient.Login(Independentsoft.Email.AuthenticationType.Login, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
-                    Case 3
-                        SClient.Login(Independentsoft.Email.AuthenticationType.Plain, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
-                    Case 4
-                        SClient.Login(Independentsoft.Email.AuthenticationType.None, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
-                    Case 5
-                        SClient.Login(Independentsoft.Email.AuthenticationType.XOauth2, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
-                End Select
-                SClient.Send(themessage)
-                SClient.Disconnect()
+                Try
+                    ' A value outside 1 to 5 skips Login and still sends over the connection.
+                    Select Case Val(SMTPAuthenticationMethod)
+                        Case 1
+                            SClient.Login(Independentsoft.Email.AuthenticationType.CramMd5, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
+                        Case 2
+                            SClient.Login(Independentsoft.Email.AuthenticationType.Login, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
+                        Case 3
+                            SClient.Login(Independentsoft.Email.AuthenticationType.Plain, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
+                        Case 4
+                            SClient.Login(Independentsoft.Email.AuthenticationType.None, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
+                        Case 5
+                            SClient.Login(Independentsoft.Email.AuthenticationType.XOauth2, ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
+                    End Select
+                    SClient.Send(themessage)
+                Finally
+                    SClient.Disconnect()
+                End Try
             End If
 
             ' Callers treat "OK" as success and any other return value as the error text.
@@ -473,9 +480,10 @@ Module renveLix
     End Sub
 
     Public Sub RetriveAllEmailsPOP()
+        Dim client As Independentsoft.Email.Pop3.Pop3Client = Nothing
         Try
             If popport = "" Then popport = "110"
-            Dim client As New Independentsoft.Email.Pop3.Pop3Client(ModuleInfoDictionary("ModulePOP3"), popport)
+            client = New Independentsoft.Email.Pop3.Pop3Client(ModuleInfoDictionary("ModulePOP3"), popport)
             client.Connect()
             client.Login(ModuleInfoDictionary("ModulePOP3User"), ModuleInfoDictionary("ModulePOP3Pass"))
             Dim list() As Independentsoft.Email.Pop3.MessageInfo
@@ -502,7 +510,7 @@ Module renveLix
                 mailresult._Body = messages(i).Body
                 mailresult._From = messages(i).From.EmailAddress
                 ' Only the first To address is kept.
-                mailresult._To = messages(i).To(0).EmailAddress
+                mailresult._To = If(messages(i).To.Count > 0, messages(i).To(0).EmailAddress, "")
                 mailresult._Subject = messages(i).Subject
 
                 ' The message is deleted from the server before the restriction check, so blocked
@@ -517,10 +525,16 @@ Module renveLix
 
             client.Disconnect()
         Catch
-            ' Any failure ends this poll and marks POP3 unavailable. The connection is not closed
-            ' through Disconnect on this path.
+            ' Any failure ends this poll and marks POP3 unavailable. The connection is still closed
+            ' through Disconnect on this path when possible.
             ispopavailable = 1
             writelog(2, "Unable to communicate with POP3")
+            If client IsNot Nothing Then
+                Try
+                    client.Disconnect()
+                Catch
+                End Try
+            End If
         End Try
 
     End Sub
