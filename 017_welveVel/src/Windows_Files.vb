@@ -187,17 +187,20 @@ Module Windows_Files
             If File.Exists(FullExcelPath) Then File.Delete(FullExcelPath)
 
             Dim engine As New Syncfusion.XlsIO.ExcelEngine
-            Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
-            Dim workbook As Syncfusion.XlsIO.IWorkbook = application.Workbooks.Create(1)
-            Dim sheet As Syncfusion.XlsIO.IWorksheet = workbook.Worksheets(0)
-            sheet.ImportDataTable(DtResults, True, 1, 1, -1, -1)
-            sheet.UsedRange.AutofitRows()
-            sheet.UsedRange.AutofitColumns()
-            workbook.SaveAs(FullExcelPath)
-
-            workbook.Close()
-            engine.ThrowNotSavedOnDestroy = False
-            engine.Dispose()
+            Dim workbook As Syncfusion.XlsIO.IWorkbook = Nothing
+            Try
+                Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
+                workbook = application.Workbooks.Create(1)
+                Dim sheet As Syncfusion.XlsIO.IWorksheet = workbook.Worksheets(0)
+                sheet.ImportDataTable(DtResults, True, 1, 1, -1, -1)
+                sheet.UsedRange.AutofitRows()
+                sheet.UsedRange.AutofitColumns()
+                workbook.SaveAs(FullExcelPath)
+            Finally
+                If workbook IsNot Nothing Then workbook.Close()
+                engine.ThrowNotSavedOnDestroy = False
+                engine.Dispose()
+            End Try
             dt.Columns.Add("Result", GetType(String))
             dt.Rows.Add("Success")
             dt.WriteXml(sr, XmlWriteMode.WriteSchema, False)
@@ -481,7 +484,7 @@ Module Windows_Files
             ElseIf Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 4) = ".csv" Then
                 content = GetFileContents("\\" + paramHash.Item("HostName") + "\" + LocalFolder)
                 Dim counter As Integer = 0
-                Dim ListOfLine() As String = Split(content, Chr(10))
+                Dim ListOfLine() As String = Split(Replace(content, vbCr, ""), Chr(10))
                 If ListOfLine.Length > 0 Then
                     Dim _fields() As String = DecodeCSV(ListOfLine(0))
                     For Each oneField As String In _fields
@@ -550,25 +553,28 @@ Module Windows_Files
 
             If Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 4) = ".xls" Or Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 5) = ".xlsx" Then
                 Dim engine As New Syncfusion.XlsIO.ExcelEngine
-                Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
-                Dim Workbook As Syncfusion.XlsIO.IWorkbook
                 Try
+                    Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
+                    Dim Workbook As Syncfusion.XlsIO.IWorkbook
+                    Try
 
-                    Workbook = application.Workbooks.Open(paramHash.Item("Path"), Syncfusion.XlsIO.ExcelVersion.Excel2007)
-                Catch ex As Exception
-                    Workbook = application.Workbooks.Open(paramHash.Item("Path"), Syncfusion.XlsIO.ExcelVersion.Excel97to2003)
+                        Workbook = application.Workbooks.Open(paramHash.Item("Path"), Syncfusion.XlsIO.ExcelVersion.Excel2007)
+                    Catch ex As Exception
+                        Workbook = application.Workbooks.Open(paramHash.Item("Path"), Syncfusion.XlsIO.ExcelVersion.Excel97to2003)
+                    End Try
+                    Dim sheet As Syncfusion.XlsIO.IWorksheet = Workbook.Worksheets(0)
+                    Workbook.Worksheets(0).Name = "resultSet"
+                    dt = sheet.ExportDataTable(sheet.UsedRange, Syncfusion.XlsIO.ExcelExportDataTableOptions.ColumnNames)
+
+                    Workbook.Close()
+                Finally
+                    engine.ThrowNotSavedOnDestroy = False
+                    engine.Dispose()
                 End Try
-                Dim sheet As Syncfusion.XlsIO.IWorksheet = Workbook.Worksheets(0)
-                Workbook.Worksheets(0).Name = "resultSet"
-                dt = sheet.ExportDataTable(sheet.UsedRange, Syncfusion.XlsIO.ExcelExportDataTableOptions.ColumnNames)
-
-                Workbook.Close()
-                engine.ThrowNotSavedOnDestroy = False
-                engine.Dispose()
             ElseIf Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 4) = ".csv" Then
                 content = GetFileContents(paramHash.Item("Path"))
                 Dim counter As Integer = 0
-                Dim ListOfLine() As String = Split(content, Chr(10))
+                Dim ListOfLine() As String = Split(Replace(content, vbCr, ""), Chr(10))
                 If ListOfLine.Length > 0 Then
                     Dim _fields() As String = DecodeCSV(ListOfLine(0))
                     For Each oneField As String In _fields
@@ -646,7 +652,7 @@ Module Windows_Files
             If (LinesToRead = Nothing Or LinesToRead = 0) And SearchPhrase <> "" Then
                 Select Case ReadFrom
                     Case "Top"
-                        Dim _regex As New System.Text.RegularExpressions.Regex(SearchPhrase)
+                        Dim _regex As New System.Text.RegularExpressions.Regex(System.Text.RegularExpressions.Regex.Escape(SearchPhrase))
                         _aArrayOfLine = Split(Content, vbCrLf)
                         For Each oneLn As String In _aArrayOfLine
                             Dim m As System.Text.RegularExpressions.Match = _regex.Match(oneLn)
@@ -654,7 +660,7 @@ Module Windows_Files
                             If tmp.Contains(LCase(SearchPhrase)) Then ReturnContent += oneLn + vbCrLf
                         Next
                     Case "Bottom"
-                        Dim _regex As New System.Text.RegularExpressions.Regex(SearchPhrase)
+                        Dim _regex As New System.Text.RegularExpressions.Regex(System.Text.RegularExpressions.Regex.Escape(SearchPhrase))
                         _aArrayOfLine = Split(Content, vbCrLf)
                         For Each oneLn As String In _aArrayOfLine
                             Dim m As System.Text.RegularExpressions.Match = _regex.Match(oneLn)
@@ -682,7 +688,7 @@ Module Windows_Files
                 Select Case ReadFrom
                     Case "Top"
                         Dim _breturnResult(LinesToRead - 1) As String
-                        Dim _regex As New System.Text.RegularExpressions.Regex(SearchPhrase)
+                        Dim _regex As New System.Text.RegularExpressions.Regex(System.Text.RegularExpressions.Regex.Escape(SearchPhrase))
                         _aArrayOfLine = Split(Content, vbCrLf)
                         Array.Copy(_aArrayOfLine, _breturnResult, LinesToRead)
                         For Each oneLn As String In _breturnResult
@@ -692,7 +698,7 @@ Module Windows_Files
                         Next
                     Case "Bottom"
                         Dim _breturnResult(LinesToRead - 1) As String
-                        Dim _regex As New System.Text.RegularExpressions.Regex(SearchPhrase)
+                        Dim _regex As New System.Text.RegularExpressions.Regex(System.Text.RegularExpressions.Regex.Escape(SearchPhrase))
                         _aArrayOfLine = Split(Content, vbCrLf)
                         Array.Copy(_aArrayOfLine, _aArrayOfLine.Length - LinesToRead, _breturnResult, 0, LinesToRead)
                         For Each oneLn As String In _breturnResult
