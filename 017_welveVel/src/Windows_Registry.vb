@@ -186,26 +186,32 @@ Module Windows_Registry
 
 			If objMS.IsConnected = True Then
 				objMC = New ManagementClass("StdRegProv")
-				With objMC
-					.Scope = objMS
-					' DeleteValue takes the same hDefKey, sSubKeyName and sValueName inputs, so
-					' this parameter set serves it as well.
-					objMethodParameters = .GetMethodParameters("GetStringValue")
+				Try
+					With objMC
+						.Scope = objMS
+						' DeleteValue takes the same hDefKey, sSubKeyName and sValueName inputs, so
+						' this parameter set serves it as well.
+						objMethodParameters = .GetMethodParameters("GetStringValue")
 
-					With objMethodParameters
-						' Routing through a hex string turns the negative enum value into the
-						' unsigned number hDefKey expects, e.g. LocalMachine -2147483646 becomes
-						' "80000002" and then 2147483650.
-						.SetPropertyValue("hDefKey", CLng("&H" & Hex(intRegistryHive)))
-						.SetPropertyValue("sSubKeyName", strSubKeyName)
-						.SetPropertyValue("sValueName", strValueName)
-					End With
+						With objMethodParameters
+							' Routing through a hex string turns the negative enum value into the
+							' unsigned number hDefKey expects, e.g. LocalMachine -2147483646 becomes
+							' "80000002" and then 2147483650.
+							.SetPropertyValue("hDefKey", CLng("&H" & Hex(intRegistryHive)))
+							.SetPropertyValue("sSubKeyName", strSubKeyName)
+							.SetPropertyValue("sValueName", strValueName)
+						End With
 
-					Try
-						.InvokeMethod("DeleteValue", objMethodParameters, Nothing)
-					Catch
+						Try
+							Using objOutParameters As ManagementBaseObject = .InvokeMethod("DeleteValue", objMethodParameters, Nothing)
+							End Using
+						Catch
 					End Try
 				End With
+				Finally
+					If objMethodParameters IsNot Nothing Then objMethodParameters.Dispose()
+					objMC.Dispose()
+				End Try
 			End If
 
 		End If
@@ -253,104 +259,115 @@ Module Windows_Registry
 
             If objMS.IsConnected = True Then
                 objMC = New ManagementClass("StdRegProv")
-                With objMC
-                    .Scope = objMS
-                    objMethodParameters = .GetMethodParameters("GetStringValue")
+                Try
+                    With objMC
+                        .Scope = objMS
+                        objMethodParameters = .GetMethodParameters("GetStringValue")
 
-                    With objMethodParameters
-                        .SetPropertyValue("hDefKey", CLng("&H" & Hex(intRegistryHive)))
-                        .SetPropertyValue("sSubKeyName", strSubKeyName)
-                        .SetPropertyValue("sValueName", strValueName)
-                    End With
+                        With objMethodParameters
+                            .SetPropertyValue("hDefKey", CLng("&H" & Hex(intRegistryHive)))
+                            .SetPropertyValue("sSubKeyName", strSubKeyName)
+                            .SetPropertyValue("sValueName", strValueName)
+                        End With
 
-                    blnObjectExists = False
-                    Try
-                        objMBO = .InvokeMethod("GetStringValue", objMethodParameters, Nothing)
-                        ' StdRegProv reports success with ReturnValue 0.
-                        If CInt(CUInt(objMBO.Properties("ReturnValue").Value).ToString) = 0 Then
-                            strReturnValue = CStr(objMBO.Properties("sValue").Value)
-                            If strReturnValue <> "" Then
-                                blnObjectExists = True
-                            End If
-                        End If
-                    Catch
-                    End Try
-
-                    Try
-                        If blnObjectExists = False Then
-
-                            objMBO = .InvokeMethod("GetBinaryValue", objMethodParameters, Nothing)
-                            If System.Convert.ToUInt32(objMBO.Properties("ReturnValue").Value) = 0 Then
-                                Dim bytVals() As Byte
-                                ' Bytes are decoded as ASCII, so any byte above 127 becomes "?".
-                                bytVals = CType(objMBO.Properties("uValue").Value, Byte())
-                                Dim encoding As New System.Text.ASCIIEncoding()
-
-                                strReturnValue = encoding.GetString(bytVals)
-
+                        blnObjectExists = False
+                        Try
+                            objMBO = .InvokeMethod("GetStringValue", objMethodParameters, Nothing)
+                            ' StdRegProv reports success with ReturnValue 0.
+                            If CInt(CUInt(objMBO.Properties("ReturnValue").Value).ToString) = 0 Then
+                                strReturnValue = CStr(objMBO.Properties("sValue").Value)
                                 If strReturnValue <> "" Then
                                     blnObjectExists = True
                                 End If
                             End If
-                        End If
-                    Catch
-                    End Try
+                        Catch
+                        End Try
 
-                    Try
-                        If blnObjectExists = False Then
-                            ' A missing DWORD leaves uValue as Nothing, so ToString throws and the
-                            ' catch moves on to the next type.
-                            objMBO = .InvokeMethod("GetDWORDValue", objMethodParameters, Nothing)
-                            strReturnValue = CStr(objMBO.Properties("uValue").Value.ToString)
-                            If strReturnValue <> "" Then
-                                blnObjectExists = True
+                        Try
+                            If blnObjectExists = False Then
+
+                                If objMBO IsNot Nothing Then objMBO.Dispose() : objMBO = Nothing
+                                objMBO = .InvokeMethod("GetBinaryValue", objMethodParameters, Nothing)
+                                If System.Convert.ToUInt32(objMBO.Properties("ReturnValue").Value) = 0 Then
+                                    Dim bytVals() As Byte
+                                    ' Bytes are decoded as ASCII, so any byte above 127 becomes "?".
+                                    bytVals = CType(objMBO.Properties("uValue").Value, Byte())
+                                    Dim encoding As New System.Text.ASCIIEncoding()
+
+                                    strReturnValue = encoding.GetString(bytVals)
+
+                                    If strReturnValue <> "" Then
+                                        blnObjectExists = True
+                                    End If
+                                End If
                             End If
-                        End If
-                    Catch
-                    End Try
+                        Catch
+                        End Try
 
-                    Try
-                        If blnObjectExists = False Then
-                            objMBO = .InvokeMethod("GetQWORDValue", objMethodParameters, Nothing)
-                            ' A Nothing result compares equal to "" in VB, so it counts as not
-                            ' found.
-                            strReturnValue = objMBO.Properties("uValue").Value
-                            If strReturnValue <> "" Then
-                                blnObjectExists = True
+                        Try
+                            If blnObjectExists = False Then
+                                ' A missing DWORD leaves uValue as Nothing, so ToString throws and the
+                                ' catch moves on to the next type.
+                                If objMBO IsNot Nothing Then objMBO.Dispose() : objMBO = Nothing
+                                objMBO = .InvokeMethod("GetDWORDValue", objMethodParameters, Nothing)
+                                strReturnValue = CStr(objMBO.Properties("uValue").Value.ToString)
+                                If strReturnValue <> "" Then
+                                    blnObjectExists = True
+                                End If
                             End If
-                        End If
-                    Catch
-                    End Try
+                        Catch
+                        End Try
 
-                    Try
-                        If blnObjectExists = False Then
-                            objMBO = .InvokeMethod("GetMultiStringValue", objMethodParameters, Nothing)
-                            Dim strArray() As String = objMBO.Properties("sValue").Value
-                            Dim strValue As String
-                            For Each strValue In strArray
-                                ' Each entry gets a trailing line break, e.g. {"a","b"} gives "a"
-                                ' & vbNewLine & "b" & vbNewLine.
-                                strReturnValue += strValue + vbNewLine
-                            Next
-                            If strReturnValue <> "" Then
-                                blnObjectExists = True
+                        Try
+                            If blnObjectExists = False Then
+                                If objMBO IsNot Nothing Then objMBO.Dispose() : objMBO = Nothing
+                                objMBO = .InvokeMethod("GetQWORDValue", objMethodParameters, Nothing)
+                                ' A Nothing result compares equal to "" in VB, so it counts as not
+                                ' found.
+                                strReturnValue = objMBO.Properties("uValue").Value
+                                If strReturnValue <> "" Then
+                                    blnObjectExists = True
+                                End If
                             End If
-                        End If
-                    Catch
-                    End Try
+                        Catch
+                        End Try
 
-                    Try
-                        If blnObjectExists = False Then
-                            objMBO = .InvokeMethod("GetExpandedStringValue", objMethodParameters, Nothing)
-                            strReturnValue = objMBO.Properties("sValue").Value
-                            If strReturnValue <> "" Then
-                                blnObjectExists = True
+                        Try
+                            If blnObjectExists = False Then
+                                If objMBO IsNot Nothing Then objMBO.Dispose() : objMBO = Nothing
+                                objMBO = .InvokeMethod("GetMultiStringValue", objMethodParameters, Nothing)
+                                Dim strArray() As String = objMBO.Properties("sValue").Value
+                                Dim strValue As String
+                                For Each strValue In strArray
+                                    ' Each entry gets a trailing line break, e.g. {"a","b"} gives "a"
+                                    ' & vbNewLine & "b" & vbNewLine.
+                                    strReturnValue += strValue + vbNewLine
+                                Next
+                                If strReturnValue <> "" Then
+                                    blnObjectExists = True
+                                End If
                             End If
-                        End If
-                    Catch
-                    End Try
+                        Catch
+                        End Try
 
-                End With
+                        Try
+                            If blnObjectExists = False Then
+                                If objMBO IsNot Nothing Then objMBO.Dispose() : objMBO = Nothing
+                                objMBO = .InvokeMethod("GetExpandedStringValue", objMethodParameters, Nothing)
+                                strReturnValue = objMBO.Properties("sValue").Value
+                                If strReturnValue <> "" Then
+                                    blnObjectExists = True
+                                End If
+                            End If
+                        Catch
+                        End Try
+
+                    End With
+                Finally
+                    If objMBO IsNot Nothing Then objMBO.Dispose()
+                    If objMethodParameters IsNot Nothing Then objMethodParameters.Dispose()
+                    objMC.Dispose()
+                End Try
             End If
 
         End If

@@ -55,7 +55,7 @@ namespace System.Management
         public PropertyData this[string name] => Items.TryGetValue(name, out PropertyData data) ? data : null;
     }
 
-    public class ManagementBaseObject
+    public class ManagementBaseObject : System.ComponentModel.Component
     {
         public PropertyDataCollection Properties { get; } = new PropertyDataCollection();
 
@@ -67,7 +67,7 @@ namespace System.Management
         internal object this[string name] => Properties[name]?.Value;
     }
 
-    public class ManagementClass
+    public class ManagementClass : System.ComponentModel.Component
     {
         private readonly string path;
 
