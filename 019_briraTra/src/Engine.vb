@@ -111,11 +111,12 @@ Module Engine
                             writelog(2, "")
                             Try
                                 ' Other threads use the same server channel. A failed send is
-                                ' swallowed so the remaining alerts are still sent.
+                                ' logged and skipped so the remaining alerts are still sent.
                                 SyncLock ChannelLock 'Lock so only one thread has access
                                     ResponseMessage = AsynchronousSocketListener.BrilaVikServer.DoActionCallback(New ModuleComm.Commons.DataContracts.SerializableDictionary(ModuleInfoDictionaryTemp))
                                 End SyncLock
                             Catch
+                                writelog(2, "Unable to send alert to server " & Err.Description)
                             End Try
                         Next
                     End If
