@@ -31,6 +31,7 @@ Public Class DataRetriever
         Dim con As New SqlConnection(MyconnectionString)
         con.Open()
         command = con.CreateCommand()
+        con.Close()
         Me.TableName = TableName
         Me.ColumnsList = ColumnsList
         Me.SearchQuery = SearchQuery
@@ -62,10 +63,13 @@ Public Class DataRetriever
                         command.CommandText = "SELECT COUNT(*) FROM " & TableName & " Where (" & SearchQuery & ")"
                     End If
                 End If
+                command.Connection.Open()
                 rowCountValue = CInt(command.ExecuteScalar())
                 Return rowCountValue
             Catch
                 Return 0
+            Finally
+                command.Connection.Close()
             End Try
         End Get
     End Property
@@ -113,7 +117,7 @@ Public Class DataRetriever
 
         If String.IsNullOrEmpty(columnToSortBy) Then
             columnToSortBy = ColumnsList(0).ColumnItem.ColumnName
-            PrimaryTableName = ""
+            If columnToSortBy.Contains(PrimaryColumnName) Then PrimaryTableName = ""
         ElseIf columnToSortBy.Contains(PrimaryColumnName) Then
             PrimaryTableName = ""
         End If
@@ -126,7 +130,7 @@ Public Class DataRetriever
         Else
             If Not InitialSearchQuery = "" Then
                 If SearchQuery = "" Then
-                    command.CommandText = "Select Top " & rowsPerPage & " " & strSelectList & " From " & TableName & " WHERE (" & InitialSearchQuery & ") and " & PrimaryColumnName & " NOT IN (SELECT TOP " & lowerPageBoundary & " " & PrimaryColumnName & " From " & TableName & " WHERE (" & InitialSearchQuery & ") Order By " & GetOrderByValue(TableName, columnToSortBy) & PrimaryTableName & ") Order By " & columnToSortBy & PrimaryTableName
+                    command.CommandText = "Select Top " & rowsPerPage & " " & strSelectList & " From " & TableName & " WHERE (" & InitialSearchQuery & ") and " & PrimaryColumnName & " NOT IN (SELECT TOP " & lowerPageBoundary & " " & PrimaryColumnName & " From " & TableName & " WHERE (" & InitialSearchQuery & ") Order By " & GetOrderByValue(TableName, columnToSortBy) & PrimaryTableName & ") Order By " & GetOrderByValue(TableName, columnToSortBy) & PrimaryTableName
                 Else
                     command.CommandText = "Select Top " & rowsPerPage & " " & strSelectList & " From " & TableName & " WHERE (" & InitialSearchQuery & ") and (" & SearchQuery & ") and " & PrimaryColumnName & " NOT IN (SELECT TOP " & lowerPageBoundary & " " & PrimaryColumnName & " From " & TableName & " WHERE (" & InitialSearchQuery & ") and (" & SearchQuery & ")  Order By " & columnToSortBy & PrimaryTableName & ") Order By " & columnToSortBy & PrimaryTableName
                 End If
