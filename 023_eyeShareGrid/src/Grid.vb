@@ -28,8 +28,8 @@ Public MustInherit Class Grid
             AddHandler item.ButtonClicked, AddressOf PanelButtonClicked
             Me.TopPanelsContainer.Controls.Add(item)
         Next
-        ' tmrMain is a System.Timers.Timer with no SynchronizingObject, so Elapsed and
-        ' HandelRefresh run on a thread-pool thread.
+        ' tmrMain is a System.Timers.Timer; InitControl sets its SynchronizingObject to this
+        ' control, so Elapsed and HandelRefresh run on the UI thread.
         AddHandler tmrMain.Elapsed, AddressOf tmrMain_Elapsed
         InitControl()
     End Sub
@@ -182,6 +182,7 @@ Public MustInherit Class Grid
         End If
 
         tmrMain.Interval = RefreshInterval
+        tmrMain.SynchronizingObject = Me
         UltraLabel1.Text = " " & GridName
         ' The clear button stays disabled until text is typed; TextChanged toggles it.
         SearchTxt.ButtonsRight(0).Enabled = False
@@ -419,7 +420,7 @@ Public MustInherit Class Grid
             Dim colInfo As ColumnInfo = col.Tag
             If Not colInfo.Sortable Then
                 e.Cancel = True
-                Exit For
+                Exit Sub
             End If
             Dim order As String = IIf(col.SortIndicator = SortIndicator.Descending, "DESC", "")
             sortList = String.Format("{0} {1} {2},", sortList, col.Key, order)
@@ -1195,6 +1196,7 @@ Public MustInherit Class Grid
     ''' </summary>
     Protected Sub ClearSorting()
             UltraGrid1.DisplayLayout.Bands(0).SortedColumns.Clear()
+            _columnToSortBy = ""
             ReloadData("")
 
     End Sub
