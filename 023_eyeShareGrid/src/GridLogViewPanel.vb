@@ -15,9 +15,9 @@ Public Class GridLogViewPanel
         Dim firstYear, firstMonth As Integer
 
         Using db As DashboardDataAccessContext = DashboardDataProvider.GetDashBoardData()
-            ' Uses the first date the query returns. If there are no logs, firstYear and
+            ' Uses the earliest log date. If there are no logs, firstYear and
             ' firstMonth stay 0.
-            For Each firstLog As Date In db.LogsViews.Select(Function(e) e.Date).Take(1)
+            For Each firstLog As Date In db.LogsViews.Select(Function(e) e.Date).OrderBy(Function(d) d).Take(1)
                 firstMonth = firstLog.Month
                 firstYear = firstLog.Year
                 Exit For
@@ -28,7 +28,7 @@ Public Class GridLogViewPanel
 
         ' Months are listed as "M/yyyy" without zero padding. A first log in month 10 of year Y,
         ' with today in month 3 of Y+1, gives 10/Y to 12/Y, then 1/(Y+1) to 3/(Y+1).
-        For index As Integer = firstYear To currenteYear
+        For index As Integer = If(firstYear = 0, currenteYear + 1, firstYear) To currenteYear
             ' The current year always starts at month 1, even when the first log falls in it.
             If index = currenteYear Then
                 For indexMonth As Integer = 1 To currntMonth
