@@ -34,9 +34,10 @@ Public Class EMS_RECEIVED
             TP_SCTS = clsPDUDecode.GetDate(clsPDUDecode.GetString(PDUCode, 14))
             TP_UDL = clsPDUDecode.GetByte(PDUCode)
             TP_UDHL = clsPDUDecode.GetByte(PDUCode)
-            TP_UD = clsPDUDecode.GetString(PDUCode, TP_UDL)
+            IE = GetIE(clsPDUDecode.GetString(PDUCode, TP_UDHL * 2))
+            TP_UD = clsPDUDecode.GetString(PDUCode, (CInt(TP_UDL) - TP_UDHL - 1) * 2)
         Catch
-
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -60,7 +61,7 @@ Public Class EMS_RECEIVED
             End While
             GetIE = IEs
         Catch
-
+            Throw
         End Try
     End Function
 End Class
