@@ -25,11 +25,16 @@ Public Class EMS_SUBMIT
             DesAddressValue = clsPDUDecode.GetAddress(clsPDUDecode.GetString(PDUCode, DesAddressLength))
             TP_PID = clsPDUDecode.GetByte(PDUCode)
             TP_DCS = clsPDUDecode.GetByte(PDUCode)
-            TP_VP = clsPDUDecode.GetByte(PDUCode)
+            Select Case (FirstOctet >> 3) And 3
+                Case 2
+                    TP_VP = clsPDUDecode.GetByte(PDUCode)
+                Case 1, 3
+                    clsPDUDecode.GetString(PDUCode, 14)
+            End Select
             TP_UDL = clsPDUDecode.GetByte(PDUCode)
             TP_UDHL = clsPDUDecode.GetByte(PDUCode)
-            ' The user data is read as TP_UDL octets, which is two hex characters each.
-            TP_UD = clsPDUDecode.GetString(PDUCode, TP_UDL * 2)
+            ' The rest of the user data is read as TP_UDL - 1 octets, which is two hex characters each.
+            TP_UD = clsPDUDecode.GetString(PDUCode, (TP_UDL - 1) * 2)
         Catch
 
         End Try
