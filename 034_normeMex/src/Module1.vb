@@ -59,12 +59,14 @@ Module Module1
             ' "3,9600,8,None,1" gives COM3 at 9600 baud. A parity or stop-bits word not listed
             ' keeps the SerialPort default.
             arrayl1 = Split(Command(), " ")
+            Dim sizeSet As Boolean = False
             Try
                 arrayl = Split(arrayl1(0), ",")
                 SerialPort.PortName = "COM" + arrayl(0)
                 comport = "COM" + arrayl(0)
                 SerialPort.BaudRate = arrayl(1)
                 SerialPort.DataBits = arrayl(2)
+                sizeSet = True
                 Select Case arrayl(3)
                     Case "Even"
                         SerialPort.Parity = Parity.Even
@@ -90,6 +92,7 @@ Module Module1
                 End Select
 
             Catch
+                If Not sizeSet Then Throw
             End Try
             SerialPort.DtrEnable = True
             SerialPort.RtsEnable = True
@@ -216,7 +219,7 @@ Module Module1
     Public Sub regis()
         Try
             Dim key As Microsoft.Win32.RegistryKey
-            key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\brilaVik\brilaVik SMS Server\", True)
+            key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\brilaVik\brilaVik SMS Server\")
             Try
                 ' Only a stored 1 selects CDMA. A missing key or any other value keeps GSM mode 0.
                 If key.GetValue("SMSMode") = 1 Then SMSMode = 1
