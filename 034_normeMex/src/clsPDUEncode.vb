@@ -118,6 +118,12 @@ Public Class clsPDUEncode
                 ' Encode7Bit overwrites Length with the septet count, which becomes the user data
                 ' length. For UCS2 the user data length is the octet count, which is Length*2.
                 coded = Encode7Bit(Message, Length)
+                ' Escaped characters take two septets, so characters are dropped from the end
+                ' until the user data fits in 160 septets.
+                Do While Length > 160
+                    Message = Mid(Message, 1, Len(Message) - 1)
+                    coded = Encode7Bit(Message, Length)
+                Loop
 
                 strTemp = strTemp & ASCIIHex(Length)
 
