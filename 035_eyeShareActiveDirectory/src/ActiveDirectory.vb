@@ -36,23 +36,24 @@ Public Class ActiveDirectory
             End If
 
 
-            Dim entry As New System.DirectoryServices.DirectoryEntry("LDAP://" & server & DomainPath, username, pwd, AuthenticationTypes.Secure)
+            Using entry As New System.DirectoryServices.DirectoryEntry("LDAP://" & server & DomainPath, username, pwd, AuthenticationTypes.Secure)
 
-            ' Loading the entry's properties forces a bind with the given credentials, so a wrong
-            ' password throws here, before any search runs (Mono's DirectoryEntry has no NativeObject).
-            entry.RefreshCache()
+                ' Loading the entry's properties forces a bind with the given credentials, so a wrong
+                ' password throws here, before any search runs (Mono's DirectoryEntry has no NativeObject).
+                entry.RefreshCache()
 
-            Dim DirectSearcher As New DirectorySearcher(entry)
+                Dim DirectSearcher As New DirectorySearcher(entry)
 
-            ' The user name is escaped so characters such as * or ( in it cannot widen or break
-            ' the filter.
-            DirectSearcher.Filter = "(SAMAccountName=" & EscapeLdapFilter(username) & ")"
-            DirectSearcher.PropertiesToLoad.Add("cn")
-            Dim searchResult As SearchResult = DirectSearcher.FindOne()
-            If searchResult Is Nothing Then
-                returnString = "False"
-                GoTo failed_to_Authenticated
-            End If
+                ' The user name is escaped so characters such as * or ( in it cannot widen or break
+                ' the filter.
+                DirectSearcher.Filter = "(SAMAccountName=" & EscapeLdapFilter(username) & ")"
+                DirectSearcher.PropertiesToLoad.Add("cn")
+                Dim searchResult As SearchResult = DirectSearcher.FindOne()
+                If searchResult Is Nothing Then
+                    returnString = "False"
+                    GoTo failed_to_Authenticated
+                End If
+            End Using
         Catch Ex As Exception
             ' Inside a Catch, Err.Description holds the exception message. Callers can only tell
             ' success apart by comparing with "True".
@@ -252,6 +253,7 @@ kill:
 
             'Set search depth
             DirectSearcher.SearchScope = SearchScope.OneLevel
+            DirectSearcher.PageSize = 1000
 
             'Set what to retrieve
             DirectSearcher.PropertiesToLoad.Add("sn")
@@ -364,6 +366,7 @@ kill:
     ''' </summary>
     Public Function GetOUUsers(ByVal OUs As List(Of String), ByVal Domain As String, ByVal adminuser As String, ByVal adminpassword As String, Optional ByVal server As String = "", Optional ByVal EmployeeNumberSchemaName As String = "") As List(Of UsersInformation)
         ThreadCounter = 0
+        ThreadKill = False
         Dim Users As New ArrayList
         Dim OUNameAndSubList As New List(Of String)
         Dim UsersInformation_Struct As UsersInformation
@@ -376,6 +379,7 @@ kill:
             ' An empty sub-unit list means GetOUSub failed, so the unit itself is listed instead.
             If OUNameAndSubList.Count > 0 Then  ' Loop throughout all subOU 
                 For x As Integer = 0 To OUNameAndSubList.Count - 1
+                    If ThreadKill = True Then Return UsersInformation_Struct_List
                     UserDistinguishedName = ListUsersInOU(OUNameAndSubList(x), Domain, adminuser, adminpassword, server, EmployeeNumberSchemaName)
                     For i As Integer = 0 To UserDistinguishedName.Count - 1
                         UsersInformation_Struct = UserDistinguishedName(i)
@@ -389,6 +393,7 @@ kill:
                     Next i
                 Next x
             Else 'Loop trhough User in Main OU
+                If ThreadKill = True Then Return UsersInformation_Struct_List
                 UserDistinguishedName = ListUsersInOU(OU, Domain, adminuser, adminpassword, server, EmployeeNumberSchemaName)
                 For i As Integer = 0 To UserDistinguishedName.Count - 1
                     UsersInformation_Struct = UserDistinguishedName(i)
@@ -461,6 +466,11 @@ kill:
             Dim DirectSearcher As New DirectorySearcher(entry)
             ' Results are streamed rather than cached, since each round is read only once.
             DirectSearcher.CacheResults = False
+            Try
+                ' Mono's DirectorySearcher has no Sort and throws; there the server's order stands.
+                DirectSearcher.Sort = New SortOption("uSNCreated", SortDirection.Ascending)
+            Catch ex As NotImplementedException
+            End Try
             DirectSearcher.Filter = "(&(objectClass=group)(uSNCreated>=" + uSNCreated.ToString + "))"
 
             'Search entire tree
@@ -690,6 +700,7 @@ kill:
                     Current_UsersInformation = Nothing
                 Next
 kill:
+                Users_searchResults.Dispose()
             Next
         Catch ex As Exception
 
@@ -703,6 +714,7 @@ kill:
     ''' </summary>
     Public Function GetGroupUsers(ByVal GroupName As List(Of String), ByVal Domain As String, ByVal adminuser As String, ByVal adminpassword As String, Optional ByVal server As String = "", Optional ByVal EmployeeNumberSchemaName As String = "") As List(Of UsersInformation)
         ThreadCounter = 0
+        ThreadKill = False
         Dim Users As New ArrayList
         Dim UsersInformation_Struct As UsersInformation
         Dim UserDistinguishedName As New List(Of UsersInformation)
@@ -723,6 +735,7 @@ kill:
                     If OUNameAndSubList.Count > 0 Then  ' Loop throughout all subOU 
                         For x As Integer = 0 To OUNameAndSubList.Count - 1
                             Try
+                                If ThreadKill = True Then Return UsersInformation_Struct_List
                                 UserDistinguishedName = List_Group_Users(OUNameAndSubList(x), Domain, adminuser, adminpassword, server, EmployeeNumberSchemaName)
                             Catch
 
@@ -746,6 +759,7 @@ kill:
                         Next x
                     Else 'Loop trhough User in Main OU
                         Try
+                            If ThreadKill = True Then Return UsersInformation_Struct_List
                             UserDistinguishedName = List_Group_Users(Group, Domain, adminuser, adminpassword, server, EmployeeNumberSchemaName)
 
                         Catch
