@@ -184,7 +184,7 @@ Module Module1
     ''' </summary>
     Public Sub regis()
         Dim key As RegistryKey
-        key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\eyeShare\eyeShare SMS Server\", True)
+        key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\eyeShare\eyeShare SMS Server\", False)
         Try
             If key.GetValue("MemoryMode") = "1" Then
                 memorymode = 1
@@ -281,6 +281,8 @@ Module Module1
                                 writelog(2, "Sending Evaluation")
                                 EvaluateReceivedText(strBigMessage)
                                 If Signal Then
+                                    pstatus = 3
+                                    strBigMessage = ""
                                     writecom("AT+CSQ")
                                 End If
                                 '' Signal
@@ -674,7 +676,7 @@ Module Module1
                 cntx = Mid(items, SS, 2)
                 Select Case cntx
 
-                    Case "E0", "E1", "E2", "E3", "E4", "E5", "E6", "E7", "E8", "E9", "EB", "EC", "EE", "F0", "F1", "F2", "F3", "F4", "F5", "F6", "F7", "F8", "F9", "FA", "ED", "EF"
+                    Case "E0", "E1", "E2", "E3", "E4", "E5", "E6", "E7", "E8", "E9", "EA", "EB", "EC", "EE", "F0", "F1", "F2", "F3", "F4", "F5", "F6", "F7", "F8", "F9", "FA", "ED", "EF"
                         i = 1
                         Exit For
                 End Select
@@ -737,6 +739,8 @@ Module Module1
                         rx = "ם"
                     Case "EF"
                         rx = "ן"
+                    Case "EA"
+                        rx = "ך"
 
                     Case Else
                         rx = Chr("&H" & Mid(items, SS, 2))
