@@ -105,7 +105,7 @@ Public Class TBL_EventLog
             If (Me._Date.Equals(value) = false) Then
                 Me.SendPropertyChanging
                 Me._Date = value
-                Me.SendPropertyChanged("[Date]")
+                Me.SendPropertyChanged("Date")
             End If
         End Set
     End Property
