@@ -78,14 +78,14 @@ Module PublicModule
     End Sub
 
     ''' <summary>
-    ''' Any failure, such as an absent registry key, leaves InstallationPath as it was.
+    ''' An absent registry key falls back to the default folder; any other failure leaves InstallationPath as it was.
     ''' </summary>
     Public Sub GetInstallationPath()
         Try
             'Test if InstallationPath is specified in the registry,If -It is- then link it.
             Dim regKey As RegistryKey
-            regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\eyeShare", True)
-            InstallationPath = regKey.GetValue("InstallationPath")
+            regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\eyeShare", False)
+            If regKey IsNot Nothing Then InstallationPath = regKey.GetValue("InstallationPath")
             ' In VB a missing value (Nothing) compares equal to "", so both cases fall back to the
             ' default folder.
             If InstallationPath = "" Then
@@ -118,7 +118,10 @@ Module PublicModule
                 ReadData += "HistoryRecords = 100" & vbCrLf
                 ReadData += "AcceptPopUP = 1" & vbCrLf
                 ReadData += "DeclinePopUP = 1" & vbCrLf
-                IO.File.AppendAllText(ConfFilePath, ReadData)
+                Try
+                    IO.File.AppendAllText(ConfFilePath, ReadData)
+                Catch
+                End Try
                 popup = 1
                 soundalert = 1
                 alertfile = Path.Combine(InstallationPath, "alarm.wav")
