@@ -73,11 +73,12 @@ Public Class Settings
 
         Try
             ' Deleting first makes the append write a fresh file instead of adding to the old one.
-            ' The shared values above are already set even if this write fails, since errors here
-            ' are ignored.
+            ' The shared values above are already set even if this write fails; a failed write
+            ' is reported to the user.
             IO.File.Delete(ConfFilePath)
             IO.File.AppendAllText(ConfFilePath, settingsStr)
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Settings", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Me.Close()
