@@ -84,10 +84,13 @@ Public Class Service
             Else
                 Dim data = New InitData()
                 data.SetDictionary(MSGReceived)
-                BrilaVik_MSGTOSND = Server.Init(data)
-                writelog(2, "Channel closing...")
-                Server.Close()
-                writelog(2, "Channel closed")
+                Try
+                    BrilaVik_MSGTOSND = Server.Init(data)
+                Finally
+                    writelog(2, "Channel closing...")
+                    Server.Close()
+                    writelog(2, "Channel closed")
+                End Try
             End If
         Catch
             writelog(1, "Unable to communicate with brilaVik server " & Err.Description)
@@ -178,6 +181,9 @@ Public Class Service
         If LCase(Mid(ci.DateTimeFormat.ShortDatePattern.ToString(), 1, 1)) = "d" Then
             Return "dd/MM/yyyy"
         End If
+        If LCase(Mid(ci.DateTimeFormat.ShortDatePattern.ToString(), 1, 1)) = "y" Then
+            Return "yyyy/MM/dd"
+        End If
         Return Nothing
     End Function
     Public Sub GetInstallationPath()
@@ -185,6 +191,7 @@ Public Class Service
             Dim MyRegKey As Microsoft.Win32.RegistryKey
             MyRegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\brilaVik", True)
             InstallationPath = MyRegKey.GetValue("InstallationPath") + "\brilaVik Web Service\"
+            MyRegKey.Close()
         Catch
         End Try
     End Sub
