@@ -35,6 +35,7 @@ Public Module Engine
                     ' message goes back on the queue.
                     If s <> "ok" Then
                         IncomingMessageQueue.Enqueue(serverMessage)
+                        Exit While
                     End If
                 End While
             End If
@@ -75,6 +76,7 @@ Public Module Engine
                     End Try
                     If s <> "ok" Then
                         SendServerAcknowledgeMessageQueue.Enqueue(NewMessage)
+                        Exit While
                     End If
                 End If
             End While
