@@ -70,9 +70,11 @@ Public Class SetPassword
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch
-            ' On failure only a warning is logged, DialogResult stays unset and the dialog stays
-            ' open for another try.
+            ' On failure a warning is logged and shown, DialogResult stays unset and the dialog
+            ' stays open for another try.
             writelog(LogType.Warning, "Unable to save new password " & Err.Description)
+            Notification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save new password", _
+                                  Notification.DialogModeEnum.ShowDialog, Me.ParentForm)
         End Try
     End Sub
 
