@@ -651,6 +651,7 @@ Public Class Duties
 
                 ' OK is returned only when every step ran. Any exception is logged and the dialog
                 ' stays open.
+                closedb(MyConnection)
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
