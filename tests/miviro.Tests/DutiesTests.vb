@@ -58,4 +58,36 @@ Public Class DutiesTests
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Duty WHERE Dname = @p0", name)))
     End Sub
 
+    <Fact>
+    Public Sub ASupervisorRemovedButKeptForHisShiftsIsDemoted()
+        LoggedIn.AsUser()
+        Dim name = Unique("duty")
+        Dim screen = Open(Of DutiesControl)("ResourcesTree", "Duties")
+        WithDialog(Fill(name, ActiveSite()), Sub() Click(screen, "Newbtn"))
+        Dim number = CInt(ReadBack("SELECT Dnumber FROM Duty WHERE Dname = @p0", name))
+        Dim login = Unique("sup")
+        Dim user = CInt(ReadBack("INSERT INTO accounts (uname, fname, lname, role, deleted) VALUES (@p0, 'Sam', 'Berg', 2, 0); SELECT SCOPE_IDENTITY()", login))
+        ReadBack("INSERT INTO Duty_Users (DutyId, UserId, PermissionId, Deleted) VALUES (@p0, @p1, 1, 0)", number, user)
+        ReadBack("INSERT INTO DutyDetails (DutyId, UserId, StartTime, EndTime) VALUES (@p0, @p1, @p2, @p3)", number, user, Now.AddDays(1), Now.AddDays(1).AddHours(8))
+
+        ' The question on his future shifts is answered Cancel: they stay, and so does he, as a plain member.
+        Dim keep As New Timer With {.Interval = 100}
+        AddHandler keep.Tick, Sub()
+                                  For Each shown In Application.OpenForms.OfType(Of Notification)().Where(Function(n) n.Visible).ToList()
+                                      shown.CancelButton.PerformClick()
+                                  Next
+                              End Sub
+        Using d As New Duties(number, True)
+            d.Show()
+            d.ListBox2.SelectedItem = login & " - Sam Berg"
+            d.Button2.PerformClick()
+            keep.Start()
+            d.OKBtn.PerformClick()
+            keep.Stop()
+        End Using
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Duty_Users WHERE DutyId = @p0 AND UserId = @p1 AND PermissionId = 2 AND Deleted = 0", number, user)))
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM DutyDetails WHERE DutyId = @p0 AND UserId = @p1", number, user)))
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Duty_Users WHERE DutyId = @p0 AND UserId = 1 AND PermissionId = 1 AND Deleted = 0", number)))
+    End Sub
+
 End Class
