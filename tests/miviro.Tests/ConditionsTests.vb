@@ -47,4 +47,39 @@ Public Class ConditionsTests
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Conditions WHERE Name = @p0", name)))
     End Sub
 
+    <Fact>
+    Public Sub AMessageFieldIsMatchedByARegexPattern()
+        LoggedIn.AsUser()
+        Dim name = Unique("cond")
+        Dim screen = Open(Of ConditionsControl)("StudioTree", "Conditions")
+        Assert.Empty(WithDialog(Of Conditions)(Sub(d)
+                                                   d.TextBox1.Text = name
+                                                   d.ObjectTypeCB.Text = "Subject"
+                                                   d.ComboBox2.Text = "Regex"
+                                                   d.ValuesCB.Text = "^disk .* full$"
+                                                   d.AddBtn.PerformClick()
+                                                   d.OKBtn.PerformClick()
+                                                   If d.Visible Then d.CancelBtn.PerformClick()
+                                               End Sub, Sub() Click(screen, "Newbtn")))
+        Dim number = CInt(ReadBack("SELECT Number FROM Conditions WHERE Name = @p0", name))
+        Assert.Equal("^disk .* full$", ReadBack("SELECT Value FROM Conditions_Array WHERE CCNumber = @p0 AND Operator = 9", number))
+    End Sub
+
+    <Fact>
+    Public Sub AConditionThatAnotherTestsIsDeletedWithThatTest()
+        LoggedIn.AsUser()
+        Dim first = Unique("cond"), second = Unique("cond")
+        Dim screen = Open(Of ConditionsControl)("StudioTree", "Conditions")
+        WithDialog(Fill(first, Nothing), Sub() Click(screen, "Newbtn"))
+        WithDialog(Fill(second, first), Sub() Click(screen, "Newbtn"))
+        Dim firstNumber = CInt(ReadBack("SELECT Number FROM Conditions WHERE Name = @p0", first))
+        SelectRow(screen, firstNumber)
+        WithDialog(Of DeleteList)(Sub(d)
+                                      d.ModifyCollection(firstNumber)
+                                      d.OKBtn.PerformClick()
+                                  End Sub, Sub() Click(screen, "DeleteBtn"))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Conditions WHERE Number = @p0", firstNumber)))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Conditions_Array WHERE Object = @p0 AND Type = 11", firstNumber)))
+    End Sub
+
 End Class
