@@ -24,4 +24,27 @@ Public Class DashboardSettingsTests
         ReadBack("UPDATE TBL_TableColumns SET DisplayName = 'Event' WHERE UserNumber = 1 AND DBField = 'Theevent'")
     End Sub
 
+    <Fact>
+    Public Sub AUserWithTwentyColumnsGetsNoMore()
+        LoggedIn.AsUser()
+        Dim user = CInt(ReadBack("INSERT INTO accounts (uname, fname, lname, role, deleted) VALUES (@p0, 'Cy', 'Moss', 2, 0); SELECT SCOPE_IDENTITY()", Unique("cy")))
+        For i = 1 To 20
+            ReadBack("INSERT INTO TBL_TableColumns (UserNumber, DisplayName, Position, Size, Hidden, Filter, DBField, Sort, CustomFieldRecordNumber) VALUES (@p0, @p1, @p2, 120, 0, 1, @p1, 1, 0)", user, "Col" & i, i + 2)
+        Next
+        Dim screen = Open(Of AccountsControl)("ResourcesTree", "Users")
+        SelectRow(screen, user)
+        Dim rows As Integer
+        WithDialog(Of Dashboard_settings)(Sub(d)
+                                              WithDialog(Of DashboardColumnAdd)(Sub(a)
+                                                                                    a.NameTxt.Text = "Where"
+                                                                                    a.ParameterCmb.Text = "Site"
+                                                                                    a.OKBtn.PerformClick()
+                                                                                End Sub, Sub() d.Addbtn.PerformClick())
+                                              rows = d.GridControl1.RowCount
+                                              d.CancelBtn.PerformClick()
+                                          End Sub,
+                                          Sub() screen.SingleRowMenuItems.OfType(Of ToolStripMenuItem)().Single(Function(m) m.Text = "Dashboard settings").PerformClick())
+        Assert.Equal(20, rows)
+    End Sub
+
 End Class
