@@ -142,7 +142,7 @@ Public Class Objects
                 ' Data must also be unique within the type. The message names the record that
                 ' already holds it.
                 cmd = New SqlCommand("SELECT * FROM objects where tobject  =  @tobject and otype  =  " & ObjectType, myConnection)
-                cmd.Parameters.AddWithValue("@tobject", TextBox1.Text)
+                cmd.Parameters.AddWithValue("@tobject", Trim(TextBox1.Text))
                 myReader = cmd.ExecuteReader
                 While myReader.Read
                     If myReader(0) <> ObjectNumbr Then
