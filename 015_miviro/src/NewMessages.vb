@@ -143,26 +143,30 @@ Public Class NewMessages
         Dim conn As New SqlConnection(connectionstring)
         Dim enableObject As Boolean = False
         ObjectCb.Text = ""
-        Dim sdr As SqlDataReader
+        Dim sdr As SqlDataReader = Nothing
 
-        If opendb(conn) = 1 Then
-            mycom = New SqlCommand("select Ugnumber, ugname from Users_Groups ", conn)
-            sdr = mycom.ExecuteReader
-            Do While sdr.Read
+        Try
+            If opendb(conn) = 1 Then
+                mycom = New SqlCommand("select Ugnumber, ugname from Users_Groups ", conn)
+                sdr = mycom.ExecuteReader
+                Do While sdr.Read
 
-                groups.Add(sdr("Ugnumber"), sdr("ugname"))
-                ObjectCb.Items.Add(sdr("ugname"))
-                enableObject = True
-            Loop
-            sdr.Close()
+                    groups.Add(sdr("Ugnumber"), sdr("ugname"))
+                    ObjectCb.Items.Add(sdr("ugname"))
+                    enableObject = True
+                Loop
+                sdr.Close()
 
-            If ObjectCb.Items.Count > 0 Then ObjectCb.SelectedIndex = 0
+                If ObjectCb.Items.Count > 0 Then ObjectCb.SelectedIndex = 0
 
-        End If
-        sdr = Nothing
-        mycom = Nothing
-        closedb(conn)
-        conn = Nothing
+            End If
+        Finally
+            If sdr IsNot Nothing Then sdr.Close()
+            sdr = Nothing
+            mycom = Nothing
+            closedb(conn)
+            conn = Nothing
+        End Try
 
         If enableObject = False Then
             ObjectCb.Enabled = False
@@ -333,29 +337,33 @@ Public Class NewMessages
         TemplateCb.Clear()
         Dim mycom As SqlCommand, str As String
         Dim conn As New SqlConnection(connectionstring)
-        Dim sdr As SqlDataReader
+        Dim sdr As SqlDataReader = Nothing
         Dim val_list As New Infragistics.Win.ValueListItem
 
-        If opendb(conn) = 1 Then
-            mycom = New SqlCommand("select TNumber , Tname from templates", conn)
-            sdr = mycom.ExecuteReader
-            Do While sdr.Read
+        Try
+            If opendb(conn) = 1 Then
+                mycom = New SqlCommand("select TNumber , Tname from templates", conn)
+                sdr = mycom.ExecuteReader
+                Do While sdr.Read
 
-                val_list = New Infragistics.Win.ValueListItem
-                val_list.DataValue = sdr("Tname")
-                val_list.DisplayText = sdr("Tname")
-                val_list.Tag = sdr("TNumber")
+                    val_list = New Infragistics.Win.ValueListItem
+                    val_list.DataValue = sdr("Tname")
+                    val_list.DisplayText = sdr("Tname")
+                    val_list.Tag = sdr("TNumber")
 
-                TemplateCb.Items.Add(val_list)
+                    TemplateCb.Items.Add(val_list)
 
-            Loop
-            sdr.Close()
+                Loop
+                sdr.Close()
 
-        End If
-        sdr = Nothing
-        mycom = Nothing
-        closedb(conn)
-        conn = Nothing
+            End If
+        Finally
+            If sdr IsNot Nothing Then sdr.Close()
+            sdr = Nothing
+            mycom = Nothing
+            closedb(conn)
+            conn = Nothing
+        End Try
 
     End Sub
 
