@@ -69,6 +69,8 @@ Public Class StatusMessage
             Me.Close()
         Catch
             writelog(2, "Unable to save status message " & Err.Description)
+            Dim SaveError As New Notification
+            SaveError.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save status message", Notification.DialogModeEnum.ShowDialog, Me)
         End Try
         lcmd = Nothing
         closedb(lconnection)
