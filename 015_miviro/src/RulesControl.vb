@@ -245,6 +245,7 @@ Public Class RulesControl
                 Itemtosearch.Ronumber = GetInfo.GetRuleOrderLastNumber() + 1
                 DataCntx.SubmitChanges()
                 ReloadData("")
+                Return index
             End Using
         Catch
             ReloadData("")
