@@ -242,6 +242,7 @@ Public Class ProblemsControl
             ReloadIncidents()
             ReloadData("")
         End If
+        newEventFrm.Dispose()
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -421,6 +422,7 @@ Public Class ProblemsControl
                 ReloadData("")
                 DashboardForm.ReloadDashboardData()
             End If
+            problemEventForm.Dispose()
 
         Catch
             ReloadData("")
@@ -439,6 +441,7 @@ Public Class ProblemsControl
             ' row is selected.
             Dim incidentmanagement As New miviro.IncidentManagemenet(row(0).GetCellData("Number"), row(0).GetCellData("Object_Type"), row(0).GetCellData("Severity"), 0, 0, "")
             incidentmanagement.ShowDialog(Me.ParentForm)
+            incidentmanagement.Dispose()
 
 
         Catch
