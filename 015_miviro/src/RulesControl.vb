@@ -174,6 +174,7 @@ Public Class RulesControl
 
 
         End If
+        R.Dispose()
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -230,6 +231,7 @@ Public Class RulesControl
                     Row.InvalidateRow()
                 Next
             End If
+            R.Dispose()
         Catch
             ReloadData("")
             Public_Subs.writelog(2, "Rule update error " & Err.Description)
