@@ -204,6 +204,7 @@ Partial Public Class SchedulesControl
             If ASchedulerForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 ReloadData("")
             End If
+            ASchedulerForm.Dispose()
         Finally
             tmrMain.Enabled = True
         End Try
@@ -272,6 +273,7 @@ Partial Public Class SchedulesControl
                     arow.InvalidateRow()
                 Next
             End If
+            SchedulerForm.Dispose()
         Catch
             ReloadData("")
             Public_Subs.writelog(2, "Schedule update error " & Err.Description)
