@@ -105,6 +105,7 @@ Public Class VBNETCodesControl
         If CodeDlg.ShowDialog(Me) = DialogResult.OK Then
             ReloadData("")
         End If
+        CodeDlg.Dispose()
     End Sub
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
@@ -194,6 +195,7 @@ Public Class VBNETCodesControl
                     Row.InvalidateRow()
                 Next
             End If
+            VBCodeUpdateDlg.Dispose()
         Catch
             ReloadData("")
             writelog(2, "VBnet update error " & Err.Description)
