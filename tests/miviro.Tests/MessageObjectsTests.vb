@@ -23,6 +23,8 @@ Public Class MessageObjectsTests
         Dim number = CInt(ReadBack("SELECT Onumber FROM Objects WHERE Tname = @p0 AND Otype = 1", name))
         Assert.Equal(name & "@host", ReadBack("SELECT Tobject FROM Objects WHERE Onumber = @p0", number))
 
+        ' the edit keeps what the dialog doesn't show, such as the object's Enabled flag
+        ReadBack("UPDATE Objects SET Enabled = 1 WHERE Onumber = @p0", number)
         SelectRow(screen, number)
         WithDialog(Of Objects)(Sub(d)
                                    Assert.Equal(name & "@host", d.TextBox1.Text)
@@ -30,6 +32,7 @@ Public Class MessageObjectsTests
                                    d.OKBtn.PerformClick()
                                End Sub, Sub() Click(screen, "EditBtn"))
         Assert.Equal(name & "@other", ReadBack("SELECT Tobject FROM Objects WHERE Onumber = @p0", number))
+        Assert.Equal(1, CInt(ReadBack("SELECT Enabled FROM Objects WHERE Onumber = @p0", number)))
 
         ' A second object that a condition tests stays when both are deleted.
         WithDialog(Fill(kept, kept & "@host"), Sub() Click(screen, "Newbtn"))
@@ -52,6 +55,9 @@ Public Class MessageObjectsTests
         WithDialog(Fill(name, name & "@host"), Sub() Click(screen, "Newbtn"))
         Assert.Equal({"Object name already exists"}, WithDialog(Fill(name, "other"), Sub() Click(screen, "Newbtn")))
         Assert.Equal({"Object data already exists under " & name}, WithDialog(Fill(Unique("src"), name & "@host"), Sub() Click(screen, "Newbtn")))
+        ' both are stored trimmed, so a leading space makes no new name or data
+        Assert.Equal({"Object name already exists"}, WithDialog(Fill(" " & name, "other"), Sub() Click(screen, "Newbtn")))
+        Assert.Equal({"Object data already exists under " & name}, WithDialog(Fill(Unique("src"), " " & name & "@host"), Sub() Click(screen, "Newbtn")))
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Objects WHERE Tobject = @p0", name & "@host")))
     End Sub
 
