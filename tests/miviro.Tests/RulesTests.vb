@@ -36,10 +36,13 @@ Public Class RulesTests
         WithDialog(Of Rules)(Sub(d)
                                  Assert.Equal(name, d.TextBox1.Text)
                                  Assert.Equal(condition, d.GridControl1.Item(1, 2).CellValue)
+                                 ' a new condition begun from the rule and cancelled: the rule is still the one edited
+                                 WithDialog(Of Conditions)(Sub(c) c.CancelBtn.PerformClick(), Sub() d.NewCondition())
                                  d.TextBox2.Text = "edited"
                                  d.OKBtn.PerformClick()
                              End Sub, Sub() Click(screen, "EditBtn"))
         Assert.Equal("edited", ReadBack("SELECT Rdescp FROM Rules WHERE Rnumber = @p0", rule))
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Rules WHERE Rname = @p0", name)))
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Rulesc WHERE Rnumber = @p0", rule)))
 
         ' Copy: a new rule after the last in the run order.
