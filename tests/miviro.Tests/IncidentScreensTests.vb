@@ -60,13 +60,25 @@ Public Class IncidentScreensTests
                 Assert.Equal(member, CInt(ReadBack("SELECT Incident_Number FROM TBL_Problems_Array WHERE pnumber = @p0", problem)))
 
                 Assert.Equal(1, Search(screen, name))
+                ' another problem of the same classification: its name is not taken, its classification not changed
+                Dim other = Unique("problem")
+                Dim otherIncident = NewIncident(other, objectType:=10)
+                ReadBack("UPDATE Incidents SET Object_Name = @p0, Class_Name = 'Storage', IsProblem = @p1 WHERE Number = @p2", other,
+                         CInt(ReadBack("INSERT INTO TBL_Problems (Name, Description) VALUES (@p0, 'Storage'); SELECT SCOPE_IDENTITY()", other)), otherIncident)
                 SelectRow(screen, incident)
-                WithDialog(Of Problems)(Sub(d)
-                                            Assert.Equal(1, d.GridControl1.RowCount)
-                                            d.TextBox3.Text = "storage lost"
-                                            d.OKBtn.PerformClick()
-                                        End Sub, Sub() Click(screen, "EditBtn"))
+                messages = WithDialog(Of Problems)(Sub(d)
+                                                       Assert.Equal(1, d.GridControl1.RowCount)
+                                                       d.TextBox1.Text = other
+                                                       d.OKBtn.PerformClick()
+                                                       d.TextBox1.Text = name
+                                                       d.TextBox2.Text = "Disks"
+                                                       d.TextBox3.Text = "storage lost"
+                                                       d.OKBtn.PerformClick()
+                                                   End Sub, Sub() Click(screen, "EditBtn"))
+                Assert.Equal({"Problem name already exists"}, messages)
                 Assert.Equal("storage lost", ReadBack("SELECT CriticalMessage FROM TBL_Problems WHERE pnumber = @p0", problem))
+                Assert.Equal("Disks", ReadBack("SELECT Class_Name FROM Incidents WHERE Number = @p0", incident))
+                Assert.Equal("Storage", ReadBack("SELECT Class_Name FROM Incidents WHERE Number = @p0", otherIncident))
 
                 Dim used = Workflow("IncidentNumber", incident)
                 Dim remark = ""
