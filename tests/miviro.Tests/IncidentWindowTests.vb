@@ -134,10 +134,16 @@ Public Class IncidentWindowTests
         Dim login = Unique("bo").Replace(" ", "")
         ReadBack("INSERT INTO accounts (uname, fname, lname, role, deleted, email) VALUES (@p0, 'Bo', 'Lind', 2, 0, 'bo@example.org')", login)
         Dim body = "the backup ran late " & Guid.NewGuid().ToString("N")
+        ReadBack("INSERT INTO templates (Tname) VALUES (@p0)", Unique("tmpl"))
         DashboardForm = New DashboardPage
         Try
             DashboardForm.Show()
             Dim messages = WithDialog(Of NewMessages)(Sub(d)
+                                                          ' Template picked again after Custom has its list back
+                                                          d.TemplateRb.Checked = True
+                                                          d.CustomRb.Checked = True
+                                                          d.TemplateRb.Checked = True
+                                                          Assert.NotEqual("", d.TemplateCb.Text)
                                                           d.CustomRb.Checked = True
                                                           d.ObjectCb.Text = "Bo Lind (" & login & ")"
                                                           d.CommunicationCb.Text = "brilaVik IM"
