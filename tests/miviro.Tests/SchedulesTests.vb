@@ -27,6 +27,16 @@ Public Class SchedulesTests
         Assert.Equal(plan, CInt(ReadBack("SELECT PNumber FROM SchedulePlans WHERE Number = @p0", number)))
         Assert.Equal(1, CInt(ReadBack("SELECT PerformType FROM SchedulePlans WHERE Number = @p0", number)))
 
+        ' an edit keeps the schedule's log category
+        Dim category = Unique("cat")
+        Dim id = CInt(ReadBack("INSERT INTO TBL_LogsCategories (Name, KeyPath) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", category, "Active Logs\" & category))
+        GetInfo.Load_LogsCategories()
+        Public_Subs.ActiveLogsTree.Nodes("Active Logs").Nodes.Add("Active Logs\" & category, category)
+        ReadBack("INSERT INTO TBL_ScheduleCategories_Relation (ScheduleNumber, CategoryID) VALUES (@p0, @p1)", number, id)
+        ReloadAndSelect(screen, number)
+        Assert.Empty(WithDialog(Fill(name, workflow), Sub() Click(screen, "EditBtn")))
+        Assert.Equal(id, CInt(ReadBack("SELECT CategoryID FROM TBL_ScheduleCategories_Relation WHERE ScheduleNumber = @p0", number)))
+
         ReloadAndSelect(screen, number)
         Handle(screen, "HandleRunScheduler")
         Assert.Equal(1, CInt(ReadBack("SELECT WorkFlowState FROM SchedulerView WHERE Number = @p0", number)))
