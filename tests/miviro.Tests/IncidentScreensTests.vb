@@ -98,6 +98,29 @@ Public Class IncidentScreensTests
     End Sub
 
     <Fact>
+    Public Sub ProblemsDeletedTogetherTakeTheirConditionLinesAlong()
+        WithDashboard(
+            Sub()
+                Dim problems As New List(Of Integer), incidents As New List(Of Integer)
+                For Each name In {Unique("problem"), Unique("problem")}
+                    problems.Add(CInt(ReadBack("INSERT INTO TBL_Problems (Name, Description) VALUES (@p0, 'Storage'); SELECT SCOPE_IDENTITY()", name)))
+                    incidents.Add(NewIncident(name, objectType:=10))
+                    ReadBack("UPDATE Incidents SET Object_Name = @p0, IsProblem = @p1 WHERE Number = @p2", name, problems.Last, incidents.Last)
+                    ReadBack("INSERT INTO Conditions_Array (CCNumber, Type, Object, Operator, Value) VALUES (@p0, 10, @p1, 1, '')", CInt(ReadBack("INSERT INTO Conditions (Name, Type) VALUES (@p0, 0); SELECT SCOPE_IDENTITY()", Unique("cond"))), problems.Last)
+                Next
+                Dim screen = Open(Of ProblemsControl)("IncidentManagementTree", "Problems")
+                ReloadAndSelect(screen, incidents.ToArray())
+                ' both are referenced, so both come unticked: the user ticks both
+                WithDialog(Of DeleteList)(Sub(d)
+                                              problems.ForEach(AddressOf d.ModifyCollection)
+                                              d.OKBtn.PerformClick()
+                                          End Sub, Sub() Click(screen, "DeleteBtn"))
+                Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_Problems WHERE pnumber IN (@p0, @p1)", problems(0), problems(1))))
+                Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Conditions_Array WHERE Type = 10 AND Object IN (@p0, @p1)", problems(0), problems(1))))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AServiceIsAddedEditedFoundAndDeletedUnlessAnIncidentWatchesIt()
         WithDashboard(
             Sub()
