@@ -229,7 +229,7 @@ Public Class Problems
                     End If
                     DBReader.Close()
                     ExecuteSQLStmt("update TBL_Problems set Name = '" & cont(Trim(TextBox1.Text)) & "' where pnumber = " & ProblemNumber)
-                    ExecuteSQLStmt("update incidents set object_name = '" & cont(Trim(TextBox1.Text)) & "' where object_name = '" & cont(original_problem_name) & "' and isproblem > 0 and object_type = 10")
+                    ExecuteSQLStmt("update incidents set object_name = '" & cont(Trim(TextBox1.Text)) & "' where object_name = '" & cont(original_problem_name) & "' and isproblem = " & ProblemNumber & " and object_type = 10")
                     ExecuteSQLStmt("update TBL_Problems set Description = '" & cont(Trim(TextBox2.Text)) & "' where pnumber = " & ProblemNumber)
                     ExecuteSQLStmt("update incidents set class_name = '" & cont(Trim(TextBox2.Text)) & "' where class_name = '" & cont(original_class_name) & "' and isproblem = " & ProblemNumber & " and object_type = 10")
                     ExecuteSQLStmt("update TBL_Problems set CriticalMessage = '" & cont(TextBox3.Text) & "' where pnumber = " & ProblemNumber)
