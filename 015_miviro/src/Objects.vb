@@ -186,7 +186,7 @@ Public Class Objects
                 If ObjectType = 1 Then
                     LoadSources(ParentForm)
                 End If
-                NewObjectName = TextBox4.Text
+                NewObjectName = Trim(TextBox4.Text)
 
                 ' CancelBtn returns Cancel, so the caller can tell a save from a cancel.
                 Me.DialogResult = System.Windows.Forms.DialogResult.OK
