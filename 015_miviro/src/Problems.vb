@@ -257,7 +257,7 @@ Public Class Problems
             Command = Nothing
             closedb(DBConnection)
             DBConnection = Nothing
-            NewObjectName = TextBox1.Text
+            NewObjectName = Trim(TextBox1.Text)
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
 
