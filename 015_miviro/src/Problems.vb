@@ -56,6 +56,7 @@ Public Class Problems
                     DBReader.Close()
                 Catch
                     writelog(2, "Unable to open hosts problem for updates " & Err.Description)
+                    OKBtn.Enabled = False
                 End Try
             End If
         End If
