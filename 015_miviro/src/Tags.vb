@@ -204,6 +204,7 @@ Public Class Tags
 
         Catch ex As Exception
             writelog(2, "Unable to load conditions list table " & Err.Description)
+            OKBtn.Enabled = False
         End Try
 
     End Sub
