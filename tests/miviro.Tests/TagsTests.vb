@@ -37,6 +37,11 @@ Public Class TagsTests
                      TestedAndSaved(number, "maybe"))
         Assert.Equal("maybe", ReadBack("SELECT TestMessage FROM parameters WHERE pnumber = @p0", number))
 
+        ' a state key in other letter case is the state too
+        ReadBack("UPDATE parameters SET template = @p0 WHERE pnumber = @p1", Code.Replace("""state""", """State"""), number)
+        Assert.Equal({"eventname = web01" & vbCrLf & "classification = disk" & vbCrLf & "State = up" & vbCrLf}, TestedAndSaved(number, "up"))
+        Assert.Equal(0, CInt(ReadBack("SELECT Status FROM parameters WHERE pnumber = @p0", number)))
+
         ' code that does not compile: its error is shown by the test, and the tag is stored disabled
         ExecuteSQLStmt("UPDATE parameters SET template = 'public class Tag {' WHERE pnumber = " & number)
         Dim shown = TestedAndSaved(number, "up")
