@@ -32,6 +32,11 @@ Public Class SettingsTests
         settings.CheckBox22.Checked = True
         settings.TextBox17.Text = "0"
         Assert.Equal({"Synchronize users period equals to 0"}, Notifications.Answered(AddressOf settings.SaveBtn.PerformClick))
+
+        ' an uptime that is no number is refused
+        settings.CheckBox22.Checked = False
+        settings.UpTimeCmb.SelectedIndex = -1
+        Assert.Equal({"Uptime value must be a number"}, Notifications.Answered(AddressOf settings.SaveBtn.PerformClick))
     End Sub
 
     <Fact>
