@@ -44,6 +44,11 @@ Public Class ActiveDirectoryTests
             settings.UltraComboEditor1.SelectedIndex = settings.UltraComboEditor1.FindStringExact("OU=Sales,DC=example,DC=local")
             settings.AddBtn.PerformClick()
             Assert.Equal({"OU=Sales,DC=example,DC=local"}, settings.ListBox2.Items.Cast(Of String)())
+            ' Remove with no unit selected removes nothing and offers nothing new
+            settings.ListBox2.SelectedIndex = -1
+            settings.RemoveBtn.PerformClick()
+            Assert.Equal({"OU=Sales,DC=example,DC=local"}, settings.ListBox2.Items.Cast(Of String)())
+            Assert.Equal(2, settings.UltraComboEditor1.Items.Count)
             shown.Clear()
             settings.SyncBtn.PerformClick()
             Assert.Equal("Do you want to synchronize users now?", shown.First())
