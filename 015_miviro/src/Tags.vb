@@ -611,6 +611,7 @@ Public Class Tags
                 pvaluewarning = ""
             Catch ex As Exception
                 writelog(2, "Unable to save tag " & Err.Description)
+                UserNotification.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save tag", Notification.DialogModeEnum.ShowDialog, Me)
             End Try
         End If
         reader3 = Nothing
