@@ -74,6 +74,7 @@ Public Class ClassificationsControl
             eyeShare.Classes.Public_Subs.ReloadIncidents()
             ReloadData("")
         End If
+        NewClassification.Dispose()
     End Sub
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
@@ -206,6 +207,7 @@ Public Class ClassificationsControl
                     DataRow.InvalidateRow()
                 Next
             End If
+            NewClassification.Dispose()
             Server.ReloadClassifications(Me.ParentForm)
             Server.ReloadIncidents(Me.ParentForm)
             eyeShare.Classes.Public_Subs.ReloadIncidents()
