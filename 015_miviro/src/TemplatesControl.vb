@@ -101,6 +101,7 @@ Public Class TemplatesControl
         If myform.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ReloadData("")
         End If
+        myform.Dispose()
     End Sub
 
     ''' <summary>
@@ -185,6 +186,7 @@ Public Class TemplatesControl
                     r.InvalidateRow()
                 Next
             End If
+            myform.Dispose()
         Catch
             ReloadData("")
             writelog(LogType.errorType, "Template update error " & Err.Description)
