@@ -151,6 +151,7 @@ Public Class TimeFramesControl
         If tf.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ReloadData()
         End If
+        tf.Dispose()
 
     End Sub
 
@@ -345,6 +346,7 @@ Public Class TimeFramesControl
                     row.InvalidateRow()
                 Next
             End If
+            tf.Dispose()
 
         Catch
             ReloadData()
