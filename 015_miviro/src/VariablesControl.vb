@@ -100,6 +100,7 @@ Public Class VariablesControl
             ' after a delete.
             ReloadData("")
         End If
+        VariablesAdd.Dispose()
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -195,6 +196,7 @@ Public Class VariablesControl
                     row.InvalidateRow()
                 Next
             End If
+            VariablesAdd.Dispose()
         Catch
             ReloadData("")
             writelog(Public_Subs.Log_Level.User_Errors, "Variable update error " + Err.Description)
