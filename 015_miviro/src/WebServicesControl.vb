@@ -97,6 +97,7 @@ Public Class WebServicesControl
         If WebServiceDlg.ShowDialog(Me) = DialogResult.OK Then
             ReloadData("")
         End If
+        WebServiceDlg.Dispose()
     End Sub
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
@@ -186,6 +187,7 @@ Public Class WebServicesControl
                     Row.InvalidateRow()
                 Next
             End If
+            WebServiceUpdateDlg.Dispose()
         Catch
             ReloadData("")
             writelog(2, "Web service update error " & Err.Description)
