@@ -374,6 +374,7 @@ Public Class DetailedActiveLogsControl
                             If Not String.IsNullOrEmpty(res) Then
                                 Dim DetailedForm As New DetailedMessage(res)
                                 DetailedForm.ShowDialog(Me)
+                                DetailedForm.Dispose()
                             End If
                         Case 1
                             Dim TableForm As New Table(res, EventNumber, theMyDataRows(0).GetCellData("Remark1"), theMyDataRows(0).GetCellData("Remark1"))
@@ -390,6 +391,7 @@ Public Class DetailedActiveLogsControl
                             System.IO.File.WriteAllBytes(InstallationPath + "Waves\" + WaveName, asBytes)
                             Dim MediaPlayerForm As New MediaPlayer(InstallationPath + "Waves\" + WaveName)
                             MediaPlayerForm.ShowDialog(Me)
+                            MediaPlayerForm.Dispose()
                             System.IO.File.Delete(InstallationPath + "Waves\" + WaveName)
                     End Select
                 Case 10 'email subject
@@ -397,6 +399,7 @@ Public Class DetailedActiveLogsControl
                     If Not String.IsNullOrEmpty(res) Then
                         Dim DetailedForm As New DetailedMessage(res)
                         DetailedForm.ShowDialog(Me)
+                        DetailedForm.Dispose()
                     End If
 
                 Case 11 'body
@@ -404,12 +407,14 @@ Public Class DetailedActiveLogsControl
                     If Not String.IsNullOrEmpty(res) Then
                         Dim DetailedForm As New DetailedMessage(res)
                         DetailedForm.ShowDialog(Me)
+                        DetailedForm.Dispose()
                     End If
                 Case 13 'remark
                     Dim str As String = theMyDataRows(0).GetCellData("Remark1")
                     If Not String.IsNullOrEmpty(str) Then
                         Dim DetailedForm As New DetailedMessage(str)
                         DetailedForm.ShowDialog(Me)
+                        DetailedForm.Dispose()
                     End If
             End Select
         Catch ex As Exception
