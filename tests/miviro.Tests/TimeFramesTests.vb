@@ -50,4 +50,17 @@ Public Class TimeFramesTests
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM TimeFrames WHERE Name = @p0", name)))
     End Sub
 
+    <Fact>
+    Public Sub AValidityOfTodayStartsNoEarlierThanNow()
+        LoggedIn.AsUser()
+        Dim screen = Open(Of TimeFramesControl)("StudioTree", "Time Frames")
+        Dim before = Now
+        WithDialog(Of TimeFrames)(Sub(d)
+                                      d.SVDate.Value = Today
+                                      d.EVDate.Value = Today
+                                      Assert.True(Format(d.SVTime.Value, "HH:mm") >= Format(before, "HH:mm"), Format(d.SVTime.Value, "HH:mm"))
+                                      d.CancelBtn.PerformClick()
+                                  End Sub, Sub() Click(screen, "Newbtn"))
+    End Sub
+
 End Class
