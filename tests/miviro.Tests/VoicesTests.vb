@@ -17,6 +17,7 @@ Public Class VoicesTests
                                                    Application.DoEvents()
                                                End While
                                                d.StopBtn.PerformClick()
+                                               Assert.True(d.LoadBtn.Enabled)
                                                d.PlayBtn.PerformClick()
                                                d.OKBtn.PerformClick()
                                            End Sub, Sub() Click(screen, "Newbtn")))
@@ -39,6 +40,25 @@ Public Class VoicesTests
         Assert.Equal({"Recording name contains invalid characters"}, save("it's"))
         save(name)
         Assert.Equal({"Recording name alrady exists"}, save(name))
+    End Sub
+
+    <Fact>
+    Public Sub EachRecordingStopsByItselfAtThirtyTicks()
+        LoggedIn.AsUser()
+        Dim screen = Open(Of VoicesControl)("WorkflowDesignerTree", "Recordings")
+        WithDialog(Of Voices)(Sub(d)
+                                  d.NameText.Text = Unique("rec")
+                                  d.Timer1.Interval = 10
+                                  For Each take In {1, 2}
+                                      d.StartBtn.PerformClick()
+                                      Dim until = Now.AddSeconds(10)
+                                      While d.StopBtn.Enabled AndAlso Now < until
+                                          Application.DoEvents()
+                                      End While
+                                      Assert.False(d.StopBtn.Enabled, "recording " & take & " still runs")
+                                  Next
+                                  d.CancelBtn.PerformClick()
+                              End Sub, Sub() Click(screen, "Newbtn"))
     End Sub
 
 End Class
