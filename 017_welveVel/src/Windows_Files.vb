@@ -252,17 +252,20 @@ Module Windows_Files
             If File.Exists("\\" + paramHash.Item("HostName") + "\" + LocalFolder) Then File.Delete("\\" + paramHash.Item("HostName") + "\" + LocalFolder)
 
             Dim engine As New Syncfusion.XlsIO.ExcelEngine
-            Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
-            Dim workbook As Syncfusion.XlsIO.IWorkbook = application.Workbooks.Create(1)
-            Dim sheet As Syncfusion.XlsIO.IWorksheet = workbook.Worksheets(0)
-            sheet.ImportDataTable(DtResults, True, 1, 1, -1, -1)
-            sheet.UsedRange.AutofitRows()
-            sheet.UsedRange.AutofitColumns()
-            workbook.SaveAs("\\" + paramHash.Item("HostName") + "\" + LocalFolder)
-
-            workbook.Close()
-            engine.ThrowNotSavedOnDestroy = False
-            engine.Dispose()
+            Dim workbook As Syncfusion.XlsIO.IWorkbook = Nothing
+            Try
+                Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
+                workbook = application.Workbooks.Create(1)
+                Dim sheet As Syncfusion.XlsIO.IWorksheet = workbook.Worksheets(0)
+                sheet.ImportDataTable(DtResults, True, 1, 1, -1, -1)
+                sheet.UsedRange.AutofitRows()
+                sheet.UsedRange.AutofitColumns()
+                workbook.SaveAs("\\" + paramHash.Item("HostName") + "\" + LocalFolder)
+            Finally
+                If workbook IsNot Nothing Then workbook.Close()
+                engine.ThrowNotSavedOnDestroy = False
+                engine.Dispose()
+            End Try
             dt.Columns.Add("Result", GetType(String))
             dt.Rows.Add("Success")
             dt.WriteXml(sr, XmlWriteMode.WriteSchema, False)
@@ -467,20 +470,23 @@ Module Windows_Files
 
             If Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 4) = ".xls" Or Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 5) = ".xlsx" Then
                 Dim engine As New Syncfusion.XlsIO.ExcelEngine
-                Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
-                Dim Workbook As Syncfusion.XlsIO.IWorkbook
                 Try
-                    Workbook = application.Workbooks.Open(("\\" + paramHash.Item("HostName") + "\" + LocalFolder), Syncfusion.XlsIO.ExcelVersion.Excel2007)
-                Catch ex As Exception
-                    Workbook = application.Workbooks.Open(("\\" + paramHash.Item("HostName") + "\" + LocalFolder), Syncfusion.XlsIO.ExcelVersion.Excel97to2003)
-                End Try
-                Dim sheet As Syncfusion.XlsIO.IWorksheet = Workbook.Worksheets(0)
-                Workbook.Worksheets(0).Name = "resultSet"
-                dt = sheet.ExportDataTable(sheet.UsedRange, Syncfusion.XlsIO.ExcelExportDataTableOptions.ColumnNames)
+                    Dim application As Syncfusion.XlsIO.IApplication = engine.Excel
+                    Dim Workbook As Syncfusion.XlsIO.IWorkbook
+                    Try
+                        Workbook = application.Workbooks.Open(("\\" + paramHash.Item("HostName") + "\" + LocalFolder), Syncfusion.XlsIO.ExcelVersion.Excel2007)
+                    Catch ex As Exception
+                        Workbook = application.Workbooks.Open(("\\" + paramHash.Item("HostName") + "\" + LocalFolder), Syncfusion.XlsIO.ExcelVersion.Excel97to2003)
+                    End Try
+                    Dim sheet As Syncfusion.XlsIO.IWorksheet = Workbook.Worksheets(0)
+                    Workbook.Worksheets(0).Name = "resultSet"
+                    dt = sheet.ExportDataTable(sheet.UsedRange, Syncfusion.XlsIO.ExcelExportDataTableOptions.ColumnNames)
 
-                Workbook.Close()
-                engine.ThrowNotSavedOnDestroy = False
-                engine.Dispose()
+                    Workbook.Close()
+                Finally
+                    engine.ThrowNotSavedOnDestroy = False
+                    engine.Dispose()
+                End Try
             ElseIf Microsoft.VisualBasic.Right(LCase(paramHash.Item("Path")), 4) = ".csv" Then
                 content = GetFileContents("\\" + paramHash.Item("HostName") + "\" + LocalFolder)
                 Dim counter As Integer = 0
