@@ -184,6 +184,7 @@ Module Engine
                     Else
                         EyeShareExecuteServer.SendServerAcknowledgeMessageQueue.Enqueue(x)
                         EyeShareExecuteServer.writelog(2, "error Sending process result on " & x.Item("LineNumber") & " response is " & r)
+                        Exit Do
 
                     End If
                 End If
