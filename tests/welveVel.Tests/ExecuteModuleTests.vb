@@ -82,6 +82,30 @@ Public Class ExecuteModuleTests
     End Sub
 
     <Fact>
+    Public Sub ReadsACsvWithWindowsLineEndingsAndFiltersLinesByAPath()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "welvevel-" & Guid.NewGuid().ToString("N"))
+        File.WriteAllText(path & ".csv", "Drive,Free" & vbCrLf & "C:,12%" & vbCrLf)
+        Assert.Contains("<Free>12%</Free>", Run("ReadFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", path & ".csv"}})("ExecutionResult"))
+        File.WriteAllText(path & ".log", "profile C:\Users\admin is full" & vbCrLf & "backup done" & vbCrLf)
+        Dim read = Run("ReadFile", New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"Path", path & ".log"}, {"LineFilter", "C:\Users"}})
+        Assert.Equal("profile C:\Users\admin is full" & vbCrLf, read("ExecutionResultPlain"))
+    End Sub
+
+    <Fact>
+    Public Sub AStepTheEngineRefusesWaitsForTheNextTick()
+        engine.Module.DoAction(New SerializableDictionary From {
+            {"Body", "ReadFile"}, {"LineNumber", "refused"}, {"TimeoutDate", Now.AddMinutes(5).ToString()}, {"Subject", "HostName<Value>localhost<CBCRLF>Path<Value>/tmp/welvevel-none.txt"}})
+        engine.Answer = "busy"
+        Try
+            Assert.True(Threading.Tasks.Task.Run(AddressOf welveVel.Engine.timer3).Wait(10000))
+        Finally
+            engine.Answer = "ok"
+        End Try
+        welveVel.Engine.timer3()
+        Assert.Equal(2, engine.Received.Where(Function(m) m("LineNumber") = "refused" AndAlso m("ReplayMode") = "Executing").Count())
+    End Sub
+
+    <Fact>
     Public Sub ARegistryValueIsQueriedAndDeleted()
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\brilaVik\Tests").SetValue("Owner", "operations")
         Dim value As New Dictionary(Of String, String) From {{"HostName", "localhost"}, {"RegistryKey", "HKEY_LOCAL_MACHINE"}, {"Path", "SOFTWARE\brilaVik\Tests\Owner"}}
