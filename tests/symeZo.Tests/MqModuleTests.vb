@@ -43,6 +43,26 @@ Public Class MqModuleTests
     End Sub
 
     <Fact>
+    Public Sub MessagesTheEngineRefusesWaitForTheNextTick()
+        Dim message As New MQMessage With {.Format = "MQSTR   "}
+        message.WriteString("Channel stopped")
+        Call New MQQueueManager("QM1", "", "").Put("IN.Q", message, New MQPutMessageOptions)
+        symeZo.symeZo.SendServerAcknowledgeMessageQueue.Enqueue(New Dictionary(Of String, String) From {{"Tag", "(#24#)"}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+        engine.Answer = "busy"
+        Try
+            Assert.True(Threading.Tasks.Task.Run(AddressOf symeZo.Engine.timer3).Wait(10000))
+            Assert.True(Threading.Tasks.Task.Run(AddressOf symeZo.Engine.timer6).Wait(10000))
+        Finally
+            engine.Answer = "ok"
+        End Try
+        Assert.Equal(2, engine.Received.Count)
+        symeZo.Engine.timer3()
+        symeZo.Engine.timer6()
+        Assert.Equal(4, engine.Received.Count)
+        Assert.Equal("Channel stopped", engine.Received(2)("Body"))
+    End Sub
+
+    <Fact>
     Public Sub UnreachableQueueManagerBacksOffAndFailsTheSend()
         symeZo.symeZo.QueueManager = "QM-absent"
         Try
