@@ -70,6 +70,8 @@ Public Class EmailModuleTests
             engine.Module.DoAction(Alert("admin@localhost", subject))
             renveLix.Engine.timer4()
             Assert.NotNull(Delivered("admin", subject))
+            ' A plain alert goes out as plain text only.
+            Assert.DoesNotContain("text/html", Delivered("admin", subject))
             renveLix.renveLix.ModuleInfoDictionary("ModulePOP3Pass") = "wrong"
             engine.Module.DoAction(Alert("admin@localhost", subject & "x"))
             renveLix.Engine.timer4()
@@ -94,6 +96,17 @@ Public Class EmailModuleTests
         Assert.Contains("Printer 3 is out of paper", incoming("Body"))
         renveLix.Engine.timer3()
         Assert.Single(engine.Received)
+    End Sub
+
+    <Fact>
+    Public Sub MailWithNoToAddressReachesTheEngine()
+        Dim mail As New MailMessage With {.From = New MailAddress("operator@localhost"), .Subject = "Bcc only", .Body = "text"}
+        mail.Bcc.Add("brilavik@localhost")
+        Using smtp As New SmtpClient("127.0.0.1", 2525)
+            smtp.Send(mail)
+        End Using
+        renveLix.Engine.timer3()
+        Assert.Equal("Bcc only", engine.Received.Single()("Subject"))
     End Sub
 
     <Fact>
