@@ -226,6 +226,25 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub TheLogMonthsStartAtTheEarliestLog()
+        Using con As New SqlConnection(ParametersGrid.Connection)
+            con.Open()
+            Using cmd As New SqlCommand("INSERT INTO TBL_EventLog (EventNumber, [Date]) VALUES (@p1, GETDATE()); INSERT INTO TBL_EventLog (EventNumber, [Date]) VALUES (@p2, '2001-03-04')", con)
+                cmd.Parameters.AddWithValue("@p1", ParametersGrid.Prefix & "1")
+                cmd.Parameters.AddWithValue("@p2", ParametersGrid.Prefix & "2")
+                cmd.ExecuteNonQuery()
+                Try
+                    Dim months = CType(New GridLogViewPanel(grid).Controls.Find("DateSelectCb", True)(0), Infragistics.Win.UltraWinEditors.UltraComboEditor).Items
+                    Assert.Equal("3/2001", months(0).DataValue)
+                Finally
+                    cmd.CommandText = "DELETE FROM TBL_EventLog WHERE EventNumber IN (@p1, @p2)"
+                    cmd.ExecuteNonQuery()
+                End Try
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavesAndLoadsTheLayout()
         Dim column = grid.UltraGrid.DisplayLayout.Bands(0).Columns("Description")
         column.Width = 123
