@@ -107,6 +107,9 @@ Public Class ParametersGrid
     Public Sub Click(ByVal button As String)
         CType(Controls.Find(button, True)(0), Button).PerformClick()
     End Sub
+    Public Sub RestoreDefaultSorting()
+        ClearSorting()
+    End Sub
     Public Function Layout() As String
         Return SetSettings()
     End Function
@@ -185,6 +188,9 @@ Public Class GridTests
         band.SortedColumns.Add("Name", True)
         Assert.Equal({"g", "f", "e", "d", "c", "b", "a"}, grid.Names)
         Assert.Equal(7, CInt(grid.Value(6, "CreateIncident")))
+        band.SortedColumns.Add("Name", False)
+        grid.RestoreDefaultSorting()
+        Assert.Equal({"g", "f", "e", "d", "c", "b", "a"}, grid.Names)
     End Sub
 
     <Fact>
