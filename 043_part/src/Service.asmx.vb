@@ -146,10 +146,13 @@ Public Class Service
             Else
                 Dim data = New InitData()
                 data.SetDictionary(MSGReceived)
-                BrilaVik_MSGTOSND = Server.Init(data)
-                writelog(2, "Channel closing...")
-                Server.Close()
-                writelog(2, "Channel closed")
+                Try
+                    BrilaVik_MSGTOSND = Server.Init(data)
+                Finally
+                    writelog(2, "Channel closing...")
+                    Server.Close()
+                    writelog(2, "Channel closed")
+                End Try
             End If
         Catch
             writelog(2, "Unable to communicate with brilaVik server")
