@@ -172,7 +172,8 @@ Public Class SMS_SUBMIT
         DesAddressValue = GetAddress(GetString(PDUCode, DesAddressLength))
         TP_PID = GetByte(PDUCode)
         TP_DCS = GetByte(PDUCode)
-        If FirstOctet And &H18 Then TP_VP = GetByte(PDUCode)
+        If (FirstOctet And &H18) = &H10 Then TP_VP = GetByte(PDUCode)
+        If FirstOctet And 8 Then GetString(PDUCode, 14)
         TP_UDL = GetByte(PDUCode)
         TP_UD = PDUCode
     End Sub
