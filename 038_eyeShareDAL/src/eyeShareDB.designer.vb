@@ -609,7 +609,7 @@ Public Class [Object]
 			If (Me._Ctype.Equals(value) = false) Then
 				Me.SendPropertyChanging
 				Me._Ctype = value
-				Me.SendPropertyChanged("[Ctype]")
+				Me.SendPropertyChanged("Ctype")
 			End If
 		End Set
 	End Property
