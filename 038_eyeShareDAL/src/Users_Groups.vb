@@ -392,7 +392,7 @@ End Sub
             If (Not (Me._Object.Equals(value))) Then
                 Me.SendPropertyChanging()
                 Me._Object = value
-                Me.SendPropertyChanged("[Object]")
+                Me.SendPropertyChanged("Object")
             End If
 
         End Set
@@ -412,7 +412,7 @@ End Sub
             If (Not (Me._Operator.Equals(value))) Then
                 Me.SendPropertyChanging()
                 Me._Operator = value
-                Me.SendPropertyChanged("[Operator]")
+                Me.SendPropertyChanged("Operator")
             End If
 
         End Set
