@@ -166,6 +166,17 @@ Public Class SmsServerTests
         Assert.NotNull(message)
         Assert.Equal("שלום, it's done", message("Body"))
         Assert.Equal("41", message("ModuleNumber"))
+
+        ' In CDMA mode the text comes as code page 1255; final kaf is EA.
+        SmsServerFixture.SetMode(1)
+        Try
+            File.WriteAllText(Path.Combine(SmsServerFixture.ModemDir, "inbox.jsonl"),
+                "{""sender"": ""0541112244"", ""text"": ""לך""}" & vbLf, New Text.UTF8Encoding(False))
+            message = WaitFor(Function(m) m.ContainsKey("From") AndAlso m("From") = "0541112244", 90)
+        Finally
+            SmsServerFixture.SetMode(0)
+        End Try
+        Assert.Contains("ך", message("Body"))
     End Sub
 
     <Fact>
@@ -237,6 +248,16 @@ Public Class SmsServerTests
         Using normemex As Process = Process.Start(start)
             normemex.WaitForExit()
             Assert.Equal(4, normemex.ExitCode)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NormemexWithABadBaudRateExits10()
+        Dim start As New ProcessStartInfo("mono", "normemex.exe 3,fast,8,None,1 -p 0541234567 ""Never sent""") With {
+            .WorkingDirectory = SmsServerFixture.Helpers, .UseShellExecute = False, .RedirectStandardOutput = True}
+        Using normemex As Process = Process.Start(start)
+            normemex.WaitForExit()
+            Assert.Equal(10, normemex.ExitCode)
         End Using
     End Sub
 End Class
