@@ -141,6 +141,10 @@ Public Class SmsServerTests
         ' Hebrew goes as UCS-2.
         Assert.Equal("AlertSent", Send("0541234567", "הדיסק מלא")("ReplayMode"))
         Assert.Contains("""text"": ""הדיסק מלא """, LastSent())
+        ' A bracket takes two septets: the text is cut to fit the 160 septets of one SMS.
+        Dim alert As String = String.Concat(Enumerable.Repeat("[disk7 full] ", 11))
+        Assert.Equal("AlertSent", Send("0541234567", alert)("ReplayMode"))
+        Assert.Contains("""text"": """ & Left(alert, 139) & """", LastSent())
 
         SmsServerFixture.SetMode(1)
         Try
