@@ -105,12 +105,13 @@ Public Class CSharpCodeControl
     End Function
 
     Protected Overrides Sub HandleAdd(sender As Object, e As EventArgs)
-        Dim x As New Codes(1, 0, False)
+        Using x As New Codes(1, 0, False)
 
-        ' The grid is reloaded only on OK. Cancel leaves it as it was.
-        If x.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            ReloadData("")
-        End If
+            ' The grid is reloaded only on OK. Cancel leaves it as it was.
+            If x.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ReloadData("")
+            End If
+        End Using
     End Sub
 
     Protected Overrides Sub HandleDelete(sender As Object, e As EventArgs)
@@ -183,18 +184,19 @@ Public Class CSharpCodeControl
 
             ' Only the first selected row is edited. With no selection this throws, and the Catch
             ' reloads and logs.
-            Dim up As New Codes(1, rows(0).GetCellData("ID"), True)
+            Using up As New Codes(1, rows(0).GetCellData("ID"), True)
 
-            If up.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                If up.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
-                ReloadData("")
+                    ReloadData("")
 
-                ' After the reload, the selected rows are redrawn so they show the edited values.
-                For Each row As MyDataRow In GetSelectedRowsData()
-                    row.InvalidateRow()
-                Next
+                    ' After the reload, the selected rows are redrawn so they show the edited values.
+                    For Each row As MyDataRow In GetSelectedRowsData()
+                        row.InvalidateRow()
+                    Next
 
-            End If
+                End If
+            End Using
 
         Catch
 
