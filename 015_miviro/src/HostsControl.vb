@@ -95,14 +95,15 @@ Public Class HostsControl
 
 
     Protected Overrides Sub HandleAdd(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim objForm As Hosts = New Hosts(0, False)
-        ' Services, incidents and the grid reload only when the dialog returns OK.
-        If objForm.ShowDialog(Me) = DialogResult.OK Then
-            Server.ReloadDevicesServices(ParentForm, "devices")
-            Server.ReloadIncidents(ParentForm)
-            ReloadIncidents()
-            ReloadData("")
-        End If
+        Using objForm As Hosts = New Hosts(0, False)
+            ' Services, incidents and the grid reload only when the dialog returns OK.
+            If objForm.ShowDialog(Me) = DialogResult.OK Then
+                Server.ReloadDevicesServices(ParentForm, "devices")
+                Server.ReloadIncidents(ParentForm)
+                ReloadIncidents()
+                ReloadData("")
+            End If
+        End Using
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -281,16 +282,17 @@ Public Class HostsControl
             Dim rows As List(Of eyeShareGrid.MyDataRow) = GetSelectedRowsData()
             ' Only the first selected row is edited. With no selection this throws and is caught
             ' below.
-            Dim objForm As Hosts = New Hosts(rows(0).GetCellData("Hnumber"), True)
-            If objForm.ShowDialog(Me) = DialogResult.OK Then
-                ReloadData("")
+            Using objForm As Hosts = New Hosts(rows(0).GetCellData("Hnumber"), True)
+                If objForm.ShowDialog(Me) = DialogResult.OK Then
+                    ReloadData("")
 
-                For Each r As eyeShareGrid.MyDataRow In GetSelectedRowsData()
-                    r.InvalidateRow()
-                Next
+                    For Each r As eyeShareGrid.MyDataRow In GetSelectedRowsData()
+                        r.InvalidateRow()
+                    Next
 
 
-            End If
+                End If
+            End Using
             ' The related views reload even when the dialog is cancelled.
             Server.ReloadDevicesServices(ParentForm, "devices")
             Server.ReloadIncidents(ParentForm)
