@@ -126,10 +126,11 @@ Public Class KnowledgeBaseControl
     Protected Overrides Sub HandleAdd(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Number 0 with False opens the dialog for a new article. HandleUpdate passes the row's
         ' number with True.
-        Dim foo As New KnowledgeBase(0, False)
-        If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            ReloadData("")
-        End If
+        Using foo As New KnowledgeBase(0, False)
+            If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ReloadData("")
+            End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -195,15 +196,16 @@ Public Class KnowledgeBaseControl
             Dim Grows = GetSelectedRowsData()
             ' Only the first selected row is edited, and this assumes at least one row is
             ' selected.
-            Dim foo As New KnowledgeBase(CType(Grows(0).GetCellData("Snumber"), Integer), True)
-            If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            Using foo As New KnowledgeBase(CType(Grows(0).GetCellData("Snumber"), Integer), True)
+                If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
-                ReloadData("")
-                ' Rows are invalidated after the reload so they repaint with the edited values.
-                For Each r In GetSelectedRowsData()
-                    r.InvalidateRow()
-                Next
-            End If
+                    ReloadData("")
+                    ' Rows are invalidated after the reload so they repaint with the edited values.
+                    For Each r In GetSelectedRowsData()
+                        r.InvalidateRow()
+                    Next
+                End If
+            End Using
         Catch
             ReloadData("")
             writelog(2, "Knowledgebase update error " & Err.Description)
