@@ -241,11 +241,12 @@ Public Class ModulesControl
             ' dialog or reload throws.
             tmrMain.Enabled = False
 
-            Dim addmodule As New Modules(0, False)
+            Using addmodule As New Modules(0, False)
 
-            If addmodule.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                ReloadData()
-            End If
+                If addmodule.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    ReloadData()
+                End If
+            End Using
         Finally
             tmrMain.Enabled = True
         End Try
@@ -345,15 +346,16 @@ Public Class ModulesControl
 
             Dim lst = GetSelectedRowsData()
             ' Only the first selected row is opened for editing.
-            Dim module_form As Modules = New Modules(CInt(lst(0).GetCellData("Mnumber")), True)
+            Using module_form As Modules = New Modules(CInt(lst(0).GetCellData("Mnumber")), True)
 
-            If module_form.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                ReloadData()
+                If module_form.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    ReloadData()
 
-                For Each row In GetSelectedRowsData()
-                    row.InvalidateRow()
-                Next
-            End If
+                    For Each row In GetSelectedRowsData()
+                        row.InvalidateRow()
+                    Next
+                End If
+            End Using
         Catch
             ReloadData()
             writelog(2, "Module update error " & Err.Description)
