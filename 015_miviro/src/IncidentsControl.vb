@@ -272,12 +272,13 @@ Public Class IncidentsControl
 
     Protected Overrides Sub HandleAdd(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Dim frm As New incidents(0, False)
-        ' The incident cache and the grid reload only when the dialog returns OK.
-        If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            Public_Subs.ReloadIncidents()
-            ReloadData("")
-        End If
+        Using frm As New incidents(0, False)
+            ' The incident cache and the grid reload only when the dialog returns OK.
+            If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                Public_Subs.ReloadIncidents()
+                ReloadData("")
+            End If
+        End Using
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -447,15 +448,16 @@ Public Class IncidentsControl
             Dim Rows As List(Of eyeShareGrid.MyDataRow) = GetSelectedRowsData()
             ' Only the first selected row is edited. With no selection, Rows(0) throws and the
             ' Catch reloads the grid.
-            Dim frm As New IncidentProperties(Rows(0).GetCellData("Number"), True, Rows(0).GetCellData("Class_Name"))
-            If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                ReloadData("")
-                For Each row As eyeShareGrid.MyDataRow In GetSelectedRowsData()
-                    row.InvalidateRow()
+            Using frm As New IncidentProperties(Rows(0).GetCellData("Number"), True, Rows(0).GetCellData("Class_Name"))
+                If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    ReloadData("")
+                    For Each row As eyeShareGrid.MyDataRow In GetSelectedRowsData()
+                        row.InvalidateRow()
 
-                Next
+                    Next
 
-            End If
+                End If
+            End Using
             ' These reloads run even when the dialog is cancelled.
             Public_Subs.ReloadIncidents()
             ReloadData("")
@@ -469,11 +471,11 @@ Public Class IncidentsControl
 
     Protected Overrides Sub HandleManage(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim frm As IncidentManagemenet
             Dim Rows As List(Of eyeShareGrid.MyDataRow) = GetSelectedRowsData()
             ' Only the first selected row is opened. Its Severity is read from the hidden column.
-            frm = New IncidentManagemenet(CInt(Rows(0).GetCellData("Number")), CInt(Rows(0).GetCellData("Object_Type")), CInt(Rows(0).GetCellData("Severity")), 0, 0, "")
-            frm.ShowDialog(ParentForm)
+            Using frm As New IncidentManagemenet(CInt(Rows(0).GetCellData("Number")), CInt(Rows(0).GetCellData("Object_Type")), CInt(Rows(0).GetCellData("Severity")), 0, 0, "")
+                frm.ShowDialog(ParentForm)
+            End Using
         Catch
             ReloadData("")
             writelog(2, "Incident view error " & Err.Description)
@@ -613,8 +615,9 @@ Public Class IncidentsControl
                 IncidentsNumbers.Add(row.GetCellData("Number"))
             Next
 
-            Dim closeForm = New CloseIncidents(IncidentsNumbers, 0)
-            closeForm.ShowDialog(Me)
+            Using closeForm = New CloseIncidents(IncidentsNumbers, 0)
+                closeForm.ShowDialog(Me)
+            End Using
             ' The grid reloads whatever result the dialog returns.
             ReloadData("")
             DashboardForm.ReloadDashboardData()
