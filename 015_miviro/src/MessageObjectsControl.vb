@@ -101,10 +101,11 @@ Public Class MessageObjectsControl
     End Function
 
     Protected Overrides Sub HandleAdd(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim foo As New Objects(0, False, Objecttype.Messageobject)
-        If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            ReloadData("")
-        End If
+        Using foo As New Objects(0, False, Objecttype.Messageobject)
+            If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                ReloadData("")
+            End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -186,25 +187,29 @@ Public Class MessageObjectsControl
             ' opens nothing and leaves updateSuccess False.
             Select Case Grows(0).GetCellData("Otype")
                 Case OBJECTSEQ.messagesource
-                    Dim foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.Messageobject)
-                    If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        updateSuccess = True
-                    End If
+                    Using foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.Messageobject)
+                        If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                            updateSuccess = True
+                        End If
+                    End Using
                 Case OBJECTSEQ.targetaddress
-                    Dim foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.targetaddress)
-                    If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        updateSuccess = True
-                    End If
+                    Using foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.targetaddress)
+                        If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                            updateSuccess = True
+                        End If
+                    End Using
                 Case OBJECTSEQ.messagesubject
-                    Dim foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.Subject)
-                    If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        updateSuccess = True
-                    End If
+                    Using foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.Subject)
+                        If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                            updateSuccess = True
+                        End If
+                    End Using
                 Case OBJECTSEQ.messagebody
-                    Dim foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.Body)
-                    If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        updateSuccess = True
-                    End If
+                    Using foo As New Objects(CType(Grows(0).GetCellData("Onumber"), Integer), True, Objecttype.Body)
+                        If foo.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                            updateSuccess = True
+                        End If
+                    End Using
             End Select
 
             ' The grid reloads only after a dialog returned OK.
