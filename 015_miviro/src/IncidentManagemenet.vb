@@ -1091,8 +1091,9 @@ Public Class IncidentManagemenet
     ''' Double-clicking the Active Logs box opens the full log for the current event number.
     ''' </summary>
     Private Sub UltraGroupBox4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UltraGroupBox4.DoubleClick
-        Dim LD As New LogDetails(Me.CurrentEventNumber, "")
-        LD.ShowDialog(Me)
+        Using LD As New LogDetails(Me.CurrentEventNumber, "")
+            LD.ShowDialog(Me)
+        End Using
     End Sub
 
     Sub checkcontrols(ByVal HistoryRow As Integer, ByVal Instance As Integer)
@@ -1139,27 +1140,31 @@ Public Class IncidentManagemenet
     Private Sub CloseBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseBtn.Click
         Dim List As New List(Of Integer)
         List.Add(Me.IncidentNumber)
-        Dim CL As New CloseIncidents(List, Me.IncidentType)
-        CL.ShowDialog(Me)
+        Using CL As New CloseIncidents(List, Me.IncidentType)
+            CL.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub StatusBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusBtn.Click
-        Dim SM As New StatusMessage(Me.IncidentNumber, Me.CurrentEventNumber)
-        SM.ShowDialog(Me)
+        Using SM As New StatusMessage(Me.IncidentNumber, Me.CurrentEventNumber)
+            SM.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub TakeOwnerBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TakeOwnerBtn.Click
         Dim list As New List(Of TakeOwnershipItem)
         list.Add(New TakeOwnershipItem(Me.IncidentNumber, Me.CurrentEventNumber))
-        Dim Take As New TakeOwnership(list)
-        Take.ShowDialog(Me)
+        Using Take As New TakeOwnership(list)
+            Take.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub AssignToBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AssignToBtn.Click
         Dim list As New List(Of AssigntoItem)
         list.Add(New AssigntoItem(Me.IncidentNumber, Me.CurrentEventNumber))
-        Dim assignedto As New Assigntos(list)
-        assignedto.ShowDialog(Me)
+        Using assignedto As New Assigntos(list)
+            assignedto.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub StopBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopBtn.Click
@@ -1204,8 +1209,9 @@ Public Class IncidentManagemenet
     End Sub
 
     Private Sub RunworkflowBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RunworkflowBtn.Click
-        Dim RW As New RunWorkflows(Me.IncidentNumber, CurrentEventNumber)
-        RW.ShowDialog(Me)
+        Using RW As New RunWorkflows(Me.IncidentNumber, CurrentEventNumber)
+            RW.ShowDialog(Me)
+        End Using
 
     End Sub
     ''' <summary>
@@ -1243,8 +1249,9 @@ Public Class IncidentManagemenet
     End Sub
 
     Private Sub RemarkBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemarkBtn.Click
-        Dim RM As New Remark(Me.CurrentHistoryNumber, Me.IncidentNumber, False, "", "")
-        RM.ShowDialog(Me)
+        Using RM As New Remark(Me.CurrentHistoryNumber, Me.IncidentNumber, False, "", "")
+            RM.ShowDialog(Me)
+        End Using
         ' A full reload after the dialog shows any remark saved there and moves
         ' LastRemarkNumber past it.
         LoadRemarksGrid()
@@ -1256,8 +1263,9 @@ Public Class IncidentManagemenet
 
         If Me.RemarksGrid.RowCount > 0 Then
 
-            Dim RM As New Remark(Me.CurrentHistoryNumber, Me.IncidentNumber, True, Me.RemarksGrid(e.RowIndex, 2).CellValue, Me.RemarksGrid(e.RowIndex, 3).CellValue)
-            RM.ShowDialog(Me)
+            Using RM As New Remark(Me.CurrentHistoryNumber, Me.IncidentNumber, True, Me.RemarksGrid(e.RowIndex, 2).CellValue, Me.RemarksGrid(e.RowIndex, 3).CellValue)
+                RM.ShowDialog(Me)
+            End Using
 
         End If
 
@@ -1267,8 +1275,9 @@ Public Class IncidentManagemenet
         If e.RowIndex = 0 Then Exit Sub
         If Me.SolutionsGrid.RowCount > 0 Then
 
-            Dim KB As New KnowledgeBaseViews(Me.IncidentNumber, Me.SolutionsGrid(e.RowIndex, 1).Tag)
-            KB.ShowDialog(Me)
+            Using KB As New KnowledgeBaseViews(Me.IncidentNumber, Me.SolutionsGrid(e.RowIndex, 1).Tag)
+                KB.ShowDialog(Me)
+            End Using
 
         End If
 
@@ -1450,15 +1459,17 @@ Public Class IncidentManagemenet
     Private Sub AssignSiteBtn_Click(sender As System.Object, e As System.EventArgs) Handles AssignSiteBtn.Click
         Dim list As New List(Of Integer)
         list.Add(Me.IncidentNumber)
-        Dim assignSite As New AssignSite(list, Me.Incident_Site)
-        assignSite.ShowDialog(Me)
+        Using assignSite As New AssignSite(list, Me.Incident_Site)
+            assignSite.ShowDialog(Me)
+        End Using
         ' The dialog can change the site, and LoadDetailsGrid re-reads it through GetInfo.
         LoadDetailsGrid()
     End Sub
 
     Private Sub InstancesGrid_CellDoubleClick(sender As Object, e As Syncfusion.Windows.Forms.Grid.GridCellClickEventArgs) Handles InstancesGrid.CellDoubleClick
-        Dim dm As New DetailedMessage(Me.InstancesGrid(e.RowIndex, 3).CellValue)
-        dm.ShowDialog()
+        Using dm As New DetailedMessage(Me.InstancesGrid(e.RowIndex, 3).CellValue)
+            dm.ShowDialog()
+        End Using
     End Sub
 
 #End Region
