@@ -34,16 +34,31 @@ Public Class WorkflowFoldersTests
             Dim name = "Reports " & Guid.NewGuid().ToString("N").Substring(0, 6)
             Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE KeyPath = @p0", folder.FullPath)))
             Dim oldPath = folder.FullPath
+            ' a subfolder moves with its folder's new name
+            .Add.PerformClick()
+            Dim child = tree.SelectedNodes(0)
+            EndEdit(tree, child, "Sub_")
+            Dim subFolder = CInt(ReadBack("SELECT ID FROM TBL_WorkflowFolders WHERE KeyPath = @p0", child.FullPath))
             EndEdit(tree, folder, name)
             Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE KeyPath = @p0", oldPath)))
             Assert.Equal(name, ReadBack("SELECT Name FROM TBL_WorkflowFolders WHERE KeyPath = @p0", "Workflows\" & name))
+            Assert.Equal("Workflows\" & name & "\Sub_", ReadBack("SELECT KeyPath FROM TBL_WorkflowFolders WHERE ID = @p0", subFolder))
             ' a name with a backslash is refused
             Dim renamed = tree.GetNodeByKey("Workflows\" & name)
             Assert.Equal({"Name contains restricted characters"}, Notifications.Answered(Sub() EndEdit(tree, renamed, "a\b")))
 
+            ' a workflow in the subfolder keeps the folder; the delete takes no folder whose path only matches as a pattern
+            Dim plan = CInt(ReadBack("INSERT INTO Plans (Name, Xoml, XomlStatus, WorkflowType, WorkflowFolderID) VALUES (@p0, '<SequentialWorkflowActivity xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/workflow"" />', 0, 0, @p1); SELECT SCOPE_IDENTITY()", Unique("wf"), subFolder))
+            renamed.Selected = True
+            Assert.Equal({"This folder contains workflows and therefore cannot be deleted"}, Notifications.Answered(Sub() .Delete.PerformClick()))
+            ReadBack("DELETE FROM Plans WHERE Pnumber = @p0", plan)
+            Dim other = CInt(ReadBack("INSERT INTO TBL_WorkflowFolders (Name, KeyPath) VALUES ('SubX', @p0); SELECT SCOPE_IDENTITY()", "Workflows\" & name & "\SubX"))
             renamed.Selected = True
             Assert.Equal({"Delete folder " & name & "?"}, Notifications.Answered(Sub() .Delete.PerformClick()))
             Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE Name = @p0", name)))
+            Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE ID = @p0", subFolder)))
+            Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM TBL_WorkflowFolders WHERE ID = @p0", other)))
+            ReadBack("DELETE FROM TBL_WorkflowFolders WHERE ID = @p0", other)
         End With
     End Sub
 
