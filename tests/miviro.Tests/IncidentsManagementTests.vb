@@ -78,6 +78,18 @@ Public Class IncidentsManagementTests
             Next
             Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", free)))
             Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Incidents WHERE Number = @p0", used)))
+
+            ' an incident of a service that has other incidents too is offered, with the service named
+            Dim linked = NewIncident("cpu " & Guid.NewGuid().ToString("N")), service = Unique("svc")
+            Dim problem = CInt(ReadBack("INSERT INTO TBL_Problems (Name) VALUES (@p0); SELECT SCOPE_IDENTITY()", service))
+            ReadBack("INSERT INTO TBL_Problems_Array (Pnumber, Incident_Number) VALUES (@p0, @p1), (@p0, @p2)", problem, linked, used)
+            ReloadAndSelect(screen, linked)
+            Dim remark = ""
+            WithDialog(Of DeleteList)(Sub(d)
+                                          remark = CStr(d.UltraGrid1.Rows(0).Cells("Remark").Value)
+                                          d.CancelBtn.PerformClick()
+                                      End Sub, Sub() Click(screen, "DeleteBtn"))
+            Assert.Contains("Service " & service, remark)
         Finally
             CloseDashboard()
         End Try
