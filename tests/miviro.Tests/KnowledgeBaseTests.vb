@@ -1,3 +1,4 @@
+Imports Syncfusion.Windows.Forms.Grid
 Imports Xunit
 
 ' Knowledge Base (workflow tools): the articles grid and its KnowledgeBase dialog; an article lists the incidents it
@@ -27,6 +28,17 @@ Public Class KnowledgeBaseTests
         Dim number = CInt(ReadBack("SELECT Snumber FROM Solutions WHERE Sname = @p0", name))
         Assert.Equal(LoggedInUserNumber, CInt(ReadBack("SELECT Unumber_Author FROM Solutions WHERE Snumber = @p0", number)))
         Assert.Equal(70, CInt(ReadBack("SELECT Rank FROM TBL_Incidents_Solutions WHERE SolutionNumber = @p0", number)))
+
+        ' Lines picked from the bottom up are all removed.
+        ReadBack("INSERT INTO TBL_Incidents_Solutions (SolutionNumber, Type, ObjectNumber, Rank) VALUES (@p0, 6, 0, 20)", number)
+        ReloadAndSelect(screen, number)
+        WithDialog(Of KnowledgeBase)(Sub(d)
+                                         d.GridControl1.Selections.Add(GridRangeInfo.Row(2))
+                                         d.GridControl1.Selections.Add(GridRangeInfo.Row(1))
+                                         d.RemoveBtn.PerformClick()
+                                         d.OkBtn.PerformClick()
+                                     End Sub, Sub() Click(screen, "EditBtn"))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_Incidents_Solutions WHERE SolutionNumber = @p0", number)))
     End Sub
 
     <Fact>
