@@ -43,6 +43,13 @@ Public Class MessageObjectsTests
         WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
         Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM Objects WHERE Onumber = @p0", number)))
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Objects WHERE Onumber = @p0", keptNumber)))
+
+        ' So does a destination that a condition tests as a destination.
+        Dim destination = CInt(ReadBack("INSERT INTO Objects (Otype, Tobject, Tname) VALUES (6, @p0, @p0); SELECT SCOPE_IDENTITY()", Unique("dst")))
+        ReadBack("INSERT INTO Conditions_Array (CCNumber, Type, Object, Operator, Value) VALUES (@p0, 6, @p1, 1, 'x')", condition, destination)
+        ReloadAndSelect(screen, destination)
+        WithDialog(Of DeleteList)(Sub(d) If d.OKBtn.Enabled Then d.OKBtn.PerformClick() Else d.CancelBtn.PerformClick(), Sub() Click(screen, "DeleteBtn"))
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Objects WHERE Onumber = @p0", destination)))
     End Sub
 
     <Fact>
