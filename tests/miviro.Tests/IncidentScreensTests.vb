@@ -227,6 +227,12 @@ Public Class IncidentScreensTests
                 Assert.EndsWith(" - " & taken & " already exists", messages(0))
                 Assert.Equal(className, ReadBack("SELECT Class_Name FROM Incidents WHERE Number = @p0", incident))
                 Assert.Equal(1, CInt(ReadBack("SELECT AlertMax FROM Incidents WHERE Number = @p0", incident)))
+                ' one whose AlertMax was never set can be saved too
+                ReloadAndSelect(screen, NewIncident(text & " again"))
+                WithDialog(Of IncidentProperties)(Sub(d)
+                                                      Assert.True(d.OKBtn.Enabled)
+                                                      d.CancelBtn.PerformClick()
+                                                  End Sub, Sub() Click(screen, "EditBtn"))
 
                 SelectRow(screen, incident)
                 WithDialog(Of DeleteList)(Sub(d) d.OKBtn.PerformClick(), Sub() Click(screen, "ResetBtn"))
