@@ -305,6 +305,7 @@ Public Class AccountsControl
                 Public_Subs.DashboardForm.DashboardGridControl.ReloadDashboardAssignments()
                 Public_Subs.DashboardForm.UpdateCharts()
             End If
+            acc.Dispose()
 
         Catch
             Me.ReloadData("")
