@@ -109,6 +109,7 @@ Public Class ConditionsControl
 
             ReloadData("")
         End If
+        RuleCondi.Dispose()
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -318,6 +319,7 @@ Public Class ConditionsControl
                     selectedRow.InvalidateRow()
                 Next
             End If
+            ConditionEdit.Dispose()
         Catch
             ReloadData("")
             writelog(2, "Condition update error " + Err.Description)
