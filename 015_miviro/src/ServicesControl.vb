@@ -94,6 +94,7 @@ Partial Public Class ServicesControl
             ReloadIncidents()
             ReloadData("")
         End If
+        MyServices.Dispose()
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -225,6 +226,7 @@ Partial Public Class ServicesControl
                     row.InvalidateRow()
                 Next
             End If
+            MyServices.Dispose()
 
             ' Reload Alert objects cache
             Server.ReloadDevicesServices(Me.ParentForm, "devices")
