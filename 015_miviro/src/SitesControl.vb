@@ -132,6 +132,7 @@ Public Class SitesControl
         Else
             'nothing
         End If
+        MyDialog.Dispose()
     End Sub
 
     Protected Overrides Sub HandleDelete(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -262,6 +263,7 @@ Public Class SitesControl
             Else
                 'nothing
             End If
+            MyDialog.Dispose()
         Catch
             ReloadData("")
             writelog(2, "site update error " & Err.Description)
