@@ -88,6 +88,7 @@ Partial Public Class SpellerControl
         If addSpeller.ShowDialog(Me) = DialogResult.OK Then
             ReloadData("")
         End If
+        addSpeller.Dispose()
     End Sub
 
 
@@ -162,6 +163,7 @@ Partial Public Class SpellerControl
                     row.InvalidateRow()
                 Next
             End If
+            EditSpeller.Dispose()
         Catch
             ReloadData("")
             writelog(2, "Speller update error " + Err.Description)
