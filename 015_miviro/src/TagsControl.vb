@@ -158,6 +158,7 @@ Partial Public Class TagsControl
                 ReloadData("")
             End If
         End If
+        addParam.Dispose()
 
     End Sub
 
@@ -222,6 +223,7 @@ Partial Public Class TagsControl
                     row.InvalidateRow()
                 Next
             End If
+            EditTag.Dispose()
         Catch
             ReloadData("")
             writelog(2, "Tag update error " + Err.Description)
