@@ -401,6 +401,7 @@ Public Class Loader
     Private Sub AboutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutMenu.Click
         Dim about As New Information
         about.ShowDialog(Me)
+        about.Dispose()
     End Sub
 
     Private Sub LicenseMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseInfoMenu.Click
