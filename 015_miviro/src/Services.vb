@@ -159,7 +159,7 @@ Public Class Services
                 End If
                 ' Reached only when the insert or update above succeeded.
                 ReloadDevicesServices(Me.ParentForm, "services")
-                NewObjectName = NameTxt.Text
+                NewObjectName = Trim(NameTxt.Text)
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
