@@ -152,7 +152,7 @@ Public Class classifications
                     End Try
                 End If
                 ' This runs only when the save above succeeded.
-                NewObjectName = NameTxt.Text
+                NewObjectName = Trim(NameTxt.Text)
 
                 ' OK tells the caller the save succeeded. Closing by Cancel leaves the result as
                 ' Cancel.
