@@ -324,6 +324,7 @@ Public Class WorkflowsControl
                 End If
                 ReloadData("")
             End If
+            designer.Dispose()
         End If
     End Sub
     Protected Sub HandleAddFromTemplate(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -345,8 +346,10 @@ Public Class WorkflowsControl
                     Server.LicenseAWorkflow(GetInfo.GetWorkflowID(designer.FlowName), Me.ParentForm)
                     ReloadData("")
                 End If
+                designer.Dispose()
             End If
         End If
+        sWorkflowTemplate.Dispose()
     End Sub
     Protected Overloads Overrides Sub HandleDelete(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
@@ -499,6 +502,7 @@ Public Class WorkflowsControl
                 For Each itemRow In GetSelectedRowsData()
                     itemRow.InvalidateRow()
                 Next
+                designer.Dispose()
             End If
         Catch
             ReloadData("")
@@ -523,7 +527,7 @@ Public Class WorkflowsControl
                 If _TheWorkflowType = EWorkflowType.Standard Then
                     Server.LicenseAWorkflow(NewWorkflowNumber, Me.ParentForm)
                 End If
-                Exit Function
+                Return NewWorkflowNumber
             End Using
         Catch
             ReloadData("")
@@ -568,6 +572,7 @@ Public Class WorkflowsControl
         Dim Iwo As ImportWorkflows
         Iwo = New ImportWorkflows(Me._TheWorkflowType, Me.WorkflowFolderID)
         Iwo.ShowDialog(Me)
+        Iwo.Dispose()
         ' The grid reloads after the import dialog closes, whatever the outcome, so that imported
         ' items show up.
         ReloadData("")
