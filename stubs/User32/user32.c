@@ -7,7 +7,7 @@
 #include <stddef.h>
 
 #define SLOTS 256
-static struct { void *hwnd; int index; int64_t value; } longs[SLOTS];
+static struct { void *hwnd; int index; int32_t value; } longs[SLOTS];
 static int used;
 
 static int find(void *hwnd, int index)
@@ -17,25 +17,25 @@ static int find(void *hwnd, int index)
     return -1;
 }
 
-int64_t GetWindowLong(void *hwnd, int index)
+int32_t GetWindowLong(void *hwnd, int index)
 {
     int i = find(hwnd, index);
     return i < 0 ? 0 : longs[i].value;
 }
 
-int64_t SetWindowLong(void *hwnd, int index, int64_t value)
+int32_t SetWindowLong(void *hwnd, int index, int32_t value)
 {
     int i = find(hwnd, index);
-    int64_t previous = i < 0 ? 0 : longs[i].value;
+    int32_t previous = i < 0 ? 0 : longs[i].value;
     if (i < 0 && used < SLOTS) i = used++;
     if (i >= 0) { longs[i].hwnd = hwnd; longs[i].index = index; longs[i].value = value; }
     return previous;
 }
 
-int64_t GetWindowLongA(void *hwnd, int index) { return GetWindowLong(hwnd, index); }
-int64_t GetWindowLongW(void *hwnd, int index) { return GetWindowLong(hwnd, index); }
-int64_t SetWindowLongA(void *hwnd, int index, int64_t value) { return SetWindowLong(hwnd, index, value); }
-int64_t SetWindowLongW(void *hwnd, int index, int64_t value) { return SetWindowLong(hwnd, index, value); }
+int32_t GetWindowLongA(void *hwnd, int index) { return GetWindowLong(hwnd, index); }
+int32_t GetWindowLongW(void *hwnd, int index) { return GetWindowLong(hwnd, index); }
+int32_t SetWindowLongA(void *hwnd, int index, int32_t value) { return SetWindowLong(hwnd, index, value); }
+int32_t SetWindowLongW(void *hwnd, int index, int32_t value) { return SetWindowLong(hwnd, index, value); }
 
 /* The title Mono shows comes from the form's Text; the call succeeds. */
 int SetWindowTextA(void *hwnd, const char *text) { return hwnd != NULL && text != NULL; }
