@@ -68,6 +68,7 @@ namespace ActivityLibrary
             this.ClientSize = new System.Drawing.Size(390, 190);
             this.Name = "FormProblemStatus";
             this.Text = "FormProblemStatus";
+            this.Load += new System.EventHandler(this.FormProblemStatus_Load);
             this.gbSettings.ResumeLayout(false);
             this.ResumeLayout(false);
 

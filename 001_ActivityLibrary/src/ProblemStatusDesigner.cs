@@ -19,6 +19,9 @@ namespace ActivityLibrary
         {
             using (FormProblemStatus form = new FormProblemStatus(parentActivity, this))
             {
+                // 0 means no problem was chosen yet, so the list stays empty as before.
+                if (parentActivity.ProblemId != 0)
+                    form.selectedProblemId = parentActivity.ProblemId;
                 ShowForm(form);
             }
         }

@@ -109,6 +109,34 @@ public class DialogTests
     }
 
     [Fact]
+    public void ProblemStatusDialogShowsAndKeepsStoredProblem()
+    {
+        string name = "problem-" + Guid.NewGuid().ToString("N").Substring(0, 8);
+        int problemId;
+        using (var connection = new SqlConnection(Connection))
+        using (var command = new SqlCommand("INSERT INTO TBL_Problems (Name) VALUES (@name); SELECT CAST(SCOPE_IDENTITY() AS int)", connection))
+        {
+            command.Parameters.AddWithValue("@name", name);
+            connection.Open();
+            problemId = (int)command.ExecuteScalar();
+        }
+        var status = new ProblemStatus { ProblemId = problemId };
+        string shown = null;
+        EditInDesigner(status, form =>
+        {
+            if (!(form is FormProblemStatus))
+                return false;
+            shown = Find<ComboBox>(form, "cmbProblem").Text;
+            Find<Button>(form, shown == name ? "btnOk" : "btnCancel").PerformClick();
+            return true;
+        });
+
+        Assert.Equal(name, shown);
+        Assert.True(status.IsValid);
+        Assert.Equal(problemId, status.ProblemId);
+    }
+
+    [Fact]
     public void SqlQueryDialogSavesQueryAndConnection()
     {
         var query = new TSQLQuery();
