@@ -123,7 +123,7 @@ namespace Memory
             if (currNode != null)
             {
                 string[] array = path.Split(new string[] { "." }, System.StringSplitOptions.RemoveEmptyEntries);
-                for (int index = 0; index < array.Length; index++)
+                for (int index = 0; index < array.Length && currNode != null; index++)
                 {
                     // "parent" climbs one level and, unlike other segments, goes through no name
                     // mapping. Climbing past the root leaves currNode null, which ends the lookup

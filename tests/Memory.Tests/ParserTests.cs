@@ -27,6 +27,7 @@ public class ParserTests
 
         Parser.SetWorkflowMemoryNodeData("main.x", "root value");
         Assert.Equal("root value", Parser.GetWorkflowMemoryNodeData("sub.parent.x"));
+        Assert.Null(Parser.GetWorkflowMemoryNodeData("main.parent.x"));
     }
 
     [Fact]
