@@ -110,4 +110,25 @@ public class GatewayTests
         Assert.True(eyeShareServiceGateway.FillSettingsData().Settings.Count > 0);
         Assert.True(eyeShareServiceGateway.FillUserData().UserDetails.Rows.Count > 0);
     }
+
+    [Fact]
+    public void TheDutyManagersRowComparerHashesRowsOfOneIdAlike()
+    {
+        var comparer = (System.Collections.Generic.IEqualityComparer<dsDutyData.DutyDetailsRow>)Activator.CreateInstance(
+            typeof(eyeShareUiInfrastructure.Managers.DutyManager).Assembly.GetType("eyeShareUiInfrastructure.Utils.RowComparer"));
+        var saved = new dsDutyData().DutyDetails;
+        var changes = new dsDutyData().DutyDetails;
+        var row = saved.NewDutyDetailsRow();
+        var copy = changes.NewDutyDetailsRow();
+        var deleted = changes.NewDutyDetailsRow();
+        row.ID = copy.ID = 5;
+        saved.AddDutyDetailsRow(row);
+        changes.AddDutyDetailsRow(copy);
+        changes.AddDutyDetailsRow(deleted);
+        deleted.AcceptChanges();
+        deleted.Delete();
+
+        Assert.Single(new[] { row, copy }.Distinct(comparer));
+        Assert.Equal(2, new[] { row, deleted }.Distinct(comparer).Count());
+    }
 }

@@ -17,12 +17,12 @@ namespace eyeShareUiInfrastructure.Utils
         }
 
         /// <summary>
-        /// Hash uses row identity, not ID, so distinct row objects with the same ID usually land in
-        /// different buckets and are not matched by hash-based LINQ.
+        /// Hash uses the ID, as Equals does, so distinct row objects with the same ID land in the
+        /// same bucket. A deleted row, which Equals never matches as x, keeps its identity hash.
         /// </summary>
         public int GetHashCode(dsDutyData.DutyDetailsRow obj)
         {
-             return obj.GetHashCode(); 
+             return obj.RowState != System.Data.DataRowState.Deleted ? obj.ID.GetHashCode() : obj.GetHashCode(); 
         }
     }
 }
