@@ -181,9 +181,9 @@ namespace Syncfusion.GridHelper.V2.Grouping
 
 			GridTable gtbl = this.gridContainer.Table;
 
-			// Any relation marks the grid as nested. MergeCells then stretches every horizontal
-			// merge to the last table column.
-			if(tballcnt > 0)
+			// Any relation marks the grid as nested once the top table holds records. MergeCells then
+			// stretches every horizontal merge to the last table column.
+			if(tballcnt > 0 && rCnt > 0)
 			{
 				this.IsNested = true;
 				if(gCnt > 0)
