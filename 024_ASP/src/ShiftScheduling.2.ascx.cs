@@ -150,6 +150,7 @@ public partial class ShiftScheduling : System.Web.UI.UserControl
         }
         else if (e.Command == SchedulerNavigationCommand.SwitchToWeekView)
         {
+            RadScheduler1.CurrentView = SchedulerViewType.WeekView;
             RadScheduler1.SelectedDate = (DateTime)e.TargetDate;
             lblFromDate.Text = Common.GetDate(e.TargetDate,"FromDate");
             lblToDate.Text = Common.GetDate(e.TargetDate, "ToDate");
@@ -163,6 +164,7 @@ public partial class ShiftScheduling : System.Web.UI.UserControl
         }
         else if (e.Command == SchedulerNavigationCommand.SwitchToDayView)
         {
+            RadScheduler1.CurrentView = SchedulerViewType.DayView;
             RadScheduler1.SelectedDate = (DateTime)e.TargetDate;
             lblFromDate.Text = Common.GetDate(e.TargetDate, "FromDate");
             lblToDate.Text = Common.GetDate(e.TargetDate, "ToDate");
