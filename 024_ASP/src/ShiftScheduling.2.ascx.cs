@@ -225,7 +225,11 @@ public partial class ShiftScheduling : System.Web.UI.UserControl
     protected void RadCalendar1_SelectionChanged(object sender, Telerik.Web.UI.Calendar.SelectedDatesEventArgs e)
     {
         // Multi-select is enabled, but only the first selected date drives the scheduler. An empty
-        // selection would throw here.
+        // selection (the selected date clicked again) leaves the scheduler where it is.
+        if (e.SelectedDates.Count == 0)
+        {
+            return;
+        }
         RadScheduler1.SelectedDate = e.SelectedDates[0].Date;
         lblFromDate.Text = Common.GetDate(RadScheduler1.SelectedDate, "FromDate");
         lblToDate.Text = Common.GetDate(RadScheduler1.SelectedDate, "ToDate");
