@@ -57,7 +57,7 @@ namespace ModuleComm.Commons.MessageEncryptor
             // doesn't need to decrypt the envelope
             memoryStream.Write(buffer.Array, 0, messageOffset);
 
-            using (CryptoStream cryptoStream = new CryptoStream(memoryStream, encryptor, CryptoStreamMode.Write))
+            using (CryptoStream cryptoStream = new CryptoStream(memoryStream, tripleDESProvider.CreateEncryptor(), CryptoStreamMode.Write))
             {
                 cryptoStream.Write(buffer.Array, messageOffset, buffer.Count);
             }
@@ -88,7 +88,7 @@ namespace ModuleComm.Commons.MessageEncryptor
             int bufferSize = 4096;
             byte[] outputBuffer = bufferManager.TakeBuffer(bufferSize);
             Array.Clear(outputBuffer, 0, outputBuffer.Length);
-            using (CryptoStream cryptoStream = new CryptoStream(sourceBuffer, decryptor, CryptoStreamMode.Read))
+            using (CryptoStream cryptoStream = new CryptoStream(sourceBuffer, tripleDESProvider.CreateDecryptor(), CryptoStreamMode.Read))
             {
                 while (true)
                 {

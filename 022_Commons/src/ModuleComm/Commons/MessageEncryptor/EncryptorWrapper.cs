@@ -65,7 +65,7 @@ namespace ModuleComm.Commons.MessageEncryptor
             //Otherwise our headers will be encrypted as well.
             dataStream.Write(buffer.Array, 0, messageOffset);
 
-            using (CryptoStream cryptoStream = new CryptoStream(dataStream, encryptor, CryptoStreamMode.Write))
+            using (CryptoStream cryptoStream = new CryptoStream(dataStream, tripleDESProvider.CreateEncryptor(), CryptoStreamMode.Write))
             {
                 //Write encrypted data to stream.
                 cryptoStream.Write(buffer.Array, messageOffset, buffer.Count);
@@ -119,7 +119,7 @@ namespace ModuleComm.Commons.MessageEncryptor
             Array.Clear(tempBuffer, 0, tempBuffer.Length);
 
             //Decrypt the incoming data appropriately
-            using (CryptoStream cryptoStream = new CryptoStream(cryptoData, decryptor, CryptoStreamMode.Read))
+            using (CryptoStream cryptoStream = new CryptoStream(cryptoData, tripleDESProvider.CreateDecryptor(), CryptoStreamMode.Read))
             {
                 int readBytes;
                 while (true)
