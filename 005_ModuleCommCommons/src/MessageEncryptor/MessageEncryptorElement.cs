@@ -23,7 +23,7 @@ namespace ModuleComm.Commons.MessageEncryptor
         {
             get
             {
-                return typeof(MessageEncryptorElement);
+                return typeof(MessageEncryptorBindingElement);
             }
         }
 
