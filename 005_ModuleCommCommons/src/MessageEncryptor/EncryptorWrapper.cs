@@ -122,7 +122,6 @@ namespace ModuleComm.Commons.MessageEncryptor
             bufferManager.ReturnBuffer(buffer.Array);
 
             // Release the additional crypto buffers
-            bufferManager.ReturnBuffer(decryptedBuffer);
             bufferManager.Clear();
 
 
