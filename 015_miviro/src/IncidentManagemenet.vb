@@ -626,12 +626,11 @@ Public Class IncidentManagemenet
 
             End If
 
-            Me.HistoryGrid.EndUpdate()
-
         Catch
             writelog(2, "Unable to load incident history " & Err.Description)
         End Try
 
+        Me.HistoryGrid.EndUpdate()
 
     End Sub
     Sub LoadHistoryLine(ByVal HistoryID As Integer, ByVal DateOpen As Date, ByVal DateClose As Date, ByVal TTR As Integer, ByVal Update As Boolean)
@@ -757,11 +756,11 @@ Public Class IncidentManagemenet
 
             End If
 
-            Me.InstancesGrid.EndUpdate()
-
         Catch
             writelog(2, "Unable to load incident history " & Err.Description)
         End Try
+
+        Me.InstancesGrid.EndUpdate()
 
     End Sub
     Sub LoadInstanceLine(ByVal DateOpen As Date, ByVal EventNumber As String, ByVal State As Integer, ByVal EventText As String, ByVal Rules As Integer, ByVal ParentEventNumber As String)
@@ -901,150 +900,164 @@ Public Class IncidentManagemenet
 #Region "Timer"
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Try
 
-        CalculateOpenTime()
+            CalculateOpenTime()
 
-        ' Polling runs only while the newest history row is selected. The update branch always
-        ' writes to row 1, whatever row is selected.
-        If Me.get_History_selected_row = 1 Then
+            ' Polling runs only while the newest history row is selected. The update branch always
+            ' writes to row 1, whatever row is selected.
+            If Me.get_History_selected_row = 1 Then
 
-            Using sqlConnection1 As New SqlConnection(Public_Subs.connectionstring)
+                Using sqlConnection1 As New SqlConnection(Public_Subs.connectionstring)
 
-                sqlConnection1.Open()
+                    sqlConnection1.Open()
 
-                Me.HistoryGrid.BeginUpdate()
+                    Me.HistoryGrid.BeginUpdate()
+                    Try
 
-                ' The >= test re-reads the latest entry on every tick, so its close date and
-                ' TTR appear once they are set. Any row with a higher Number is a new entry.
-                Using sqlcmd As New SqlCommand("SELECT Number, DateOpen, DateClose, TTR FROM TBL_Incidents_History Where Number >= @LastHistoryID and IncidentNumber = @IncidentNumber order by Number ", sqlConnection1)
-                    sqlcmd.Parameters.AddWithValue("@LastHistoryID", Me.LastHistoryID)
-                    sqlcmd.Parameters.AddWithValue("@IncidentNumber", IncidentNumber)
+                        ' The >= test re-reads the latest entry on every tick, so its close date and
+                        ' TTR appear once they are set. Any row with a higher Number is a new entry.
+                        Using sqlcmd As New SqlCommand("SELECT Number, DateOpen, DateClose, TTR FROM TBL_Incidents_History Where Number >= @LastHistoryID and IncidentNumber = @IncidentNumber order by Number ", sqlConnection1)
+                            sqlcmd.Parameters.AddWithValue("@LastHistoryID", Me.LastHistoryID)
+                            sqlcmd.Parameters.AddWithValue("@IncidentNumber", IncidentNumber)
 
-                    Using sqlreader As SqlDataReader = sqlcmd.ExecuteReader
-                        Dim dateopen As Date
-                        Dim dateclose As Date
-                        Dim ttr As Integer
-                        While sqlreader.Read
-                            dateopen = Date.MinValue
-                            dateclose = Date.MinValue
-                            ttr = 0
-                            If sqlreader.Item("DateOpen") IsNot DBNull.Value Then
-                                dateopen = sqlreader.Item("DateOpen")
-                            End If
-                            If sqlreader.Item("DateClose") IsNot DBNull.Value Then
-                                dateclose = sqlreader.Item("DateClose")
-                            End If
-                            If sqlreader.Item("TTR") IsNot DBNull.Value Then
-                                ttr = sqlreader.Item("TTR")
-                            End If
+                            Using sqlreader As SqlDataReader = sqlcmd.ExecuteReader
+                                Dim dateopen As Date
+                                Dim dateclose As Date
+                                Dim ttr As Integer
+                                While sqlreader.Read
+                                    dateopen = Date.MinValue
+                                    dateclose = Date.MinValue
+                                    ttr = 0
+                                    If sqlreader.Item("DateOpen") IsNot DBNull.Value Then
+                                        dateopen = sqlreader.Item("DateOpen")
+                                    End If
+                                    If sqlreader.Item("DateClose") IsNot DBNull.Value Then
+                                        dateclose = sqlreader.Item("DateClose")
+                                    End If
+                                    If sqlreader.Item("TTR") IsNot DBNull.Value Then
+                                        ttr = sqlreader.Item("TTR")
+                                    End If
 
-                            ' An equal Number means the entry already shown at row 1, so it is
-                            ' updated in place and not inserted again.
-                            If LastHistoryID = sqlreader.Item("Number") Then
-                                'Update Line
-                                Me.LoadHistoryLine(sqlreader.Item("Number"), dateopen, dateclose, ttr, True)
-                                ' Once a real close date arrives, the row's yellow marking for
-                                ' the open entry is repainted white.
-                                If dateclose > Date.MinValue Then
-                                    Me.HistoryGrid(1, 1).BackColor = Color.White
-                                    Me.HistoryGrid(1, 2).BackColor = Color.White
-                                    Me.HistoryGrid(1, 3).BackColor = Color.White
-                                End If
-                            Else
-                                'New Line
-                                Me.LoadHistoryLine(sqlreader.Item("Number"), dateopen, dateclose, ttr, False)
-                                Me.HistoryGrid(1, 1).BackColor = Color.Yellow
-                                Me.HistoryGrid(1, 2).BackColor = Color.Yellow
-                                Me.HistoryGrid(1, 3).BackColor = Color.Yellow
-                            End If
-                            Me.LastHistoryID = sqlreader.Item("Number")
+                                    ' An equal Number means the entry already shown at row 1, so it is
+                                    ' updated in place and not inserted again.
+                                    If LastHistoryID = sqlreader.Item("Number") Then
+                                        'Update Line
+                                        Me.LoadHistoryLine(sqlreader.Item("Number"), dateopen, dateclose, ttr, True)
+                                        ' Once a real close date arrives, the row's yellow marking for
+                                        ' the open entry is repainted white.
+                                        If dateclose > Date.MinValue Then
+                                            Me.HistoryGrid(1, 1).BackColor = Color.White
+                                            Me.HistoryGrid(1, 2).BackColor = Color.White
+                                            Me.HistoryGrid(1, 3).BackColor = Color.White
+                                        End If
+                                    Else
+                                        'New Line
+                                        Me.LoadHistoryLine(sqlreader.Item("Number"), dateopen, dateclose, ttr, False)
+                                        Me.HistoryGrid(1, 1).BackColor = Color.Yellow
+                                        Me.HistoryGrid(1, 2).BackColor = Color.Yellow
+                                        Me.HistoryGrid(1, 3).BackColor = Color.Yellow
+                                    End If
+                                    Me.LastHistoryID = sqlreader.Item("Number")
 
-                        End While
+                                End While
 
-                    End Using
+                            End Using
+
+                        End Using
+
+                    Finally
+                        Me.HistoryGrid.EndUpdate()
+                    End Try
+                    Me.HistoryGrid.Refresh()
+
+
+                    Me.InstancesGrid.BeginUpdate()
+                    Try
+
+                        If Me.IncidentType = 0 Or Me.IncidentType = 1 Then
+
+                            ' Each reader on this shared connection is closed by its Using block
+                            ' before the next command runs on the same connection.
+                            Using sqlcmd1 As New SqlCommand("SELECT * FROM Incidents_Logs Where Number > @LastInstanceNumber and  HistoryID = @HistoryID order by DateOpen ASC ", sqlConnection1)
+                                sqlcmd1.Parameters.AddWithValue("@LastInstanceNumber", Me.LastInstanceNumber)
+                                sqlcmd1.Parameters.AddWithValue("@HistoryID", Me.CurrentHistoryNumber)
+
+                                Using sqlreader1 As SqlDataReader = sqlcmd1.ExecuteReader
+                                    While sqlreader1.Read
+                                        Me.LastInstanceNumber = sqlreader1.Item("Number")
+                                        Me.LoadInstanceLine(sqlreader1.Item("DateOpen"), sqlreader1.Item("EventNumber"), sqlreader1.Item("State"), sqlreader1.Item("EventText"), sqlreader1.Item("RunWorkflow"), sqlreader1.Item("ParentEventNumber"))
+                                        ' A new instance may change the site and severity, so both are
+                                        ' re-read and the details grid is rebuilt for each row.
+                                        Me.Incident_Site = GetInfo.Get_Incident_Site_Number(Me.IncidentNumber)
+                                        Me.Incident_Severity = GetInfo.Get_Incident_Severity_Number(Me.IncidentNumber)
+                                        Me.LoadDetailsGrid()
+                                    End While
+                                End Using
+                            End Using
+
+                        Else
+
+                            Using sqlcmd1 As New SqlCommand("SELECT * FROM TBL_Services_Logs Where Number > @LastInstanceNumber and HistoryID = @HistoryID order by DateOpen ASC ", sqlConnection1)
+                                sqlcmd1.Parameters.AddWithValue("@LastInstanceNumber", Me.LastInstanceNumber)
+                                sqlcmd1.Parameters.AddWithValue("@HistoryID", Me.CurrentHistoryNumber)
+
+                                Using sqlreader1 As SqlDataReader = sqlcmd1.ExecuteReader
+                                    While sqlreader1.Read
+
+                                        Me.LastInstanceNumber = sqlreader1.Item("Number")
+                                        Me.LoadServiceLine(sqlreader1.Item("IncidentState"), sqlreader1.Item("DateOpen"), sqlreader1.Item("IncidentNumber"), sqlreader1.Item("IncidentEvent"))
+                                        Me.CurrentEventNumber = sqlreader1.Item("EventNumber")
+                                        Me.Incident_Site = GetInfo.Get_Incident_Site_Number(Me.IncidentNumber)
+                                        Me.Incident_Severity = GetInfo.Get_Incident_Severity_Number(Me.IncidentNumber)
+                                        Me.LoadDetailsGrid()
+
+                                    End While
+                                End Using
+
+                            End Using
+
+                        End If
+                    Finally
+                        Me.InstancesGrid.EndUpdate()
+                    End Try
+
+                    Me.RemarksGrid.BeginUpdate()
+                    Try
+
+                        Using sqlcmd As New SqlCommand("SELECT * from TBL_Remarks where number > @LastRemarkNumber and historyid = @HistoryID", sqlConnection1)
+                            sqlcmd.Parameters.AddWithValue("@LastRemarkNumber", Me.LastRemarkNumber)
+                            sqlcmd.Parameters.AddWithValue("@HistoryID", Me.CurrentHistoryNumber)
+
+                            Using sqlreader As SqlDataReader = sqlcmd.ExecuteReader
+
+                                Dim dateopen As Date
+                                While sqlreader.Read
+
+                                    Me.LastRemarkNumber = sqlreader.Item("Number")
+
+                                    dateopen = Date.MinValue
+                                    If sqlreader.Item("DateOpen") IsNot DBNull.Value Then
+                                        dateopen = sqlreader.Item("DateOpen")
+                                    End If
+                                    LoadRemarkLine(dateopen, sqlreader.Item("UserName"), sqlreader.Item("Message"))
+
+                                End While
+
+                            End Using
+
+                        End Using
+                    Finally
+                        Me.RemarksGrid.EndUpdate()
+                    End Try
 
                 End Using
 
-                Me.HistoryGrid.EndUpdate()
-                Me.HistoryGrid.Refresh()
+            End If
 
-
-                Me.InstancesGrid.BeginUpdate()
-
-                If Me.IncidentType = 0 Or Me.IncidentType = 1 Then
-
-                    ' Each reader on this shared connection is closed by its Using block
-                    ' before the next command runs on the same connection.
-                    Using sqlcmd1 As New SqlCommand("SELECT * FROM Incidents_Logs Where Number > @LastInstanceNumber and  HistoryID = @HistoryID order by DateOpen ASC ", sqlConnection1)
-                        sqlcmd1.Parameters.AddWithValue("@LastInstanceNumber", Me.LastInstanceNumber)
-                        sqlcmd1.Parameters.AddWithValue("@HistoryID", Me.CurrentHistoryNumber)
-
-                        Using sqlreader1 As SqlDataReader = sqlcmd1.ExecuteReader
-                            While sqlreader1.Read
-                                Me.LastInstanceNumber = sqlreader1.Item("Number")
-                                Me.LoadInstanceLine(sqlreader1.Item("DateOpen"), sqlreader1.Item("EventNumber"), sqlreader1.Item("State"), sqlreader1.Item("EventText"), sqlreader1.Item("RunWorkflow"), sqlreader1.Item("ParentEventNumber"))
-                                ' A new instance may change the site and severity, so both are
-                                ' re-read and the details grid is rebuilt for each row.
-                                Me.Incident_Site = GetInfo.Get_Incident_Site_Number(Me.IncidentNumber)
-                                Me.Incident_Severity = GetInfo.Get_Incident_Severity_Number(Me.IncidentNumber)
-                                Me.LoadDetailsGrid()
-                            End While
-                        End Using
-                    End Using
-
-                Else
-
-                    Using sqlcmd1 As New SqlCommand("SELECT * FROM TBL_Services_Logs Where Number > @LastInstanceNumber and HistoryID = @HistoryID order by DateOpen ASC ", sqlConnection1)
-                        sqlcmd1.Parameters.AddWithValue("@LastInstanceNumber", Me.LastInstanceNumber)
-                        sqlcmd1.Parameters.AddWithValue("@HistoryID", Me.CurrentHistoryNumber)
-
-                        Using sqlreader1 As SqlDataReader = sqlcmd1.ExecuteReader
-                            While sqlreader1.Read
-
-                                Me.LastInstanceNumber = sqlreader1.Item("Number")
-                                Me.LoadServiceLine(sqlreader1.Item("IncidentState"), sqlreader1.Item("DateOpen"), sqlreader1.Item("IncidentNumber"), sqlreader1.Item("IncidentEvent"))
-                                Me.CurrentEventNumber = sqlreader1.Item("EventNumber")
-                                Me.Incident_Site = GetInfo.Get_Incident_Site_Number(Me.IncidentNumber)
-                                Me.Incident_Severity = GetInfo.Get_Incident_Severity_Number(Me.IncidentNumber)
-                                Me.LoadDetailsGrid()
-
-                            End While
-                        End Using
-
-                    End Using
-
-                End If
-                Me.InstancesGrid.EndUpdate()
-
-                Me.RemarksGrid.BeginUpdate()
-
-                Using sqlcmd As New SqlCommand("SELECT * from TBL_Remarks where number > @LastRemarkNumber and historyid = @HistoryID", sqlConnection1)
-                    sqlcmd.Parameters.AddWithValue("@LastRemarkNumber", Me.LastRemarkNumber)
-                    sqlcmd.Parameters.AddWithValue("@HistoryID", Me.CurrentHistoryNumber)
-
-                    Using sqlreader As SqlDataReader = sqlcmd.ExecuteReader
-
-                        Dim dateopen As Date
-                        While sqlreader.Read
-
-                            Me.LastRemarkNumber = sqlreader.Item("Number")
-
-                            dateopen = Date.MinValue
-                            If sqlreader.Item("DateOpen") IsNot DBNull.Value Then
-                                dateopen = sqlreader.Item("DateOpen")
-                            End If
-                            LoadRemarkLine(dateopen, sqlreader.Item("UserName"), sqlreader.Item("Message"))
-
-                        End While
-
-                    End Using
-
-                End Using
-                Me.RemarksGrid.EndUpdate()
-
-            End Using
-
-        End If
+        Catch
+            writelog(2, "Incident timer error " & Err.Description)
+        End Try
 
     End Sub
 

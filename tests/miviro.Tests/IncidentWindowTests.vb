@@ -100,6 +100,25 @@ Public Class IncidentWindowTests
     End Sub
 
     <Fact>
+    Public Sub TheIncidentWindowLogsAnInstanceItCannotReadAndGoesOn()
+        LoggedIn.AsUser()
+        Dim incident = IncidentWithInstance("fan slow " & Guid.NewGuid().ToString("N"))
+        Dim history = CInt(ReadBack("SELECT MAX(HistoryID) FROM Incidents_Logs WHERE IncidentNumber = @p0", incident.Number))
+        Dim unreadable = "INSERT INTO Incidents_Logs (HistoryID, IncidentNumber, Eventnumber, DateOpen, State, EventText, runworkflow) VALUES (@p0, @p1, @p2, @p3, 1, 'no parent', 0)"
+        ReadBack(unreadable, history, incident.Number, incident.EventNumber, Now)
+        Try
+            Dim window = Manage(incident.Number)
+            window.Timer1.Enabled = False
+            ReadBack(unreadable, history, incident.Number, incident.EventNumber, Now)
+            Invoke(window, "Timer1_Tick", window.Timer1, EventArgs.Empty)
+            ' neither the load nor the tick leaves the instances grid frozen in an update
+            Assert.Equal(0, GetType(GridControl).GetField("updating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window.InstancesGrid))
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheDashboardShowsTheEventAndTheKnowledgeBase()
         LoggedIn.AsUser()
         Dim text = "ups on battery " & Guid.NewGuid().ToString("N")
