@@ -525,7 +525,7 @@ Public Class IncidentManagemenet
         Else
 
             Me.UltraGroupBox2.Text = "Service Incidents"
-            Me.InstancesGrid.RowCount = 0
+            If Not Me.FormLoaded Then Me.InstancesGrid.RowCount = 0
             Me.InstancesGrid.ColCount = 4
             Me.InstancesGrid.Cols.HeaderCount = -1
             Me.InstancesGrid.Model.Cols.Hidden(0) = True
