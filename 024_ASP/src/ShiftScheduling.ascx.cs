@@ -197,6 +197,11 @@ public partial class ShiftScheduling : System.Web.UI.UserControl
 
     protected void RadCalendar1_SelectionChanged(object sender, Telerik.Web.UI.Calendar.SelectedDatesEventArgs e)
     {
+        // The selected date clicked again leaves an empty selection and the scheduler where it is.
+        if (e.SelectedDates.Count == 0)
+        {
+            return;
+        }
         DateTime date = e.SelectedDates[0].Date;
         RadScheduler1.SelectedDate = date;
     }
