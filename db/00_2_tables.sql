@@ -105,7 +105,11 @@ CREATE TABLE dbo.TBL_Services_Logs (
     HistoryID int NULL,
     DateOpen datetime NULL,
     Message nvarchar(max) NULL,
-    State int NULL
+    State int NULL,
+    IncidentState int NULL,
+    IncidentNumber int NULL,
+    IncidentEvent nvarchar(max) NULL,
+    EventNumber nvarchar(50) NULL
 );
 GO
 CREATE TABLE dbo.TBL_Remarks (
