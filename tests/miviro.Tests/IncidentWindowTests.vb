@@ -119,6 +119,25 @@ Public Class IncidentWindowTests
     End Sub
 
     <Fact>
+    Public Sub AProblemIncidentKeepsItsServiceRowsWhenItsWindowIsResized()
+        LoggedIn.AsUser()
+        Dim text = "db down " & Guid.NewGuid().ToString("N")
+        Dim number = NewIncident(text, 2, 10)
+        Dim history = CInt(ReadBack("INSERT INTO TBL_Incidents_History (IncidentNumber, DateOpen) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", number, Now))
+        ReadBack("INSERT INTO TBL_Services_Logs (HistoryID, DateOpen, IncidentState, IncidentNumber, IncidentEvent, EventNumber) VALUES (@p0, @p1, 1, @p2, @p3, 'e1')", history, Now, number, text)
+        Try
+            Dim window = Manage(number)
+            window.Timer1.Enabled = False
+            Dim rows = window.InstancesGrid.RowCount
+            Assert.True(rows > 0)
+            window.Width += 40
+            Assert.Equal(rows, window.InstancesGrid.RowCount)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheDashboardShowsTheEventAndTheKnowledgeBase()
         LoggedIn.AsUser()
         Dim text = "ups on battery " & Guid.NewGuid().ToString("N")
