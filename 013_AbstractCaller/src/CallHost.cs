@@ -78,9 +78,11 @@ namespace AbstractCaller
 
             this.IsFree = false;
 
-            // A monitor thread from the previous session may still be spinning on the old
-            // session's queue; it is stopped before the new session replaces the handler.
-            if (ThreadQueuedActionsMonitor != null && ThreadQueuedActionsMonitor.IsAlive)
+            // A monitor thread from the previous session may still be waiting on the old
+            // session's queue; it is stopped before the new session replaces the handler, unless
+            // it is the thread that freed the host and now starts this session: that one leaves
+            // its loop once it returns.
+            if (ThreadQueuedActionsMonitor != null && ThreadQueuedActionsMonitor.IsAlive && ThreadQueuedActionsMonitor != Thread.CurrentThread)
                 ThreadQueuedActionsMonitor.Abort();
 
             // The previous handler is terminated and disposed before a new one is created, so only
@@ -119,17 +121,20 @@ namespace AbstractCaller
 
         private void MonitorQueuedActions()
         {
+            // The session this thread serves; a later session gets its own thread.
+            CallSession session = CallSessionAssigned;
             try
             {
                 // Set at thread start so the first dequeued action runs at once, even if an
                 // earlier session left the event unsignalled.
                 ReadyForNextAction.Set();
-                // The loop runs only while a session is held; ForceTerminateCall and
-                // OnCallDisconnected set IsFree to true, which ends it after the current action.
-                while (!IsFree)
+                // The loop runs only while its session is held; ForceTerminateCall and
+                // OnCallDisconnected set IsFree to true, and HandleCall assigns a new session,
+                // which ends it after the current action.
+                while (!IsFree && session == CallSessionAssigned)
                 {
                     CallerAction actionToExecute = null;
-                    while ((actionToExecute = CallSessionAssigned.DequeueNextAction()) == null) ;
+                    while ((actionToExecute = session.DequeueNextAction()) == null) ;
 
                     // Waits for the previous action's completion or timeout handler to signal;
                     // Reset then blocks the next pass until this action finishes, so at most one

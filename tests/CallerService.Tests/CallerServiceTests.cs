@@ -205,6 +205,22 @@ namespace CallerService.Tests
         }
 
         [Fact]
+        public void NscSecondCallDialsOnceTheFirstHangsUp()
+        {
+            // The NSC line reports the hang-up on the thread that runs the actions, which then
+            // starts the waiting call.
+            var engine = InitEngine("1");
+            engine.Caller.MakeCall(Dial("5550100", 91, 21));
+            var first = engine.WaitFor(Of<DialActionResult>(91)).AttachedCallSession;
+            engine.Caller.MakeCall(Dial("5550101", 92, 21));
+            engine.Caller.AddCallerAction(new DisconnectAction(first, TimeSpan.FromSeconds(10)));
+            var second = engine.WaitFor(Of<DialActionResult>(92)).AttachedCallSession;
+            engine.Caller.AddCallerAction(new DisconnectAction(second, TimeSpan.FromSeconds(10)));
+            engine.WaitFor(Of<DisconnectActionResult>(92));
+            ((ICommunicationObject)engine.Caller).Abort();
+        }
+
+        [Fact]
         public void BusyNumberIsReported()
         {
             var engine = InitEngine();
