@@ -38,6 +38,7 @@ public class SlipTests
         CacheHelper.CacheMethodDelegate<string> method = p => { calls++; return null; };
 
         Assert.Null(CacheHelper.CallCacheMethod("missing-" + Guid.NewGuid(), method, false));
-        Assert.Equal(1, calls);
+        Assert.Null(CacheHelper.CallCacheMethod("missing-" + Guid.NewGuid(), method, CommonInfrastructure.Enums.ExpiryType.None, null, true));
+        Assert.Equal(2, calls);
     }
 }

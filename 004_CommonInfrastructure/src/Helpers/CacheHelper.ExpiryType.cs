@@ -244,13 +244,14 @@ namespace CommonInfrastructure.Helpers
             {
                 stringHashKey = CacheHelper.GetHashValueAsString(strKey);
                 actualObject = GetFromCache(stringHashKey);
-                // A null result from the delegate cannot be told apart from a miss, so the
-                // delegate runs again on the next call.
+                // A null result from the delegate cannot be told apart from a miss, so it is not
+                // cached and the delegate runs again on the next call.
                 if (actualObject == null)
                 {
                     returnObject = cacheMethod(parameters);
                     // The entry is stored under the hash string, not under strKey itself.
-                    AddObjectInCache(stringHashKey, returnObject, expiryType, expirationValue);
+                    if (returnObject != null)
+                        AddObjectInCache(stringHashKey, returnObject, expiryType, expirationValue);
                 }
                 else
                 {
