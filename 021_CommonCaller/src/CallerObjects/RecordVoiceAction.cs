@@ -24,8 +24,8 @@ namespace CommonCaller.CallerObjects
         #region Properties
 
         /// <summary>
-        /// Both the timeout and recording-ended handlers check this flag before reporting. It
-        /// starts false and nothing shown sets it, so both can report.
+        /// Both the timeout and recording-ended handlers check this flag before reporting, and
+        /// the first to report sets it, so only one of them reports.
         /// </summary>
         [DataMember]
         private bool m_Handled = false;
@@ -122,6 +122,7 @@ namespace CommonCaller.CallerObjects
         {
             if (!m_Handled && ActionTimedout != null)
             {
+                m_Handled = true;
                 // A timeout reports an empty base64 payload, the same value a failed file read
                 // produces.
                 RecordVoiceActionResult result = new RecordVoiceActionResult(AttachedCallSession, string.Empty);
@@ -138,6 +139,7 @@ namespace CommonCaller.CallerObjects
         {
             if (!m_Handled)
             {
+                m_Handled = true;
                 //Read file from Record file path and convert it to base64
                 string content = ReadFileAndConvertToBase64(m_RecordFilePath);
                 if (ActionCompleted != null)
