@@ -182,8 +182,8 @@ Module symeZo
 
 #Region "get message from Microsoft MQ"
     ''' <summary>
-    ''' GetAllMessages copies the queue without removing anything. Purge empties it only after every
-    ''' copy has been enqueued.
+    ''' GetAllMessages copies the queue without removing anything. Each copied message is then
+    ''' received by its id once it has been enqueued, so one that arrives meanwhile stays for the next run.
     ''' </summary>
     Public Function GetMicrosoftMQMessages() As Boolean
         Dim qu As MessageQueue
@@ -210,10 +210,10 @@ Module symeZo
                     NewMessage("Body") = result
                     NewMessage("Date") = Now
                     IncomingMessageQueue.Enqueue(NewMessage)
+                    qu.ReceiveById(m.Id)
                     writelog(1, "Incoming Message:")
                     writelog(1, result)
                 Next
-                qu.Purge()
             Else
                 'the queue is empty
                 writelog(2, "No messages to retrive")

@@ -53,6 +53,7 @@ namespace System.Messaging
 
     public class Message
     {
+        public string Id { get; set; }
         public IMessageFormatter Formatter { get; set; } = new XmlMessageFormatter();
         public Stream BodyStream { get; set; } = new MemoryStream();
         public object Body => Formatter.Read(this);
@@ -79,13 +80,16 @@ namespace System.Messaging
 
         public Message[] GetAllMessages()
         {
-            return Files().Select(file => new Message { Formatter = Formatter, BodyStream = new MemoryStream(File.ReadAllBytes(file)) }).ToArray();
+            return Files().Select(file => new Message { Id = Path.GetFileNameWithoutExtension(file), Formatter = Formatter, BodyStream = new MemoryStream(File.ReadAllBytes(file)) }).ToArray();
         }
 
-        public void Purge()
+        /// <summary>Takes the message of that id off the queue.</summary>
+        public Message ReceiveById(string id)
         {
-            foreach (string file in Files())
-                File.Delete(file);
+            string file = Path.Combine(Folder(), id + ".msg");
+            Message message = new Message { Id = id, Formatter = Formatter, BodyStream = new MemoryStream(File.ReadAllBytes(file)) };
+            File.Delete(file);
+            return message;
         }
 
         public void Send(object obj)

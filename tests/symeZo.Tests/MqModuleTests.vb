@@ -95,7 +95,22 @@ Public Class MqModuleTests
             Assert.Equal("Drain ORDERS", landed.Body)
             symeZo.Engine.timer6()
             Assert.Equal("AlertSent", engine.Received.Last()("ReplayMode"))
+            ' Messages that arrive while the queue is read are kept for the next read.
+            Dim inQueue As New MessageQueue(".\private$\alerts.in")
+            Dim sent As Integer = 50, reading As Boolean = True
+            For i As Integer = 1 To sent : inQueue.Send("early") : Next
+            Dim late = Threading.Tasks.Task.Run(Sub()
+                                                    While reading
+                                                        inQueue.Send("late")
+                                                        sent += 1
+                                                    End While
+                                                End Sub)
+            symeZo.symeZo.GetMicrosoftMQMessages()
+            reading = False
+            late.Wait()
+            Assert.Equal(sent, symeZo.symeZo.IncomingMessageQueue.Count + inQueue.GetAllMessages().Length)
         Finally
+            symeZo.symeZo.IncomingMessageQueue.Clear()
             symeZo.symeZo.QueueType = 0
             symeZo.symeZo.InQueueName = "IN.Q"
             symeZo.symeZo.OutQueueName = "OUT.Q"
