@@ -222,9 +222,10 @@ Module torleRio
                 Dim inputText As String = ""
                 Dim result As String
                 inputWriter.AutoFlush = True
-                ' ReadToEnd returns only when the child closes its output, so the 70-second wait
-                ' below starts after that.
-                result = outputReader.ReadToEnd
+                ' Both streams are read while the child runs, so neither pipe fills up and the
+                ' 70-second wait below bounds the command.
+                Dim output = outputReader.ReadToEndAsync()
+                errorReader.ReadToEndAsync()
 
                 ' That's it; now we just need to clean up by ensuring that we have finished
                 ' the child application, then closing all the connections to it.
@@ -234,6 +235,7 @@ Module torleRio
                     st = "Command timeout"
                 Else
                     st = P2.ExitCode
+                    result = output.Result
                 End If
                 inputWriter.Close()
                 outputReader.Close()
