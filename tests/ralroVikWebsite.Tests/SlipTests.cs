@@ -41,4 +41,16 @@ public class SlipTests
         Assert.Null(CacheHelper.CallCacheMethod("missing-" + Guid.NewGuid(), method, CommonInfrastructure.Enums.ExpiryType.None, null, true));
         Assert.Equal(2, calls);
     }
+
+    [Fact]
+    public void ClearsTheCacheButForTheIgnoredKeys()
+    {
+        foreach (string key in new[] { "Settings_1", "Users_1", "Other" }) CacheHelper.AddObjectInCache(key, key);
+
+        CacheHelper.ClearAllObjectsFromCache(new[] { "Settings_", "Users_" });
+
+        Assert.NotNull(CacheHelper.Cache["Settings_1"]);
+        Assert.NotNull(CacheHelper.Cache["Users_1"]);
+        Assert.Null(CacheHelper.Cache["Other"]);
+    }
 }

@@ -68,9 +68,9 @@ namespace CommonInfrastructure.Helpers
                 foreach (string ignoredKey in ignoredKeys)
                 {
                     // An entry counts as matched, and is kept, when its key equals an ignored key
-                    // or does not start with it. With ignoredKeys = { "StoredProcedureList_" },
-                    // key "Other" is kept and "StoredProcedureList_1" is removed.
-                    if (Convert.ToString(HashItem.Key) == ignoredKey || (!Convert.ToString(HashItem.Key).StartsWith(ignoredKey)))
+                    // or starts with it. With ignoredKeys = { "StoredProcedureList_" },
+                    // key "StoredProcedureList_1" is kept and "Other" is removed.
+                    if (Convert.ToString(HashItem.Key) == ignoredKey || (Convert.ToString(HashItem.Key).StartsWith(ignoredKey)))
                     {
                         match = true;
                         break;
