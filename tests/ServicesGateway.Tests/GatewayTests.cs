@@ -130,5 +130,6 @@ public class GatewayTests
 
         Assert.Single(new[] { row, copy }.Distinct(comparer));
         Assert.Equal(2, new[] { row, deleted }.Distinct(comparer).Count());
+        Assert.False(comparer.Equals(row, deleted));
     }
 }

@@ -5,20 +5,18 @@ using eyeShareService.DataEntities;
 namespace eyeShareUiInfrastructure.Utils
 {
     /// <summary>
-    /// Matches rows by ID and treats a deleted x as never equal.
+    /// Matches rows by ID and treats a deleted row as never equal.
     /// </summary>
     class RowComparer : System.Collections.Generic.IEqualityComparer<dsDutyData.DutyDetailsRow>
     {
         public bool Equals(dsDutyData.DutyDetailsRow x, dsDutyData.DutyDetailsRow y)
         {
-            // Only x is checked for Deleted, so Equals(x, y) and Equals(y, x) can differ when y is
-            // deleted.
-            return x.RowState != System.Data.DataRowState.Deleted && x.ID == y.ID;
+            return x.RowState != System.Data.DataRowState.Deleted && y.RowState != System.Data.DataRowState.Deleted && x.ID == y.ID;
         }
 
         /// <summary>
         /// Hash uses the ID, as Equals does, so distinct row objects with the same ID land in the
-        /// same bucket. A deleted row, which Equals never matches as x, keeps its identity hash.
+        /// same bucket. A deleted row, which Equals never matches, keeps its identity hash.
         /// </summary>
         public int GetHashCode(dsDutyData.DutyDetailsRow obj)
         {
