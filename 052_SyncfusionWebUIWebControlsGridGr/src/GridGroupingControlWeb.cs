@@ -345,11 +345,13 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
                         RecordFilterDescriptor searchDescriptor = new RecordFilterDescriptor();
                         StringBuilder expression = new StringBuilder();
+                        // The text is matched as typed: quotes are doubled and the LIKE wildcards and brackets bracketed.
+                        string searchText = System.Text.RegularExpressions.Regex.Replace(sAssistElement, @"[\[\]*%]", "[$0]").Replace("'", "''");
                         foreach (GridVisibleColumnDescriptor visibleColumn in this.TableDescriptor.VisibleColumns)
                         {
                             if (!this.IsTemplatedColumn(visibleColumn))
                             {
-                                expression.AppendFormat("[{0}] like '*{1}*' OR ", visibleColumn.Name, sAssistElement);
+                                expression.AppendFormat("[{0}] like '*{1}*' OR ", visibleColumn.Name, searchText);
                             }
                         }
 

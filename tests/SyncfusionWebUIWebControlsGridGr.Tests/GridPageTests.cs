@@ -184,6 +184,26 @@ public class GridPageTests
         }
     }
 
+    [Fact]
+    public void TheSearchBoxShowsTheRecordsThatContainItsTextQuotesIncluded()
+    {
+        Sql("IF OBJECT_ID('dbo.GridEditTest') IS NOT NULL DROP TABLE dbo.GridEditTest");
+        Sql("CREATE TABLE dbo.GridEditTest ([Name] nvarchar(50) NOT NULL PRIMARY KEY, [Kind] nvarchar(10) NULL)");
+        Sql("INSERT INTO dbo.GridEditTest ([Name], [Kind]) VALUES ('O''Brien', 'x')");
+        Sql("INSERT INTO dbo.GridEditTest ([Name], [Kind]) VALUES ('Brien', 'y')");
+        try
+        {
+            string found = PostBack("Edit.aspx", Get("Edit.aspx"), "SEARCH:SB:SearchBox:O'Brien", null);
+
+            Assert.Contains(">O&#39;Brien<", found);
+            Assert.DoesNotContain(">Brien<", found);
+        }
+        finally
+        {
+            Sql("DROP TABLE dbo.GridEditTest");
+        }
+    }
+
     // The cell texts of Export.aspx's grid exported as kind: "xls" read as an Excel sheet, "doc" as Word tables.
     static List<string> ExportedTexts(string kind, string query = "")
     {
