@@ -1219,8 +1219,10 @@ namespace Syncfusion.GridHelper.V2.Grouping
 		protected override void ExportRecordRow(GridTableCellStyleInfo style, int rowIdx, int colIdx, GridRangeInfo gridRange, string value, int i)
 		{
 			
-			// Unlike the overload above, maxleft is never reset. Each time i reaches 0, the
-			// largest Left adds to it permanently, so later cells keep moving further right.
+			// As in the overload above, a column index of 0 starts a new row and clears its shift.
+			// Each time i reaches 0, the largest collected Left adds to the row's shift.
+			if(colIdx == 0)
+				this.maxleft = 0;
 			left.Add(gridRange.Left);
 
 			if(i==0)
