@@ -154,9 +154,11 @@ namespace Syncfusion.GridHelper.V2.Grouping
 		{
 			//New word document
 			this.IsNested = false;
-			// IsNested and CaptionCellCnt are reset here because RowCount adds onto CaptionCellCnt
-			// rather than assigning it.
+			// IsNested, CaptionCellCnt and the running counts, shifts and lists are reset here because
+			// RowCount, ColCount and ExportRecordRow add onto them rather than assigning them.
 			this.CaptionCellCnt = 0;
+			rowCount = chcnt = rowCountCh = chcntRow = groupIndent = j = rmaxleft = maxleft = 0;
+			indent.Clear(); colCnt.Clear(); ccnt.Clear(); rleft.Clear(); left.Clear();
 			IWordDocument document = new WordDocument();
 			section = document.AddSection();
 			table = section.Body.AddTable();
@@ -298,8 +300,7 @@ namespace Syncfusion.GridHelper.V2.Grouping
 								
 				ChildTable childTable= nt.ChildTable;
 				
-				// rowCount and chcnt are fields, so these sums carry over to any later call on the
-				// same instance.
+				// rowCount and chcnt are fields, which Export resets before each export.
 				rowCount += nt.Records.Count;
 
 				// The method recurses only when the first child record has a nested table of its
