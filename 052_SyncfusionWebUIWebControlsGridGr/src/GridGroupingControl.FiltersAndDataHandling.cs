@@ -133,9 +133,9 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                         break;
                         // Handle Custom Filter
                     case "ActiveFilter":
-                        // ActiveFilter builds a starts-with LIKE expression from the filter text
-                        // as typed; a quote in the text ends up inside the expression as is.
-                        recordFilter.Expression = string.Format("[{0}] LIKE '{1}*'", column.Name, filterString);
+                        // ActiveFilter builds a starts-with LIKE expression from the filter text as typed:
+                        // quotes are doubled and the LIKE wildcards and brackets bracketed.
+                        recordFilter.Expression = string.Format("[{0}] LIKE '{1}*'", column.Name, System.Text.RegularExpressions.Regex.Replace(filterString, @"[\[\]*%]", "[$0]").Replace("'", "''"));
                         recordFilter.Name = column.Name;
                         break;
                 }

@@ -197,6 +197,11 @@ public class GridPageTests
 
             Assert.Contains(">O&#39;Brien<", found);
             Assert.DoesNotContain(">Brien<", found);
+
+            string filtered = PostBack("Edit.aspx", Get("Edit.aspx"), "{\"SourceType\":\"FilterText\",\"FilterType\":\"ActiveFilter\",\"ColumnName\":\"Name\",\"FilterString\":\"O'B\"}", null);
+
+            Assert.Contains(">O&#39;Brien<", filtered);
+            Assert.DoesNotContain(">Brien<", filtered);
         }
         finally
         {
