@@ -989,6 +989,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
         protected override void ExportRecordRow(GridTableCellStyleInfo style, int rowIdx, int colIdx, Syncfusion.Windows.Forms.Grid.GridRangeInfo gridRange, string value, int i)
         {
+            if (colIdx == 0)
+                maxleft = 0;
             left.Add(gridRange.Left);
             if (i == 0)
             {
