@@ -83,6 +83,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         {
             IsNested = false;
             IsMultiRow = false;
+            rmaxleft = j = maxleft = 0;
+            rleft.Clear(); left.Clear();
             if (gridContainer.TableDescriptor.Relations.Count > 0)
             {
                 IsNested = true;
