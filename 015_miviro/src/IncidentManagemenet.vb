@@ -957,6 +957,12 @@ Public Class IncidentManagemenet
                                         Me.HistoryGrid(1, 1).BackColor = Color.Yellow
                                         Me.HistoryGrid(1, 2).BackColor = Color.Yellow
                                         Me.HistoryGrid(1, 3).BackColor = Color.Yellow
+                                        ' The selection stays on row 1, now the new entry, so its
+                                        ' instances and remarks are loaded as a history switch does.
+                                        Me.FirstRunningRuleSelected = False
+                                        Me.LoadInstancesTable(sqlreader.Item("Number"))
+                                        Me.LoadDetailsGrid()
+                                        Me.LoadRemarksGrid()
                                     End If
                                     Me.LastHistoryID = sqlreader.Item("Number")
 

@@ -119,6 +119,27 @@ Public Class IncidentWindowTests
     End Sub
 
     <Fact>
+    Public Sub AHistoryEntryThatOpensWhileTheWindowIsOpenShowsItsOwnInstancesAndRemarks()
+        LoggedIn.AsUser()
+        Dim incident = IncidentWithInstance("fan failed " & Guid.NewGuid().ToString("N"))
+        Try
+            Dim window = Manage(incident.Number)
+            window.Timer1.Enabled = False
+            Dim text = "fan failed again " & Guid.NewGuid().ToString("N")
+            Dim history = CInt(ReadBack("INSERT INTO TBL_Incidents_History (IncidentNumber, DateOpen) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", incident.Number, Now))
+            ReadBack("INSERT INTO Incidents_Logs (HistoryID, IncidentNumber, Eventnumber, DateOpen, State, EventText, runworkflow, ParentEventNumber) VALUES (@p0, @p1, @p2, @p3, 1, @p4, 1, '')", history, incident.Number, incident.EventNumber, Now, text)
+            ReadBack("INSERT INTO TBL_Remarks (HistoryID, DateOpen, UserName, Message) VALUES (@p0, @p1, 'bo', 'seen again')", history, Now)
+            Invoke(window, "Timer1_Tick", window.Timer1, EventArgs.Empty)
+            ' the new entry, at row 1 where the selection stays, shows its own instance and remark alone
+            Assert.Equal(history, CInt(window.HistoryGrid(1, 1).Tag))
+            Assert.Equal({text}, Enumerable.Range(1, window.InstancesGrid.RowCount).Select(Function(r) CStr(window.InstancesGrid(r, 3).CellValue)))
+            Assert.Equal("seen again", window.RemarksGrid(1, 3).CellValue)
+        Finally
+            CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AProblemIncidentKeepsItsServiceRowsWhenItsWindowIsResized()
         LoggedIn.AsUser()
         Dim text = "db down " & Guid.NewGuid().ToString("N")
