@@ -886,10 +886,13 @@ Public Class IncidentManagemenet
     End Sub
     Private Sub InstancesGrid_SelectionChanged(ByVal sender As Object, ByVal e As Syncfusion.Windows.Forms.Grid.GridSelectionChangedEventArgs) Handles InstancesGrid.SelectionChanged
 
-        ' Column 4 holds the event number. The active log view follows the top row of the new
-        ' selection.
-        DetailedActiveLogs.EventNumber = Me.InstancesGrid(e.Range.Top, 4).CellValue
-        CurrentEventNumber = Me.InstancesGrid(e.Range.Top, 4).CellValue
+        ' In the instances layout column 4 holds the event number, and the active log view
+        ' follows the top row of the new selection. In the service layout it holds the event
+        ' text, so the event number stays the one LoadInstancesTable read.
+        If Me.IncidentType = 0 Or Me.IncidentType = 1 Then
+            DetailedActiveLogs.EventNumber = Me.InstancesGrid(e.Range.Top, 4).CellValue
+            CurrentEventNumber = Me.InstancesGrid(e.Range.Top, 4).CellValue
+        End If
         DetailedActiveLogs.ReloadData("")
         checkcontrols()
 

@@ -153,6 +153,9 @@ Public Class IncidentWindowTests
             Assert.True(rows > 0)
             window.Width += 40
             Assert.Equal(rows, window.InstancesGrid.RowCount)
+            ' its column 4 is the event's text: a selected row keeps the service log's event number
+            window.InstancesGrid.Selections.Add(GridRangeInfo.Row(1))
+            Assert.Equal("e1", GetType(IncidentManagemenet).GetField("CurrentEventNumber", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(window))
         Finally
             CloseAll()
         End Try
