@@ -1061,7 +1061,7 @@ Public Class Rules
     ''' <summary>
     ''' Checks run in this order: time frame, name, then duplicate name. Then the rule row is
     ''' written, and all of its lines are deleted and written again from the grid. Any exception is
-    ''' only logged, and the dialog stays open.
+    ''' logged and shown, and the dialog stays open.
     ''' </summary>
     Private Sub UltraButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
         Dim sqlConnection1 As SqlConnection = Nothing
@@ -1227,6 +1227,8 @@ Public Class Rules
         Catch
             writelog(2, "Unable to save rule " + Err.Description)
             If sqlConnection1 IsNot Nothing Then closedb(sqlConnection1)
+            Dim SaveError As New Notification
+            SaveError.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to save rule", Notification.DialogModeEnum.ShowDialog, Me)
 
         End Try
     End Sub

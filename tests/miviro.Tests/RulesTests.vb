@@ -87,4 +87,23 @@ Public Class RulesTests
         Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Rules WHERE Rname = @p0", name)))
     End Sub
 
+    <Fact>
+    Public Sub ARuleWhoseLinesFailToSaveSaysSo()
+        LoggedIn.AsUser()
+        Dim name = Unique("rule"), category = Unique("cat")
+        Dim screen = Open(Of RulesControl)("StudioTree", "Action Rules")
+        WithDialog(NewRule(name, "Any", "Always"), Sub() Click(screen, "Newbtn"))
+        Dim rule = CInt(ReadBack("SELECT Rnumber FROM Rules WHERE Rname = @p0", name))
+        Dim line = CInt(ReadBack("SELECT Rcnumber FROM Rulesc WHERE Rnumber = @p0", rule))
+        Dim id = CInt(ReadBack("INSERT INTO TBL_LogsCategories (Name, KeyPath) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", category, "Active Logs\" & category))
+        GetInfo.Load_LogsCategories()
+        ' the line's category, and a relation row already standing for the number its next save takes: that insert fails
+        ReadBack("INSERT INTO TBL_RulesConditionsCategories_Relation (RuleConditionNumber, CategoryID) VALUES (@p0, @p2), (@p1, @p2)", line, line + 1, id)
+        SelectRow(screen, rule)
+        Assert.Equal({"Unable to save rule"}, WithDialog(Of Rules)(Sub(d)
+                                                                        d.OKBtn.PerformClick()
+                                                                        d.CancelBtn.PerformClick()
+                                                                    End Sub, Sub() Click(screen, "EditBtn")))
+    End Sub
+
 End Class
