@@ -188,8 +188,9 @@ Public Class Assigntos
 
             End If
         Catch ex As Exception
-            ' Failures are only logged; the dialog still closes below.
+            ' Failures are logged and shown; the dialog still closes below.
             writelog(2, "Unable to assign to " + Err.Description)
+            local_n.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to assign user", Notification.DialogModeEnum.ShowDialog, Me)
         End Try
         cn.Close()
         Me.Close()

@@ -131,4 +131,25 @@ Public Class IncidentActionsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AnAssignmentThatFailsSaysSo()
+        LoggedIn.AsUser()
+        Dim last = Unique("Ray")
+        ReadBack("INSERT INTO accounts (uname, fname, lname, role, deleted) VALUES (@p0, 'Ed', @p1, 2, 0)", Unique("ed"), last)
+        Dim number = NewIncident("fan failed " & Guid.NewGuid().ToString("N"))
+        Dim list As New List(Of AssigntoItem) From {New AssigntoItem(number, CStr(ReadBack("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number)))}
+        ' a pasted timeout past the Integer range throws before the first incident is sent
+        Assert.Equal({"Unable to assign user"}, WithDialog(Of Assigntos)(Sub(d)
+                                                                            d.UltraComboEditor1.Text = "Ed " & last
+                                                                            d.UltraComboEditor2.Text = "Email"
+                                                                            d.UltraTextEditor1.Text = "9e9"
+                                                                            d.OKBtn.PerformClick()
+                                                                        End Sub, Sub()
+                                                                                     Using assign As New Assigntos(list)
+                                                                                         assign.ShowDialog()
+                                                                                     End Using
+                                                                                 End Sub))
+        Assert.Equal(0, CInt(ReadBack("SELECT COUNT(*) FROM TBL_IncidentAssign WHERE IncidentNumber = @p0", number)))
+    End Sub
+
 End Class
