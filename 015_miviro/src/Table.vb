@@ -31,7 +31,7 @@ Public Class Table
             'Fill Thedataset
             Dim xmlDoc As XmlDocument = New XmlDocument
 
-            ' Any failure while parsing or binding goes to the Catch, which closes the form.
+            ' Any failure while parsing or binding goes to the Catch, which tells the user and closes the form.
             xmlDoc.LoadXml(XML)
 
             ' ReadXml builds tables from the element names, so the XML must contain resultSet
@@ -48,6 +48,8 @@ Public Class Table
             Dim filterBar As Syncfusion.Windows.Forms.Grid.GridFilterBar = New Syncfusion.Windows.Forms.Grid.GridFilterBar
             filterBar.WireGrid(GridDataBoundGrid1)
         Catch
+            Dim LoadError As New Notification
+            LoadError.LoadNotification(Notification.IsOKCancelEnum.OKOnly, Notification.MessageTypeEnum.MessageError, "Unable to open table", Notification.DialogModeEnum.ShowDialog, Nothing)
             Me.Close()
         End Try
     End Sub

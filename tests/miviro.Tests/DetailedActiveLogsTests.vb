@@ -31,4 +31,25 @@ Public Class DetailedActiveLogsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ATableResultThatIsNoXmlSaysSo()
+        LoggedIn.AsUser()
+        Dim number = NewIncident("ping lost " & Guid.NewGuid().ToString("N"))
+        Dim ev = CStr(ReadBack("SELECT Eventnumber FROM Incidents WHERE Number = @p0", number))
+        ReadBack("INSERT INTO [log] (Eventnumber, Date1, Time1, Emailsubject, WorkflowName, ResultType, Result, Status, Remark1) VALUES (@p0, @p1, @p1, 'ping', 'wf', 1, @p2, 0, 'hosts')",
+               ev, Now, Text.Encoding.Unicode.GetBytes("3 of 3 lost"))
+        DashboardForm = New DashboardPage
+        Try
+            DashboardForm.Show()
+            SelectRow(DashboardForm.DashboardGridControl, number)
+            DashboardForm.TabPanel.Tabs.Cast(Of Infragistics.Win.UltraWinTabControl.UltraTab)().Single(Function(t) t.Text = "Active Logs").Selected = True
+            Dim logs = CType(DashboardForm.ActiveLogsTab.Tag, DetailedActiveLogsControl)
+            Rows(logs).Rows(0).Selected = True
+            Assert.Equal({"Unable to open table"}, Notifications.Answered(Sub() logs.GetType().GetMethod("HandleCellClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(logs, {logs, New eyeShareGrid.CellClickedEventArgs(9)})))
+            Assert.Empty(Application.OpenForms.OfType(Of Table)())
+        Finally
+            CloseDashboard()
+        End Try
+    End Sub
+
 End Class
