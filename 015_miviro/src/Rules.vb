@@ -1188,6 +1188,8 @@ Public Class Rules
                     cmd.Parameters.AddWithValue("@rnumber", RuleNumber)
                     cmd.ExecuteNonQuery()
                 End If
+                ' The rule row exists now, so OK again after a failed line save updates it.
+                UpdateData = True
 
                 'delete rules  
                 Database.ExecuteSQLStmt("delete from rulesc where rnumber  =  " & RuleNumber)

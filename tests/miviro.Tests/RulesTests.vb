@@ -88,22 +88,28 @@ Public Class RulesTests
     End Sub
 
     <Fact>
-    Public Sub ARuleWhoseLinesFailToSaveSaysSo()
+    Public Sub ARuleWhoseLinesFailToSaveSaysSoAndIsNotAddedTwice()
         LoggedIn.AsUser()
         Dim name = Unique("rule"), category = Unique("cat")
-        Dim screen = Open(Of RulesControl)("StudioTree", "Action Rules")
-        WithDialog(NewRule(name, "Any", "Always"), Sub() Click(screen, "Newbtn"))
-        Dim rule = CInt(ReadBack("SELECT Rnumber FROM Rules WHERE Rname = @p0", name))
-        Dim line = CInt(ReadBack("SELECT Rcnumber FROM Rulesc WHERE Rnumber = @p0", rule))
         Dim id = CInt(ReadBack("INSERT INTO TBL_LogsCategories (Name, KeyPath) VALUES (@p0, @p1); SELECT SCOPE_IDENTITY()", category, "Active Logs\" & category))
         GetInfo.Load_LogsCategories()
-        ' the line's category, and a relation row already standing for the number its next save takes: that insert fails
-        ReadBack("INSERT INTO TBL_RulesConditionsCategories_Relation (RuleConditionNumber, CategoryID) VALUES (@p0, @p2), (@p1, @p2)", line, line + 1, id)
-        SelectRow(screen, rule)
+        Public_Subs.ActiveLogsTree.Nodes("Active Logs").Nodes.Add("Active Logs\" & category, category)
+        ' a relation row already standing for the line number the next save takes: that line's category insert fails
+        Dim line = CInt(ReadBack("INSERT INTO Rulesc (Rnumber) VALUES (0); SELECT SCOPE_IDENTITY()"))
+        ReadBack("DELETE FROM Rulesc WHERE Rcnumber = @p0; INSERT INTO TBL_RulesConditionsCategories_Relation (RuleConditionNumber, CategoryID) VALUES (@p1, @p2)", line, line + 1, id)
+        Dim screen = Open(Of RulesControl)("StudioTree", "Action Rules")
         Assert.Equal({"Unable to save rule"}, WithDialog(Of Rules)(Sub(d)
+                                                                        d.TextBox1.Text = name
+                                                                        d.ConditionsCB.Text = "Any"
+                                                                        d.WorkflowCB.Text = "Drop"
+                                                                        d.LogCategoryTree.Nodes("Active Logs").Nodes("Active Logs\" & category).CheckedState = CheckState.Checked
+                                                                        d.BtnAdd.PerformClick()
                                                                         d.OKBtn.PerformClick()
-                                                                        d.CancelBtn.PerformClick()
-                                                                    End Sub, Sub() Click(screen, "EditBtn")))
+                                                                        d.OKBtn.PerformClick()
+                                                                    End Sub, Sub() Click(screen, "Newbtn")))
+        Dim rule = CInt(ReadBack("SELECT Rnumber FROM Rules WHERE Rname = @p0", name))
+        Assert.Equal(1, CInt(ReadBack("SELECT COUNT(*) FROM Rules WHERE Rname = @p0", name)))
+        Assert.Equal(id, CInt(ReadBack("SELECT CategoryID FROM TBL_RulesConditionsCategories_Relation WHERE RuleConditionNumber = (SELECT Rcnumber FROM Rulesc WHERE Rnumber = @p0)", rule)))
     End Sub
 
 End Class
