@@ -858,7 +858,10 @@ Public Class Form1
 
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Dim rdic As Dictionary(Of String, String) 'The queue is filled with the information from the viewer when the user click on accept or decline.  This is how the information is passed back to Renvelin.  
-        While IncomingMessageQueue.Count > 0
+        ' Only what waits at this tick is tried, so a failed reply waits for the next tick.
+        Dim waiting As Integer = IncomingMessageQueue.Count
+        While waiting > 0
+            waiting -= 1
             rdic = DirectCast(IncomingMessageQueue.Dequeue, Dictionary(Of String, String))
             Dim Acknowledge As String = ""
             rdic("ReplayMode") = "SendingToServer" 'This queue tells eyeShareserverservice to reply 
@@ -873,10 +876,9 @@ Public Class Form1
                 End SyncLock
             Catch
             End Try
-            If Acknowledge <> "ok" Then 'If the message was not sent then put back in the queue until it is
+            If Acknowledge <> "ok" Then 'If the message was not sent then put back in the queue for the next tick
                 ' Retries is stored as text and compared as a number. The first attempt sets it to
-                ' 1, so a reply gets at most 3 attempts and is then dropped. A re-queued item is
-                ' taken again by this same While, so all attempts can happen within one tick.
+                ' 1, so a reply gets at most 3 attempts, one a tick, and is then dropped.
                 If rdic("Retries") < 3 Then IncomingMessageQueue.Enqueue(rdic)
             End If
         End While

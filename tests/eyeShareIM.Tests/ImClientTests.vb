@@ -61,6 +61,19 @@ Public Class ImClientTests
             {"ResponseKeys", ""}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
         Assert.True(Until(Function() engine.Sent("AlertSent", "32").Length >= 2))
         Assert.Equal("Service down on SRV4", grid(1, 2).CellValue)
+
+        ' A reply the engine refuses is kept and tried again at the next tick.
+        engine.Module.DoAction(New SerializableDictionary From {
+            {"Body", "Disk full on SRV5"}, {"RespondRequired", "1"}, {"Tag", "(#33#)"}, {"EventNumber", "E-33"},
+            {"LineNumber", "33"}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
+            {"ResponseKeys", "Response<VBCRLF>Decline"}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+        Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV5"))
+        Click(1)
+        DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton").PerformClick()
+        Assert.True(Until(Function() engine.Sent("SendingToServer", "33").Length > 0))
+        engine.Answer = "ok"
+        Dim tried As Integer = engine.Sent("SendingToServer", "33").Length
+        Assert.True(Until(Function() engine.Sent("SendingToServer", "33").Length > tried))
     End Sub
 
     <Fact>
