@@ -229,7 +229,11 @@ Public Class Form1
         End If
         If foundrow > 0 Then GridControl1.Rows.RemoveRange(10, 10)
         'This code removes the extra rows from the bottom.  The insert code below "adds" a new line but really it's just overwriting the last eleent with the new info so we don't have a constantly growing table.
+        Dim chosen As Integer = get_selected_row() ' the row the operator chose, 0 for none
         GridControl1.Rows.InsertRange(1, 1)
+        ' The selection moves down with the chosen event; with none chosen, the new one is chosen.
+        GridControl1.Selections.Clear()
+        GridControl1.Selections.Add(GridRangeInfo.Row(chosen + 1))
 
         GridControl1(1, 1).Enabled = False
         GridControl1(1, 2).Enabled = False
@@ -319,6 +323,8 @@ Public Class Form1
 
             End If
         Next
+        ' With an event already chosen, the buttons are set again for it.
+        If chosen > 0 Then GridControl1_CellClick(GridControl1, Nothing)
 
         ' Mute only stops new entries being queued. ToolStripButton1_Click stops the current sound
         ' but leaves anything already in PlayList to play.

@@ -74,6 +74,27 @@ Public Class ImClientTests
         engine.Answer = "ok"
         Dim tried As Integer = engine.Sent("SendingToServer", "33").Length
         Assert.True(Until(Function() engine.Sent("SendingToServer", "33").Length > tried))
+
+        ' Accept answers the event the operator chose, also once a newer one has come in above it; with none
+        ' chosen, the one that came in.
+        Dim alert = Sub(line As String) engine.Module.DoAction(New SerializableDictionary From {
+            {"Body", "Disk full on SRV" & line}, {"RespondRequired", "1"}, {"Tag", "(#" & line & "#)"}, {"EventNumber", "E-" & line},
+            {"LineNumber", line}, {"Timeout", "300"}, {"ObjectNumber", "4"}, {"Spelled", ""},
+            {"ResponseKeys", "Response<VBCRLF>Decline"}, {"FileName", ""}, {"TimeoutDate", Now.AddMinutes(5).ToString()}})
+        Dim accept As ToolStripItem = DirectCast(form.Controls.Find("ToolStripEx1", True)(0), ToolStrip).Items("AcceptButton")
+        grid.Selections.Clear()
+        alert("34")
+        Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV34"))
+        accept.PerformClick()
+        Assert.True(Until(Function() engine.Sent("SendingToServer", "34").Length > 0))
+        alert("35")
+        Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV35"))
+        Click(1)
+        alert("36")
+        Assert.True(Until(Function() grid(1, 2).CellValue = "Disk full on SRV36"))
+        accept.PerformClick()
+        Assert.Equal("Response", grid(2, 3).CellValue)
+        Assert.True(Until(Function() engine.Sent("SendingToServer", "35").Length > 0))
     End Sub
 
     <Fact>
