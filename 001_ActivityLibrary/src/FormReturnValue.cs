@@ -752,11 +752,14 @@ namespace ActivityLibrary
             }
             finally
             {
-                // Requires the form to have been built with a ReturnValueDesigner as senderTheme.
-                // With the parameterless constructor it is null.
+                // The designer is redrawn when the form was built with one; with the
+                // parameterless constructor senderTheme is null and the form just closes.
                 if (isActivityValid)
                 {
-                    ((ReturnValueDesigner)_senderTheme).Invalidate();
+                    if (_senderTheme != null)
+                    {
+                        ((ReturnValueDesigner)_senderTheme).Invalidate();
+                    }
                     this.Close();
                 }
             }

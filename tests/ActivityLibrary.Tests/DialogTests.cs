@@ -156,6 +156,19 @@ public class DialogTests
     }
 
     [Fact]
+    public void ReturnValueDialogMadeWithoutADesignerClosesOnOk()
+    {
+        using (var form = new FormReturnValue())
+        {
+            form.Show();
+            Find<RadioButton>(form, "chkUserDefinedValue").Checked = true;
+            Find<TextBox>(form, "tbUserDefined").Text = "Done";
+            Find<Button>(form, "btnOK").PerformClick();
+            Assert.True(form.IsDisposed);
+        }
+    }
+
+    [Fact]
     public void EmptyRequiredFieldKeepsDialogOpenAndActivityUnchanged()
     {
         var query = new TSQLQuery { Query = "SELECT 1" };
