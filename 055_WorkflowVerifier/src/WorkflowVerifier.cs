@@ -386,8 +386,8 @@ namespace WorkflowVerifier
         {
             List<string> _result = new List<string>();
             dsWorkflow _dst = DAL.GetAllWorkflows();
-            // Only this check swallows every exception and returns whatever names were collected
-            // before the failure. Callers cannot tell an empty result from a failed scan.
+            // A workflow that cannot be read fails the whole check, as in the other checks, so a
+            // failed scan is never taken for a workflow that nothing references.
             try
             {
                 if (_dst != null)
@@ -402,7 +402,7 @@ namespace WorkflowVerifier
                     }
                 }
             }
-            catch { }
+            catch { throw; }
             return _result;
         }
 

@@ -49,6 +49,23 @@ public class WorkflowVerifierTests
     }
 
     [Fact]
+    public void AWorkflowIsNotReportedFreeWhenASavedWorkflowCannotBeRead()
+    {
+        int target = new Random().Next(100000, 900000);
+        string name = "Caller " + Guid.NewGuid().ToString("N");
+        int plan = SaveWorkflow(name, "<ns0:RunWorkflow x:Name=\"r1\" WorkflowID=\"" + target + "\" />");
+        int broken = Execute("INSERT INTO Plans (Name, Xoml, XomlStatus) VALUES (@p0, @p1, 0)", "Broken " + Guid.NewGuid().ToString("N"), "<SequentialWorkflowActivity");
+        try
+        {
+            Assert.ThrowsAny<System.Xml.XmlException>(() => new WorkflowVerifier.WorkflowVerifier(Connection).CanWorkflowBeDeleted(target));
+        }
+        finally
+        {
+            Execute("DELETE FROM Plans WHERE Pnumber IN (@p0, @p1)", plan, broken);
+        }
+    }
+
+    [Fact]
     public void CommunicateEntriesAndDestinationsAreMatchedOneByOne()
     {
         int user = new Random().Next(100000, 900000), group = user + 1, template = user + 2;
