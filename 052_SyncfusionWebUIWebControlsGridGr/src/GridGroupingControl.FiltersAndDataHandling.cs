@@ -84,6 +84,13 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
         ////////////////////////////////////////////////////////////////////////////////
         #region Support for Filters
 
+        // Text to match as typed inside a LIKE pattern: quotes are doubled and the LIKE wildcards and
+        // brackets bracketed.
+        private static string LikeText(string text)
+        {
+            return System.Text.RegularExpressions.Regex.Replace(text, @"[\[\]*%]", "[$0]").Replace("'", "''");
+        }
+
         private void ProcessFilters(string filterType, string filterString, GridColumnDescriptor column)
         {
             RecordFilterDescriptor recordFilter = null;
@@ -133,9 +140,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
                         break;
                         // Handle Custom Filter
                     case "ActiveFilter":
-                        // ActiveFilter builds a starts-with LIKE expression from the filter text as typed:
-                        // quotes are doubled and the LIKE wildcards and brackets bracketed.
-                        recordFilter.Expression = string.Format("[{0}] LIKE '{1}*'", column.Name, System.Text.RegularExpressions.Regex.Replace(filterString, @"[\[\]*%]", "[$0]").Replace("'", "''"));
+                        // ActiveFilter builds a starts-with LIKE expression from the filter text as typed.
+                        recordFilter.Expression = string.Format("[{0}] LIKE '{1}*'", column.Name, LikeText(filterString));
                         recordFilter.Name = column.Name;
                         break;
                 }

@@ -345,8 +345,8 @@ namespace Syncfusion.Web.UI.WebControls.Grid.Grouping
 
                         RecordFilterDescriptor searchDescriptor = new RecordFilterDescriptor();
                         StringBuilder expression = new StringBuilder();
-                        // The text is matched as typed: quotes are doubled and the LIKE wildcards and brackets bracketed.
-                        string searchText = System.Text.RegularExpressions.Regex.Replace(sAssistElement, @"[\[\]*%]", "[$0]").Replace("'", "''");
+                        // The text is matched as typed.
+                        string searchText = LikeText(sAssistElement);
                         foreach (GridVisibleColumnDescriptor visibleColumn in this.TableDescriptor.VisibleColumns)
                         {
                             if (!this.IsTemplatedColumn(visibleColumn))
